@@ -1,0 +1,333 @@
+Imports DevComponents.DotNetBar
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports System.Data
+Imports Microsoft.VisualBasic
+Imports CifraSol
+
+''' <summary>
+''' Lookup window for slaughter orders. Picking a row puts its numeroOrden into retornointeger and
+''' closes the window, so the caller reads that value once ShowDialog returns.
+''' </summary>
+Public Class ayuOrdenFaena
+
+    Dim colum As String
+    Dim datos As New Dictionary(Of String, String)
+    Dim tipo As Integer
+    Dim periodo As String
+    Dim mes As String
+
+    Public undetalle As ClsDetalleMovAnimal
+
+    Private Sub ayu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        undetalle = New ClsDetalleMovAnimal(StrCon)
+
+        FILTRAR()
+
+        dgvAyuda.Focus()
+
+        'Fijar Tamaño
+        Me.MinimumSize = Me.Size
+        ' Equal minimum and maximum sizes stop the window from being resized.
+        Me.MaximumSize = Me.Size
+
+    End Sub
+
+    ''' <summary>
+    ''' Call this only after DataSource is set, because the columns come from SELECT *. A missing
+    ''' named column throws, and the catch logs it and closes the window.
+    ''' </summary>
+    Private Sub FormatGrid()
+
+        Try
+            With dgvAyuda
+                .AllowUserToAddRows = False
+                .AllowUserToDeleteRows = False
+                .AllowUserToOrderColumns = False
+                .AllowUserToResizeRows = False
+                .AlternatingRowsDefaultCellStyle.BackColor = System.Drawing.Color.Beige
+                .BackColor = System.Drawing.Color.White
+                .BackgroundColor = System.Drawing.Color.White
+                .BorderStyle = BorderStyle.FixedSingle
+                .DisplayedRowCount(True)
+                .Font = New Font("Tahoma", 8)
+                .MultiSelect = False
+                .ReadOnly = True
+                .RowHeadersVisible = False
+                .SelectionMode = DataGridViewSelectionMode.CellSelect
+                .ShowEditingIcon = False
+                .MultiSelect = True
+            End With
+
+            'ocultar toda las columnas
+            Dim column As DataGridViewColumn
+            ' Hide everything first so that only the columns listed below appear. A new column
+            ' added to the table stays hidden.
+            For Each column In dgvAyuda.Columns
+                column.Visible = False
+            Next
+
+            'Formato Columnas
+
+            With dgvAyuda.Columns("numeroOrden")
+                .Width = 110
+                .HeaderText = "N° Orden"
+                .Visible = True
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .DisplayIndex = 0
+            End With
+
+            With dgvAyuda.Columns("fechaOrden")
+                .Width = 300
+                .HeaderText = "Fecha Orden"
+                .Visible = True
+                .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .DisplayIndex = 1
+            End With
+
+            With dgvAyuda.Columns("loging")
+                .Width = 110
+                .HeaderText = "Creador"
+                .Visible = True
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .DisplayIndex = 2
+            End With
+
+            With dgvAyuda.Columns("feching")
+                .Width = 110
+                .HeaderText = "Fecha Creación"
+                .Visible = True
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .DisplayIndex = 3
+            End With
+
+            With dgvAyuda.Columns("logmod")
+                .Width = 300
+                .HeaderText = "Modificador"
+                .Visible = False
+                .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .DisplayIndex = 4
+            End With
+
+            With dgvAyuda.Columns("fechmod")
+                .Width = 300
+                .HeaderText = "Fecha Modificación"
+                .Visible = False
+                .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .DisplayIndex = 5
+            End With
+
+        Catch ex As Exception
+            LblInfo.Text = ""
+            Bar1.Refresh()
+            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas Formato Columnas " & ex.Message), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Error")
+            Me.Close()
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Enter returns the current row's order number. Printable keys and Backspace typed on the
+    ''' numeroOrden column go to the filter box instead.
+    ''' </summary>
+    Private Sub dgvAyuda_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dgvAyuda.KeyPress
+
+        Dim row As DataGridViewRow
+        Dim ValorColumn As String
+
+        row = dgvAyuda.CurrentRow
+        ValorColumn = dgvAyuda.CurrentCell.OwningColumn.Name
+        colum = ValorColumn
+
+        Select Case e.KeyChar
+            Case Chr(13)
+                retornointeger = dgvAyuda.CurrentRow.Cells("numeroOrden").Value
+
+                Me.Close()
+            ' Space through tilde is printable ASCII 32 to 126. Chr(8) is Backspace.
+            Case " "c To "~"c, Chr(8)
+
+                Dim txcontrol As New DevComponents.DotNetBar.Controls.TextBoxX
+
+                Select Case ValorColumn
+                    Case "numeroOrden"
+                        txcontrol = TxbNumeroOrden
+                End Select
+
+                If Not IsNothing(txcontrol) Then
+                    txcontrol.Tag = 1
+                    txcontrol.Focus()
+                    ' Backspace drops the last character itself, so "123" becomes "12".
+                    If 8 = AscW(e.KeyChar) Then
+                        If Len(txcontrol.Text) > 0 Then
+                            Dim txt As String = Mid(txcontrol.Text, 1, Len(txcontrol.Text) - 1)
+                            txcontrol.Text = txt
+                        End If
+                    Else
+                        ' SendKeys types into whichever control has focus, so the Focus call above
+                        ' must come first.
+                        SendKeys.Send(e.KeyChar)
+                    End If
+                    ' Marking the key handled keeps the grid from processing it as well.
+                    e.Handled = True
+                End If
+
+        End Select
+
+
+    End Sub
+
+    Sub FILTRAR()
+
+        Try
+
+            LblInfo.Text = "Cargando..."
+            Bar1.Refresh()
+
+            dgvAyuda.DataSource = Nothing
+
+            Dim StrSQL As String = ""
+            Dim ds As New DataSet
+            Dim Conexion As New SqlConnection(StrCon)
+            Dim Ordencodigo As String
+
+            ' The adapter starts with empty command text. The filter parameter goes onto this same
+            ' SelectCommand, and the finished text is assigned just before Fill.
+            Dim DAdapter As New SqlDataAdapter(StrSQL, Conexion)
+            Conexion.Open()
+
+            If IsNumeric(TxbNumeroOrden.Text) Then
+                Ordencodigo = TxbNumeroOrden.Text
+            Else
+                Ordencodigo = 0
+            End If
+
+            StrSQL = "  SELECT * FROM addFrigOrdenFaenamiento "
+            ' The always-true condition lets each filter be appended with AND, whether or not any
+            ' other filter is present.
+            StrSQL &= " WHERE 1=1"
+
+            If Not TxbNumeroOrden.Text.Trim = "" Then
+                StrSQL &= " AND numeroOrden = @numeroOrden "
+                ' The number is passed as a parameter, so the typed text never becomes part of the
+                ' SQL string. An empty box adds no filter and lists every order.
+                DAdapter.SelectCommand.Parameters.AddWithValue("@numeroOrden", TxbNumeroOrden.Text)
+            End If
+
+            ' Highest order number first, so the newest orders head the list.
+            StrSQL &= "ORDER BY numeroOrden DESC "
+
+            DAdapter.SelectCommand.CommandText = StrSQL
+            DAdapter.Fill(ds, "Tabla")
+
+            dgvAyuda.DataSource = ds.Tables(0)
+            FormatGrid()
+            '------si hay un resultado, lo selecciona-------------------
+            If Not dgvAyuda.RowCount < 1 Then
+                Dim Estado As Boolean = True
+                If Estado = TxbNumeroOrden.Focused Then
+                    dgvAyuda.CurrentCell = dgvAyuda.Rows(0).Cells(0)
+                    dgvAyuda.Rows(0).Selected = True
+                End If
+                dgvAyuda.Focus()
+            End If
+            '-------------------------------------------------------
+
+            LblInfo.Text = "Resultados (" & dgvAyuda.RowCount.ToString & ")"
+            Bar1.Refresh()
+
+        Catch ex As Exception
+            LblInfo.Text = ""
+            Bar1.Refresh()
+            ' A load error is logged and the window stays open with an empty status text.
+            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Obtener Datos " & ex.Message), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Error")
+        End Try
+
+    End Sub
+
+    Private Sub dgvAyuda_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAyuda.CellDoubleClick
+        ' Header clicks report index -1 and are ignored.
+        If e.ColumnIndex >= 0 And e.RowIndex >= 0 Then
+            ' A double-click on an empty cell returns nothing and leaves the window open.
+            If Not IsNothing(dgvAyuda.CurrentCell.Value) Then
+                retornointeger = dgvAyuda.CurrentRow.Cells("numeroOrden").Value
+                Me.Close()
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the movement form for the current row, or brings forward one already open for the same
+    ''' correlativo.
+    ''' </summary>
+    Private Sub Editar()
+        Try
+            'obtebnemos la informacion de la columna seleciconada
+            If IsNothing(dgvAyuda.CurrentRow) OrElse IsNothing(dgvAyuda.CurrentRow.Cells("ficha").Value) Then
+                Exit Sub
+            End If
+            Dim row As DataGridViewRow = dgvAyuda.CurrentRow
+            Dim fila As Integer = row.Index
+            Dim columna As Integer = dgvAyuda.CurrentCell.ColumnIndex
+
+            'verificamos si la flag es verdadera
+            Dim flag As Boolean = True
+            If Application.OpenForms.OfType(Of FrmMovimiento).Any Then
+                For Each k As FrmMovimiento In Application.OpenForms.OfType(Of FrmMovimiento)()
+                    ' Each open FrmMovimiento must carry a Dictionary(Of String, String) with an
+                    ' "Id" key in its Tag.
+                    datos = k.Tag
+
+                    If datos.Item("Id") = row.Cells("correlativo").Value.ToString Then
+
+                        If k.WindowState = FormWindowState.Minimized Then
+                            k.WindowState = FormWindowState.Normal
+                        End If
+                        k.Activate()
+                        flag = False
+                        ' Return leaves the method, so no second window opens for the same Id.
+                        Return
+                    End If
+                Next
+            End If
+
+            If flag Then
+
+
+                datos = New Dictionary(Of String, String)
+
+                ' The dictionary holds strings, so these flags are stored as "False" and "True".
+                datos.Item("Nuevo") = False
+                datos.Item("Edicion") = True
+                datos.Item("Id") = row.Cells("correlativo").Value.ToString
+                datos.Item("Descripcion") = ""
+
+                Dim frm As New FrmMovimiento
+
+                frm.Tag = datos
+                ' With no owner, the movement form does not close or minimize together with this
+                ' lookup.
+                frm.Owner = Nothing
+                frm.Show()
+
+
+            End If
+
+        Catch ex As Exception
+            Log(dirdellog, String.Format("ERROR– ‘{0}’", "Error Al Abrir Ficha " & ex.Message), ex.StackTrace, True, MessageBoxIcon.Information, "Cuadro de Mensaje")
+        End Try
+
+    End Sub
+
+
+    Private Sub TxtbusId_ButtonCustomClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxbNumeroOrden.ButtonCustomClick
+
+        ' The custom button (Ctrl+D) clears the filter and reloads the full list.
+        TxbNumeroOrden.Clear()
+        FILTRAR()
+    End Sub
+End Class
