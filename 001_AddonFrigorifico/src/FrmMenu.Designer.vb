@@ -1,0 +1,72 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class FrmMenu
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.MnuInventario = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuRevalorizaEntradas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MenuStrip1
+        '
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuSalir})
+        Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip1.Name = "MenuStrip1"
+        Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
+        Me.MenuStrip1.TabIndex = 0
+        '
+        'MnuInventario
+        '
+        Me.MnuInventario.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuRevalorizaEntradas})
+        Me.MnuInventario.Name = "MnuInventario"
+        Me.MnuInventario.Text = "Inventario"
+        '
+        'MnuRevalorizaEntradas
+        '
+        Me.MnuRevalorizaEntradas.Name = "MnuRevalorizaEntradas"
+        Me.MnuRevalorizaEntradas.Text = "Revalorizar Entradas"
+        '
+        'MnuSalir
+        '
+        Me.MnuSalir.Name = "MnuSalir"
+        Me.MnuSalir.Text = "Salir"
+        '
+        'FrmMenu
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 450)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "FrmMenu"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Addon Frigorífico"
+        Me.MenuStrip1.ResumeLayout(False)
+        Me.MenuStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents MnuInventario As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRevalorizaEntradas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+End Class
