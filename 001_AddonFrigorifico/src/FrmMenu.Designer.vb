@@ -20,13 +20,16 @@ Partial Class FrmMenu
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.MnuInventario = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuRevalorizaEntradas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuFormatos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -42,6 +45,22 @@ Partial Class FrmMenu
         '
         Me.MnuRevalorizaEntradas.Name = "MnuRevalorizaEntradas"
         Me.MnuRevalorizaEntradas.Text = "Revalorizar Entradas"
+        '
+        'MnuFormatos
+        '
+        Me.MnuFormatos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuDisenoPesaje, Me.MnuDisenoOrdenFaena})
+        Me.MnuFormatos.Name = "MnuFormatos"
+        Me.MnuFormatos.Text = "Formatos"
+        '
+        'MnuDisenoPesaje
+        '
+        Me.MnuDisenoPesaje.Name = "MnuDisenoPesaje"
+        Me.MnuDisenoPesaje.Text = "Diseñador de Pesaje"
+        '
+        'MnuDisenoOrdenFaena
+        '
+        Me.MnuDisenoOrdenFaena.Name = "MnuDisenoOrdenFaena"
+        Me.MnuDisenoOrdenFaena.Text = "Diseñador de Orden Faena"
         '
         'MnuSalir
         '
@@ -68,5 +87,8 @@ Partial Class FrmMenu
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents MnuInventario As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuRevalorizaEntradas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuFormatos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
 End Class

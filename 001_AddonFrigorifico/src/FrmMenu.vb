@@ -1,5 +1,6 @@
 ''' <summary>
-''' The add-on's main window: one menu entry per screen.
+''' The add-on's main window: one menu entry per screen. AbriDocumento shows the sales document
+''' that other screens and the report viewer name.
 ''' </summary>
 Public Class FrmMenu
 
@@ -10,6 +11,43 @@ Public Class FrmMenu
 
     Private Sub MnuRevalorizaEntradas_Click(sender As Object, e As EventArgs) Handles MnuRevalorizaEntradas.Click
         FrmRevalorizaEntradas.Show()
+    End Sub
+
+    Private Sub MnuDisenoPesaje_Click(sender As Object, e As EventArgs) Handles MnuDisenoPesaje.Click
+        AbrirDiseñador("1")
+    End Sub
+
+    Private Sub MnuDisenoOrdenFaena_Click(sender As Object, e As EventArgs) Handles MnuDisenoOrdenFaena.Click
+        AbrirDiseñador("2")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the template designer; tipo 1 is the weighing template and 2 the slaughter order one.
+    ''' </summary>
+    Private Sub AbrirDiseñador(tipo As String)
+        Dim diseñador As New FrmDiseñadorPesaje
+        diseñador.Tag = New String() {tipo}
+        diseñador.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the sales document of that type, group and number, read through ClsEncDoc.
+    ''' </summary>
+    Public Sub AbriDocumento(coddoc As String, grudoc As String, numinv As String)
+        codigodoc = coddoc
+        Dim documento As New ClsEncDoc(StrCon)
+        documento.grudoc = grudoc
+        documento.numinv = numinv
+        If documento.Leer Then
+            Info_Msgbox("Documento " & coddoc & " N° " & numinv & vbCrLf &
+                        "Fecha: " & documento.fecdoc & vbCrLf &
+                        "Cliente: " & documento.rutcte & vbCrLf &
+                        "Neto: " & documento.neto & vbCrLf &
+                        "IVA: " & documento.iva & vbCrLf &
+                        "Total: " & documento.total, "Documento")
+        Else
+            Alerta_Msgbox("No existe el Documento " & coddoc & " N° " & numinv, "Alerta")
+        End If
     End Sub
 
     Private Sub MnuSalir_Click(sender As Object, e As EventArgs) Handles MnuSalir.Click

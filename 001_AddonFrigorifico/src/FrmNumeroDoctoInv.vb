@@ -4,11 +4,11 @@ Imports VB = Microsoft.VisualBasic
 Public Class FrmNumeroDoctoInv
     Dim oConexion As New ClsConexion
     Dim unEncabezado As ClsEncabezado
-    Dim Documentos As Cls_MDocumentos
+    Dim Documentos As ClsMDocumentos
 
     Private Sub FrmNumeroDocto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         oConexion.BDD_("Peldarex_" & empresa_id)
-        Documentos = New Cls_MDocumentos(StrCon)
+        Documentos = New ClsMDocumentos(StrCon)
 
         oConexion.BDD_("Peldarex_" & empresa_id)
         unEncabezado = New ClsEncabezado(StrCon)

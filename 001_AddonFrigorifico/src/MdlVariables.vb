@@ -19,7 +19,7 @@ Public Module MdlVariables
     Public DirDelLog As String
     Public FechaSrv As Date
 
-    Public codigodoc As Integer
+    Public codigodoc As String
     Public folio As String
     Public grupodoc As String
     Public codigogru As String
@@ -94,6 +94,11 @@ Public Module MdlVariables
 
     Public Sub Info_Msgbox(mensaje As String, titulo As String)
         MessageBox.Show(mensaje, titulo, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>Shows the sales document of that type, group and number.</summary>
+    Public Sub abrir(coddoc As String, grudoc As String, numinv As String)
+        FrmMenu.AbriDocumento(coddoc, grudoc, numinv)
     End Sub
 
 End Module
