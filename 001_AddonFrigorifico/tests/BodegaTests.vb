@@ -1,0 +1,47 @@
+Imports Addon_Frigorifico
+
+Public Class BodegaTests
+
+    <Fact>
+    Public Sub BodegaLeeLoQueGraboYLuegoLoActualiza()
+        BaseDatos.Ejecutar("DELETE FROM Bodega")
+        MdlVariables.Iniciar()
+        Dim nueva As New Bodega(StrCon) With {.codbod = "3", .nombod = "Cámara D'Frío"}
+        nueva.Grabar()
+
+        Dim leida As New Bodega(StrCon) With {.codbod = "3"}
+        Assert.True(leida.Leer())
+        Assert.Equal("Cámara D'Frío", leida.nombod)
+        leida.nombod = "Despacho"
+        leida.Grabar()
+
+        Dim otra As New Bodega(StrCon) With {.codbod = "3"}
+        Assert.True(otra.Leer())
+        Assert.Equal("Despacho", otra.nombod)
+        Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM Bodega")))
+        Assert.False(New Bodega(StrCon) With {.codbod = "4"}.Leer())
+    End Sub
+
+    ''' <summary>
+    ''' A duplicate key through EjecutarSQL with Nuevo sets pkregistro and returns False; the
+    ''' failure is logged and shown.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaClaveDuplicadaMarcaPkregistro()
+        BaseDatos.Ejecutar("DELETE FROM Bodega")
+        BaseDatos.Ejecutar("INSERT INTO Bodega (codbod, nombod) VALUES (8, 'Central')")
+        Dim bd As New BD(StrCon)
+        Dim resultado As Boolean = True
+        Dim pantalla As New Pantalla
+        pantalla.Paso(Sub() resultado = bd.EjecutarSQL("INSERT INTO Bodega (codbod, nombod) VALUES (8, 'Otra')", Nuevo:=True))
+        pantalla.Ejecutar(AddressOf MdlVariables.Iniciar)
+
+        Assert.False(resultado)
+        Assert.True(bd.pkregistro)
+        Assert.Equal(2, pantalla.Mensajes.Count)
+        Assert.StartsWith("ERROR ADDON - ‘2627 ", pantalla.Mensajes(1))
+        Assert.True(bd.EjecutarSQL("DELETE FROM Bodega WHERE codbod = 8", Nuevo:=True))
+        Assert.False(bd.pkregistro)
+    End Sub
+
+End Class
