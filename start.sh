@@ -7,5 +7,11 @@ if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
 fi
 export MONO_IOMAP=all
 dotnet build AddonFrigorifico.sln -v q -nologo
+# The SQL Server stand-in at the address of the program's settings; its catalogs stay in data/.
+mkdir -p data
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --data data --scripts 001_AddonFrigorifico/sql > data/server.log 2>&1 &
+server=$!
+trap 'kill $server 2>/dev/null' EXIT
+for _ in $(seq 100); do grep -q listening data/server.log && break; sleep 0.2; done
 cd 001_AddonFrigorifico/src/bin/Debug/net48
 if [ -n "${DISPLAY:-}" ]; then mono AddonFrigorifico.exe; else xvfb-run -a mono AddonFrigorifico.exe; fi

@@ -7,6 +7,12 @@ if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
 fi
 export MONO_IOMAP=all
 dotnet build AddonFrigorifico.sln -v q -nologo || { echo "0 passed, 1 failed"; exit 1; }
+# The tests' own SQL Server stand-in, with catalogs made from the scripts for this run.
+data=$(mktemp -d)
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14331 --data "$data" --scripts 001_AddonFrigorifico/sql > "$data/server.log" 2>&1 &
+server=$!
+trap 'kill $server 2>/dev/null; rm -rf "$data"' EXIT
+for _ in $(seq 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
 (cd 001_AddonFrigorifico/tests/bin/Debug/net48 && xvfb-run -a mono "$runner" AddonFrigorifico.Tests.dll) 2>&1 | tee "$out"

@@ -27,11 +27,11 @@ Public Class RevalorizaEntradasTests
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
 
         Assert.Equal({"Actualización Finalizada"}, pantalla.Mensajes)
-        Assert.Equal(5D, BaseDatos.Valor("SELECT preuni FROM invDetalle WHERE numinv = 5 AND numlin = 1"))
-        Assert.Equal(1D, BaseDatos.Valor("SELECT preuni FROM invDetalle WHERE numinv = 5 AND numlin = 2"))
-        Assert.Equal(260D, BaseDatos.Valor("SELECT neto FROM invEncabezado WHERE numinv = 5"))
-        Assert.Equal(279D, BaseDatos.Valor("SELECT total FROM invEncabezado WHERE numinv = 5"))
-        Assert.Equal(2.5D, BaseDatos.Valor("SELECT costo FROM DalraLio..Liberacion_Det WHERE numdoc = 7 AND numlin = 1"))
+        Assert.Equal(5D, CDec(BaseDatos.Valor("SELECT preuni FROM invDetalle WHERE numinv = 5 AND numlin = 1")))
+        Assert.Equal(1D, CDec(BaseDatos.Valor("SELECT preuni FROM invDetalle WHERE numinv = 5 AND numlin = 2")))
+        Assert.Equal(260D, CDec(BaseDatos.Valor("SELECT neto FROM invEncabezado WHERE numinv = 5")))
+        Assert.Equal(279D, CDec(BaseDatos.Valor("SELECT total FROM invEncabezado WHERE numinv = 5")))
+        Assert.Equal(2.5D, CDec(BaseDatos.Valor("SELECT costo FROM DalraLio..Liberacion_Det WHERE numdoc = 7 AND numlin = 1")))
     End Sub
 
 End Class
