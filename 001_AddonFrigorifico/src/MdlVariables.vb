@@ -96,6 +96,15 @@ Public Module MdlVariables
         MessageBox.Show(mensaje, titulo, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
+    ''' <summary>
+    ''' Shows texto under titulo as a balloon over the form for the given seconds; icono is a
+    ''' ToolTipIcon value (1 information, 2 warning, 3 error).
+    ''' </summary>
+    Public Sub Mensaje_Balloom(formulario As Form, texto As String, titulo As String, segundos As Integer, icono As Integer)
+        Dim globo As New ToolTip With {.IsBalloon = True, .ToolTipTitle = titulo, .ToolTipIcon = CType(icono, ToolTipIcon)}
+        globo.Show(texto, formulario, formulario.Width \ 2, formulario.Height \ 2, segundos * 1000)
+    End Sub
+
     ''' <summary>Shows the sales document of that type, group and number.</summary>
     Public Sub abrir(coddoc As String, grudoc As String, numinv As String)
         FrmMenu.AbriDocumento(coddoc, grudoc, numinv)

@@ -14,6 +14,8 @@ Public Class InicioTests
                       End Sub)
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
         Assert.Contains("Revalorizar Entradas", textos)
+        Assert.Contains("Diseñador de Pesaje", textos)
+        Assert.Contains("Diseñador de Orden Faena", textos)
         Assert.True(menu.TestVentas)
         Assert.Equal("91953000", empresa_id)
         Assert.Contains("Initial Catalog=Peldarex_91953000", StrCon)

@@ -119,14 +119,12 @@ class Conn
         var pw = new byte[pn * 2];
         for (int i = 0; i < pw.Length; i++) { int b = d[po + i] ^ 0xA5; pw[i] = (byte)((b & 0x0F) << 4 | b >> 4); }
         var o = new TdsOut();
-        if (db == "") db = "master";
         try
         {
             if (!user.Equals(Program.User, StringComparison.OrdinalIgnoreCase) || Encoding.Unicode.GetString(pw) != Program.Password)
                 throw new SqlErr(18456, $"Login failed for user '{user}'.", 14);
             try { s.Open(db); }
             catch (SqlErr e) { throw new SqlErr(4060, $"Cannot open database \"{db}\" requested by the login. The login failed. ({e.Message})", 11); }
-            s.Login = db;
         }
         catch (SqlErr e)
         {
@@ -148,18 +146,18 @@ class Conn
 
     void Handle(byte type, byte status, byte[] data)
     {
-        var o = new TdsOut(); s.Out = o; s.Rpc = type == 3; s.Depth = 0;
+        var o = new TdsOut(); s.Out = o; s.Rpc = type == 3;
         if (type == 6) { o.Done(0xFD, 0x20, 0, 0); Send(o.M.ToArray()); return; }
         int ret = 0;
         try
         {
-            if ((status & 0x18) != 0) s.Reset((status & 0x08) != 0);
+            if ((status & 0x08) != 0) s.Reset();
             var r = new TdsIn(data);
             r.SkipAllHeaders();
             switch (type)
             {
                 case 1: s.Batch(Encoding.Unicode.GetString(data, r.P, data.Length - r.P)); break;
-                case 3: ret = Rpc(r); break;
+                case 3: Rpc(r); break;
                 case 0x0E: Tm(r); break;
                 default: throw new SqlErr(50000, $"Unsupported request type {type}.");
             }
@@ -170,58 +168,34 @@ class Conn
         Send(o.M.ToArray());
     }
 
-    int Rpc(TdsIn r)
+    // sp_executesql, which SqlCommand sends when it has parameters: statement, declarations, then the values.
+    void Rpc(TdsIn r)
     {
-        int ret = 0;
+        int nl = r.U16();
+        string name = nl == 0xFFFF ? (r.U16() == 10 ? "sp_executesql" : "") : r.Ucs(nl);
+        if (!name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))
+            throw new SqlErr(2812, $"Could not find stored procedure '{name}'.");
+        r.U16();
+        var ps = new List<(string Name, object Val, string Type)>();
         while (r.More)
         {
-            int nl = r.U16();
-            string name = nl == 0xFFFF ? (r.U16() == 10 ? "sp_executesql" : "") : r.Ucs(nl);
-            r.U16();
-            var ps = new List<(string Name, object Val, string Type)>();
-            while (r.More && r.B[r.P] != 0xFF && r.B[r.P] != 0x80 && r.B[r.P] != 0xFE)
-            {
-                var pn = r.BVar().TrimStart('@').ToLowerInvariant(); r.U8();
-                var v = r.ParamValue();
-                ps.Add((pn, v, r.T));
-            }
-            if (r.More) r.P++;
-            var c = new Ctx { Cat = s.Main };
-            if (name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))
-            {
-                foreach (var p in ps.Skip(2)) c.V[p.Name] = new Var(p.Type, p.Val);
-                s.Batch(Conv.Str(ps[0].Val), c);
-                ret = 0;
-            }
-            else
-            {
-                if (name == "") throw new SqlErr(2812, "Could not find stored procedure.");
-                var parts = name.Split('.');
-                var args = new List<(string, List<Tok>)>();
-                for (int i = 0; i < ps.Count; i++)
-                {
-                    c.V["__a" + i] = new Var(ps[i].Type, ps[i].Val);
-                    args.Add((ps[i].Name == "" ? null : ps[i].Name, new List<Tok> { new(K.Var, "__a" + i) }));
-                }
-                ret = s.Call(parts.Length >= 3 ? parts[^3].Trim('[', ']') : null, parts[^1].Trim('[', ']'), args, c);
-            }
+            var pn = r.BVar().TrimStart('@').ToLowerInvariant(); r.U8();
+            var v = r.ParamValue();
+            ps.Add((pn, v, r.T));
         }
-        return ret;
+        var c = new Ctx { Cat = s.Main };
+        foreach (var p in ps.Skip(2)) c.V[p.Name] = new Var(p.Type, p.Val);
+        s.Batch(Conv.Str(ps[0].Val), c);
     }
 
+    // Transaction-manager requests: 5 begin, 7 commit, 8 rollback.
     void Tm(TdsIn r)
     {
         int req = r.U16();
         switch (req)
         {
             case 5: s.Begin(); break;
-            case 7: case 8:
-                if (r.More) r.BVar();
-                byte flags = r.More ? r.U8() : (byte)0;
-                if (s.TranCount > 0) { s.TranCount = 1; s.End(req == 7); }
-                if ((flags & 1) != 0) s.Begin();
-                break;
-            case 9: break;
+            case 7: case 8: s.End(req == 7); break;
             default: throw new SqlErr(50000, $"Unsupported transaction request {req}.");
         }
     }

@@ -11,7 +11,7 @@ record Tok(K K, string V)
     public string U => V.ToUpperInvariant();
     public override string ToString() => K switch
     {
-        K.QId or K.Id when K == K.QId || V.StartsWith('#') => "\"" + V.Replace("\"", "\"\"") + "\"",
+        K.QId => "\"" + V.Replace("\"", "\"\"") + "\"",
         K.Str => "'" + V.Replace("'", "''") + "'",
         K.Var => "@" + V.ToLowerInvariant(),
         _ => V
@@ -27,7 +27,7 @@ class SqlErr : Exception
 
 static class Lexer
 {
-    static bool IdChar(char c) => char.IsLetterOrDigit(c) || c == '_' || c == '#' || c == '$' || c == '@';
+    static bool IdChar(char c) => char.IsLetterOrDigit(c) || c == '_';
 
     public static List<Tok> Lex(string s)
     {
@@ -38,9 +38,7 @@ static class Lexer
             char c = s[i];
             if (char.IsWhiteSpace(c)) { i++; continue; }
             if (c == '-' && i + 1 < n && s[i + 1] == '-') { while (i < n && s[i] != '\n') i++; continue; }
-            if (c == '/' && i + 1 < n && s[i + 1] == '*') { int e = s.IndexOf("*/", i + 2); i = e < 0 ? n : e + 2; continue; }
-            if ((c == 'N' || c == 'n') && i + 1 < n && s[i + 1] == '\'') { i++; continue; }
-            if (c == '\'' || c == '[' || c == '"')
+            if (c == '\'' || c == '[')
             {
                 char close = c == '[' ? ']' : c;
                 var sb = new StringBuilder(); i++;
@@ -53,29 +51,23 @@ static class Lexer
                 r.Add(new Tok(c == '\'' ? K.Str : K.QId, sb.ToString()));
                 continue;
             }
-            if (char.IsDigit(c) || (c == '.' && i + 1 < n && char.IsDigit(s[i + 1])))
+            if (char.IsDigit(c))
             {
                 int st = i;
-                if (c == '0' && i + 1 < n && (s[i + 1] == 'x' || s[i + 1] == 'X')) { i += 2; while (i < n && Uri.IsHexDigit(s[i])) i++; }
-                else
-                {
-                    while (i < n && char.IsDigit(s[i])) i++;
-                    if (i < n && s[i] == '.') { i++; while (i < n && char.IsDigit(s[i])) i++; }
-                    if (i + 1 < n && (s[i] == 'e' || s[i] == 'E') && (char.IsDigit(s[i + 1]) || ((s[i + 1] == '-' || s[i + 1] == '+') && i + 2 < n && char.IsDigit(s[i + 2]))))
-                    { i += 2; while (i < n && char.IsDigit(s[i])) i++; }
-                }
+                while (i < n && char.IsDigit(s[i])) i++;
+                if (i < n && s[i] == '.') { i++; while (i < n && char.IsDigit(s[i])) i++; }
                 r.Add(new Tok(K.Num, s[st..i]));
                 continue;
             }
             if (c == '@')
             {
-                int st = i; i++;
-                if (i < n && s[i] == '@') i++;
+                int st = ++i;
                 while (i < n && IdChar(s[i])) i++;
-                r.Add(new Tok(K.Var, s[(st + 1)..i]));
+                if (i == st) throw SqlErr.Syntax("@");
+                r.Add(new Tok(K.Var, s[st..i]));
                 continue;
             }
-            if (char.IsLetter(c) || c == '_' || c == '#')
+            if (char.IsLetter(c) || c == '_')
             {
                 int st = i;
                 while (i < n && IdChar(s[i])) i++;
@@ -85,8 +77,7 @@ static class Lexer
             if (i + 1 < n)
             {
                 string two = s.Substring(i, 2);
-                if (two is "<=" or ">=" or "<>" or "!=" or "!<" or "!>" or "||" or "+=" or "-=")
-                { r.Add(new Tok(K.Op, two == "!<" ? ">=" : two == "!>" ? "<=" : two)); i += 2; continue; }
+                if (two is "<=" or ">=" or "<>" or "!=") { r.Add(new Tok(K.Op, two)); i += 2; continue; }
             }
             r.Add(new Tok(K.Op, c.ToString()));
             i++;
@@ -99,22 +90,19 @@ static class Lexer
 
 class St
 {
-    public string Kind;            // SQL, IF, WHILE, BLOCK, TRY, DECLARE, SET, EXEC, EXECSTR, RETURN, TRAN, USE, RAISE, BREAK, CONTINUE, NOP
+    public string Kind;            // SQL, IF, BLOCK, DECLARE, SET, EXEC, NOP
     public List<Tok> T = new();
     public List<St> Body = new();
     public St Then, Else;
-    public string Name, Cat, Op;
+    public string Name, Cat;
     public List<(string Name, string Type, List<Tok> Init)> Decls = new();
-    public List<(string Name, List<Tok> Val)> Args = new();
+    public List<List<Tok>> Args = new();
 }
 
 class Parser
 {
     static readonly HashSet<string> Starts = new(StringComparer.OrdinalIgnoreCase)
-    { "INSERT", "DELETE", "IF", "ELSE", "BEGIN", "DECLARE", "EXEC", "EXECUTE", "RETURN", "WHILE", "PRINT", "CREATE", "DROP", "ALTER",
-      "TRUNCATE", "USE", "COMMIT", "ROLLBACK", "BREAK", "CONTINUE", "RAISERROR", "UPDATE", "SELECT", "SET", "END", "GO" };
-
-    public static bool IsKeyword(Tok t) => t.K == K.Id && (Starts.Contains(t.V) || t.Is("WITH"));
+    { "INSERT", "DELETE", "IF", "ELSE", "BEGIN", "DECLARE", "EXEC", "EXECUTE", "CREATE", "UPDATE", "SELECT", "SET", "END" };
 
     readonly List<Tok> t; int p;
     public Parser(List<Tok> toks) { t = toks; }
@@ -128,12 +116,12 @@ class Parser
         return l;
     }
 
-    bool Peek(string w, int o = 0) => p + o < t.Count && t[p + o].Is(w);
+    bool Peek(string w) => p < t.Count && t[p].Is(w);
     bool PeekOp(string o) => p < t.Count && t[p].Op(o);
     void SkipSemis() { while (PeekOp(";")) p++; }
 
     // Index of the first token after the statement that starts at `start` (kind = its first keyword).
-    public int End(int start, string kind)
+    int End(int start, string kind)
     {
         int depth = 0, cases = 0; bool sawSelect = false, sawValues = false, sawSet = false;
         for (int i = start; i < t.Count; i++)
@@ -152,31 +140,17 @@ class Parser
             if (u == "SELECT")
             {
                 var prev = i > start ? t[i - 1] : null;
-                if (prev != null && (prev.Is("UNION") || prev.Is("ALL") || prev.Is("EXCEPT") || prev.Is("INTERSECT"))) continue;
-                if ((kind == "INSERT" || kind == "WITH") && !sawSelect && !sawValues) { sawSelect = true; continue; }
+                if (prev != null && (prev.Is("UNION") || prev.Is("ALL"))) continue;
+                if (kind == "INSERT" && !sawSelect && !sawValues) { sawSelect = true; continue; }
                 return i;
             }
             if (u == "SET") { if (kind == "UPDATE" && !sawSet) { sawSet = true; continue; } return i; }
-            if (u == "WITH" || u == "GO") { if (u == "GO") return i; continue; }
             if (Starts.Contains(u)) return i;
         }
         return t.Count;
     }
 
     List<Tok> Until(string kind) { int e = End(p, kind); var r = t.GetRange(p, e - p); p = e; return r; }
-
-    public string ReadType()
-    {
-        if (p >= t.Count || !t[p].Name) throw SqlErr.Syntax(p < t.Count ? t[p].V : "");
-        var sb = new StringBuilder(t[p++].V.ToLowerInvariant());
-        if (Peek("VARYING")) p++;
-        if (PeekOp("("))
-        {
-            while (p < t.Count && !t[p].Op(")")) sb.Append(t[p++].V.ToLowerInvariant());
-            sb.Append(')'); p++;
-        }
-        return sb.ToString();
-    }
 
     St Stmt()
     {
@@ -187,33 +161,23 @@ class Parser
         {
             case "BEGIN":
                 p++;
-                if (Peek("TRAN") || Peek("TRANSACTION"))
-                {
-                    p++; if (p < t.Count && t[p].Name && !IsKeyword(t[p])) p++;
-                    s.Kind = "TRAN"; s.Op = "BEGIN"; return s;
-                }
-                bool isTry = Peek("TRY");
-                if (isTry || Peek("CATCH")) p++;
                 s.Kind = "BLOCK";
                 while (true)
                 {
                     SkipSemis();
                     if (p >= t.Count) throw SqlErr.Syntax("END");
-                    if (Peek("END")) { p++; if (Peek("TRY") || Peek("CATCH")) p++; break; }
+                    if (Peek("END")) { p++; break; }
                     s.Body.Add(Stmt());
                 }
-                SkipSemis();
-                if (isTry && Peek("BEGIN") && Peek("CATCH", 1)) { s.Kind = "TRY"; s.Else = Stmt(); }
                 return s;
             case "IF":
-            case "WHILE":
                 p++;
                 s.Kind = u; s.T = Until("IF");
                 if (s.T.Count == 0) throw SqlErr.Syntax(u);
                 SkipSemis();
                 s.Then = Stmt();
                 SkipSemis();
-                if (u == "IF" && Peek("ELSE")) { p++; SkipSemis(); s.Else = Stmt(); }
+                if (Peek("ELSE")) { p++; SkipSemis(); s.Else = Stmt(); }
                 return s;
             case "DECLARE":
                 p++; s.Kind = "DECLARE";
@@ -221,8 +185,8 @@ class Parser
                 {
                     if (p >= t.Count || t[p].K != K.Var) throw SqlErr.Syntax(p < t.Count ? t[p].V : "DECLARE");
                     string name = t[p++].V.ToLowerInvariant();
-                    if (Peek("AS")) p++;
-                    string type = ReadType();
+                    if (p >= t.Count || !t[p].Name) throw SqlErr.Syntax(p < t.Count ? t[p].V : name);
+                    string type = Proc.ReadType(t, ref p);
                     List<Tok> init = null;
                     if (PeekOp("="))
                     {
@@ -237,44 +201,27 @@ class Parser
                 return s;
             case "SET":
                 p++;
-                if (p < t.Count && t[p].K == K.Var && p + 1 < t.Count && (t[p + 1].Op("=") || t[p + 1].Op("+=") || t[p + 1].Op("-=")))
+                if (p + 1 < t.Count && t[p].K == K.Var && t[p + 1].Op("="))
                 {
-                    s.Kind = "SET"; s.Name = t[p].V.ToLowerInvariant(); s.Op = t[p + 1].V; p += 2; s.T = Until("SET");
+                    s.Kind = "SET"; s.Name = t[p].V.ToLowerInvariant(); p += 2; s.T = Until("SET");
                     return s;
                 }
-                Until("SET"); s.Kind = "NOP"; return s;
+                if (Peek("NOCOUNT")) { Until("SET"); s.Kind = "NOP"; return s; }
+                throw SqlErr.Syntax(p < t.Count ? t[p].V : "SET");
             case "EXEC":
             case "EXECUTE":
                 p++; return Exec();
-            case "RETURN":
-                p++; s.Kind = "RETURN"; s.T = Until("RETURN"); return s;
-            case "COMMIT":
-            case "ROLLBACK":
-                p++;
-                if (Peek("TRAN") || Peek("TRANSACTION") || Peek("WORK")) p++;
-                if (p < t.Count && t[p].Name && !IsKeyword(t[p])) p++;
-                s.Kind = "TRAN"; s.Op = u; return s;
-            case "USE":
-                p++; s.Kind = "USE"; s.Name = t[p++].V; return s;
-            case "PRINT":
-                p++; Until("PRINT"); s.Kind = "NOP"; return s;
-            case "RAISERROR":
-                p++; s.Kind = "RAISE"; s.T = Until("RAISERROR"); return s;
-            case "BREAK":
-            case "CONTINUE":
-                p++; s.Kind = u; return s;
-            case "SELECT": case "INSERT": case "UPDATE": case "DELETE": case "WITH": case "CREATE": case "DROP": case "ALTER": case "TRUNCATE":
+            case "SELECT": case "INSERT": case "UPDATE": case "DELETE": case "CREATE":
                 p++; s.Kind = "SQL"; s.T = t.GetRange(p - 1, End(p, u) - p + 1); p += s.T.Count - 1; return s;
         }
-        if (k.Name && !IsKeyword(k)) return Exec();
+        if (k.Name && !(k.K == K.Id && Starts.Contains(k.V))) return Exec();
         throw SqlErr.Syntax(k.V);
     }
 
+    // A procedure call: [db.[dbo].|dbo.]name followed by positional arguments.
     St Exec()
     {
         var s = new St { Kind = "EXEC" };
-        if (PeekOp("(")) { s.Kind = "EXECSTR"; s.T = Until("EXEC"); return s; }
-        if (p + 1 < t.Count && t[p].K == K.Var && t[p + 1].Op("=")) { s.Op = t[p].V.ToLowerInvariant(); p += 2; }
         var parts = new List<string>();
         while (true)
         {
@@ -292,10 +239,8 @@ class Parser
             if (i < args.Count) { if (args[i].Op("(")) d++; else if (args[i].Op(")")) d--; if (d > 0 || !args[i].Op(",")) continue; }
             var a = args.GetRange(st, i - st); st = i + 1;
             if (a.Count == 0) { if (i == args.Count && s.Args.Count == 0) break; throw SqlErr.Syntax(","); }
-            if (a[^1].Is("OUTPUT") || a[^1].Is("OUT")) a.RemoveAt(a.Count - 1);
-            string name = null;
-            if (a.Count > 2 && a[0].K == K.Var && a[1].Op("=")) { name = a[0].V.ToLowerInvariant(); a = a.GetRange(2, a.Count - 2); }
-            s.Args.Add((name, a));
+            if (a.Count > 1 && a[0].K == K.Var && a[1].Op("=")) throw SqlErr.Syntax("=");
+            s.Args.Add(a);
         }
         return s;
     }
@@ -307,35 +252,28 @@ class Proc
     public List<(string Name, string Type, List<Tok> Def)> Params = new();
     public List<St> Body;
 
-    // Parses "CREATE|ALTER PROC[EDURE] name params AS body".
+    // Parses "CREATE PROC[EDURE] name @param type [= default], ... AS body".
     public static Proc Parse(string text, string cat)
     {
         var t = Lexer.Lex(text);
         int p = 2;
         var pr = new Proc { Cat = cat };
         while (p < t.Count && t[p].Name) { pr.Name = t[p++].V; if (p < t.Count && t[p].Op(".")) p++; else break; }
-        if (p < t.Count && t[p].Op(";")) p++;
-        bool paren = p < t.Count && t[p].Op("(");
-        if (paren) p++;
         while (p < t.Count && t[p].K == K.Var)
         {
             string name = t[p++].V.ToLowerInvariant();
-            if (t[p].Is("AS")) p++;
             string type = ReadType(t, ref p);
             List<Tok> def = null;
             if (p < t.Count && t[p].Op("="))
             {
                 p++; int st = p;
-                if (t[p].Op("-") || t[p].Op("+")) p++;
+                if (t[p].Op("-")) p++;
                 p++;
                 def = t.GetRange(st, p - st);
             }
-            while (p < t.Count && (t[p].Is("OUTPUT") || t[p].Is("OUT") || t[p].Is("READONLY"))) p++;
             pr.Params.Add((name, type, def));
             if (p < t.Count && t[p].Op(",")) p++;
         }
-        if (paren && p < t.Count && t[p].Op(")")) p++;
-        if (p < t.Count && t[p].Is("WITH")) { p++; while (p < t.Count && !t[p].Is("AS")) p++; }
         if (p >= t.Count || !t[p].Is("AS")) throw SqlErr.Syntax(p < t.Count ? t[p].V : pr.Name);
         pr.Body = Parser.Parse(t.GetRange(p + 1, t.Count - p - 1));
         return pr;

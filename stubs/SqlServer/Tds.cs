@@ -7,7 +7,7 @@ using System.Text;
 class Col
 {
     public string Name;
-    public char Kind;   // i int, b bit, d decimal, f float, t datetime, s nvarchar, x varbinary
+    public char Kind;   // i int, d decimal, t datetime, s nvarchar, x varbinary
     public int Size;    // int bytes, or nvarchar chars / varbinary bytes (-1 = max)
     public byte Prec = 18, Scale;
 }
@@ -90,9 +90,7 @@ class TdsOut
             switch (c.Kind)
             {
                 case 'i': w.Write((byte)0x26); w.Write((byte)c.Size); break;
-                case 'b': w.Write((byte)0x68); w.Write((byte)1); break;
                 case 'd': w.Write((byte)0x6A); w.Write((byte)17); w.Write(c.Prec); w.Write(c.Scale); break;
-                case 'f': w.Write((byte)0x6D); w.Write((byte)8); break;
                 case 't': w.Write((byte)0x6F); w.Write((byte)8); break;
                 case 's': w.Write((byte)0xE7); w.Write((ushort)(c.Size < 0 ? 0xFFFF : c.Size * 2)); w.Write(Collation); break;
                 default: w.Write((byte)0xA5); w.Write((ushort)(c.Size < 0 ? 0xFFFF : c.Size)); break;
@@ -119,12 +117,6 @@ class TdsOut
                 long l = (long)v; w.Write((byte)c.Size);
                 if (c.Size == 8) w.Write(l); else if (c.Size == 4) w.Write((int)l); else if (c.Size == 2) w.Write((short)l); else w.Write((byte)l);
                 return;
-            case 'b':
-                if (v == null) { w.Write((byte)0); return; }
-                w.Write((byte)1); w.Write((byte)((long)v != 0 ? 1 : 0)); return;
-            case 'f':
-                if (v == null) { w.Write((byte)0); return; }
-                w.Write((byte)8); w.Write((double)v); return;
             case 'd':
                 if (v == null) { w.Write((byte)0); return; }
                 decimal dv;
@@ -192,92 +184,52 @@ class TdsIn
         return ms.ToArray();
     }
 
-    // One RPC parameter value (TYPE_INFO followed by the value), as long/double/string/byte[]/null.
+    // One RPC parameter value (TYPE_INFO followed by the value) of the types SqlClient sends for
+    // int/long, decimal, DateTime, string and byte[]: as long/double/string/byte[]/null, its T-SQL type in T.
     public object ParamValue()
     {
         byte t = U8();
-        T = t switch
-        {
-            0x30 or 0x34 or 0x38 or 0x26 or 0x7F => "bigint", 0x32 or 0x68 => "bit", 0x3B or 0x3E or 0x6D or 0x3C or 0x7A or 0x6E or 0x6A or 0x6C => "float",
-            0x3D or 0x3A or 0x6F or 0x28 or 0x2A or 0x2B => "datetime", 0xA5 or 0xAD or 0x22 => "varbinary(max)", _ => "nvarchar(max)"
-        };
         switch (t)
         {
-            case 0x30: return (long)U8();
-            case 0x32: return (long)U8();
-            case 0x34: return (long)(short)U16();
-            case 0x38: return (long)I32();
-            case 0x7F: return I64();
-            case 0x3B: return (double)BitConverter.Int32BitsToSingle(I32());
-            case 0x3E: return BitConverter.Int64BitsToDouble(I64());
-            case 0x3D: return Conv.Iso(Dt(8));
-            case 0x3A: return Conv.Iso(Dt(4));
-            case 0x3C: return Money(8);
-            case 0x7A: return Money(4);
-            case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F: case 0x24:
+            case 0x26: // INTN
                 {
-                    U8(); int n = U8();
+                    U8(); int n = U8(); T = "bigint";
                     if (n == 0) return null;
-                    if (t == 0x26) { var b = Bytes(n); return n == 1 ? b[0] : n == 2 ? BitConverter.ToInt16(b) : n == 4 ? BitConverter.ToInt32(b) : BitConverter.ToInt64(b); }
-                    if (t == 0x68) return (long)U8();
-                    if (t == 0x6D) return n == 4 ? BitConverter.Int32BitsToSingle(I32()) : BitConverter.Int64BitsToDouble(I64());
-                    if (t == 0x6E) return Money(n);
-                    if (t == 0x6F) return Conv.Iso(Dt(n));
-                    return new Guid(Bytes(16)).ToString();
+                    var b = Bytes(n); return n == 1 ? b[0] : n == 2 ? BitConverter.ToInt16(b) : n == 4 ? BitConverter.ToInt32(b) : BitConverter.ToInt64(b);
                 }
-            case 0x6A: case 0x6C:
+            case 0x6A: case 0x6C: // DECIMALN, NUMERICN
                 {
-                    U8(); U8(); int scale = U8(); int n = U8();
+                    U8(); U8(); int scale = U8(); int n = U8(); T = $"decimal(38,{scale})";
                     if (n == 0) return null;
                     int sign = U8();
                     var mag = new BigInteger(Bytes(n - 1), isUnsigned: true);
                     double d = (double)mag / Math.Pow(10, scale);
                     return sign == 0 ? -d : d;
                 }
-            case 0x28:
-                { int n = U8(); if (n == 0) return null; var b = Bytes(3); return Conv.Iso(new DateTime(1, 1, 1).AddDays(b[0] | b[1] << 8 | b[2] << 16)); }
-            case 0x29: case 0x2A: case 0x2B:
+            case 0x6F: // DATETIMN
                 {
-                    int scale = U8(); int n = U8();
-                    if (n == 0) return null;
-                    var b = Bytes(n);
-                    int tl = scale <= 2 ? 3 : scale <= 4 ? 4 : 5;
-                    long units = 0; for (int i = tl - 1; i >= 0; i--) units = units << 8 | b[i];
-                    var time = TimeSpan.FromTicks(units * (long)Math.Pow(10, 7 - scale));
-                    if (t == 0x29) return time.ToString();
-                    int days = b[tl] | b[tl + 1] << 8 | b[tl + 2] << 16;
-                    return Conv.Iso(new DateTime(1, 1, 1).AddDays(days).Add(time));
+                    U8(); int n = U8(); T = "datetime";
+                    return n == 0 ? null : Conv.Iso(Dt());
                 }
-            case 0xE7: case 0xEF: case 0xA7: case 0xAF: case 0xA5: case 0xAD:
+            case 0xE7: case 0xA5: // NVARCHAR, VARBINARY (PLP when max)
                 {
                     int max = U16();
-                    bool text = t != 0xA5 && t != 0xAD;
+                    bool text = t == 0xE7;
                     if (text) P += 5;
+                    T = text ? "nvarchar(max)" : "varbinary(max)";
                     byte[] b;
                     if (max == 0xFFFF) b = PlpBytes();
                     else { int n = U16(); b = n == 0xFFFF ? null : Bytes(n); }
                     if (b == null) return null;
-                    if (!text) return b;
-                    return t == 0xE7 || t == 0xEF ? Encoding.Unicode.GetString(b) : Encoding.Latin1.GetString(b);
-                }
-            case 0x63: case 0x23: case 0x22:
-                {
-                    I32(); if (t != 0x22) P += 5;
-                    int n = I32();
-                    if (n == -1) return null;
-                    var b = Bytes(n);
-                    return t == 0x22 ? b : t == 0x63 ? Encoding.Unicode.GetString(b) : Encoding.Latin1.GetString(b);
+                    return text ? Encoding.Unicode.GetString(b) : b;
                 }
         }
         throw new SqlErr(8016, $"The incoming tabular data stream (TDS) remote procedure call (RPC) protocol stream is incorrect. Type 0x{t:X2} is not supported.");
     }
 
-    DateTime Dt(int n)
+    DateTime Dt()
     {
-        if (n == 4) { int days = U16(); int mins = U16(); return new DateTime(1900, 1, 1).AddDays(days).AddMinutes(mins); }
         int d = I32(); uint ticks = (uint)I32();
         return new DateTime(1900, 1, 1).AddDays(d).AddMilliseconds(Math.Round(ticks / 0.3));
     }
-
-    double Money(int n) => n == 4 ? I32() / 10000.0 : ((long)I32() << 32 | (uint)I32()) / 10000.0;
 }

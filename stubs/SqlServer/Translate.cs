@@ -6,9 +6,8 @@ partial class Session
 
 class Translator
 {
-    static readonly HashSet<string> TablePrev = new() { "FROM", "JOIN", "INTO", "UPDATE", "TABLE", "DELETE", "INSERT" };
-    static readonly HashSet<string> FromEnd = new() { "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "ON", "SET", "SELECT", "EXCEPT", "INTERSECT", "VALUES", "WHEN", "LIMIT" };
-    static readonly HashSet<string> StrFns = new() { "UPPER", "LOWER", "LTRIM", "RTRIM", "SUBSTRING", "LEFT", "RIGHT", "REPLACE", "CHAR", "NCHAR", "SPACE", "REPLICATE", "STR" };
+    static readonly HashSet<string> TablePrev = new() { "FROM", "JOIN", "INTO", "UPDATE", "DELETE" };
+    static readonly HashSet<string> FromEnd = new() { "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "ON", "SET", "SELECT", "VALUES", "WHEN" };
     const string NowSql = "strftime('%Y-%m-%d %H:%M:%f','now','localtime')";
 
     readonly Session S; readonly Ctx C; readonly Dictionary<string, object> B; readonly List<Tok> t;
@@ -33,7 +32,7 @@ class Translator
     {
         for (int i = 0; i < t.Count; i++)
         {
-            if (!t[i].Name || (i + 1 < t.Count && t[i + 1].Op("(") && !(i > 0 && (t[i - 1].Is("INTO") || t[i - 1].Is("INSERT") || Dot(i - 1))))) continue;
+            if (!t[i].Name || (i + 1 < t.Count && t[i + 1].Op("(") && !(i > 0 && (t[i - 1].Is("INTO") || Dot(i - 1))))) continue;
             string cat;
             if (i >= 3 && Dot(i - 1) && Dot(i - 2) && t[i - 3].Name) cat = t[i - 3].V;
             else if (i >= 4 && Dot(i - 1) && Dbo(t[i - 2]) && Dot(i - 3) && t[i - 4].Name) cat = t[i - 4].V;
@@ -60,12 +59,6 @@ class Translator
     {
         for (int d = 0; j >= 0; j--) { if (t[j].Op(")")) d++; else if (t[j].Op("(") && --d == 0) return j; }
         return -1;
-    }
-
-    int FindAs(int from, int to)
-    {
-        for (int i = from, d = 0; i < to; i++) { if (t[i].Op("(")) d++; else if (t[i].Op(")")) d--; else if (d == 0 && t[i].Is("AS")) return i; }
-        throw SqlErr.Syntax("CAST");
     }
 
     // INSERT ... (cols) VALUES (...): each plain value gets its column's declared type.
@@ -111,8 +104,6 @@ class Translator
         if (i >= 2 && Cmp(t[i - 1]) && t[i - 2].Name) col = t[i - 2].V;
         else if (i + 2 < t.Count && Cmp(t[i + 1]) && t[i + 2].Name && !(i + 3 < t.Count && t[i + 3].Op("(")))
             col = i + 4 < t.Count && Dot(i + 3) ? t[i + 4].V : t[i + 2].V;
-        else if (i >= 2 && t[i - 1].Is("BETWEEN") && t[i - 2].Name) col = t[i - 2].V;
-        else if (i >= 4 && t[i - 1].Is("AND") && t[i - 3].Is("BETWEEN") && t[i - 4].Name) col = t[i - 4].V;
         return col == null ? null : ColType(col);
     }
 
@@ -122,7 +113,7 @@ class Translator
         for (int i = 0; i < t.Count; i++)
         {
             var k = t[i];
-            if (k.K != K.Str && (k.K != K.Var || k.V.StartsWith("@"))) continue;
+            if (k.K != K.Str && k.K != K.Var) continue;
             var decl = CtxDecl(i);
             if (decl == null) continue;
             char kind = Conv.Kind(decl).Kind;
@@ -132,7 +123,7 @@ class Translator
                 var v = k.V.Trim();
                 if (kind == 't') { var iso = v == "" ? "1900-01-01 00:00:00.000" : Conv.ToIso(v); if (iso != null) t[i] = new Tok(K.Str, Conv.Base(decl) == "date" ? iso[..10] + " 00:00:00.000" : iso); }
                 else if (v == "") t[i] = new Tok(K.Num, "0");
-                else if (System.Text.RegularExpressions.Regex.IsMatch(v, @"^[-+]?(\d+\.?\d*|\.\d+)([eE][-+]?\d+)?$")) t[i] = new Tok(K.Num, v.TrimStart('+'));
+                else if (System.Text.RegularExpressions.Regex.IsMatch(v, @"^-?\d+(\.\d+)?$")) t[i] = new Tok(K.Num, v);
             }
             else if (C.V.TryGetValue(k.V.ToLowerInvariant(), out var var) && var.Val is string)
             {
@@ -146,12 +137,6 @@ class Translator
     string VarRef(Tok k)
     {
         var n = k.V.ToLowerInvariant();
-        if (n.StartsWith("@"))
-            return n switch
-            {
-                "@rowcount" => Bind(S.RowCount), "@identity" => Bind(S.Identity), "@error" => "0", "@trancount" => S.TranCount.ToString(),
-                "@spid" => "51", "@version" => "'Microsoft SQL Server (stand-in)'", _ => throw new SqlErr(137, $"Must declare the scalar variable \"@{n}\".", 15)
-            };
         if (!B.ContainsKey(n)) B[n] = C.Get(n).Val;
         return "@" + n;
     }
@@ -179,9 +164,8 @@ class Translator
     {
         if (f < 0 || !t[f].Name) return false;
         var u = t[f].U;
-        if (StrFns.Contains(u)) return true;
+        if (u == "UPPER") return true;
         if (u == "CONVERT" && f + 2 < t.Count) return Conv.Kind(t[f + 2].V).Kind == 's';
-        if (u == "CAST") { int m = Match(f + 1), a = FindAs(f + 2, m); return Conv.Kind(t[a + 1].V).Kind == 's'; }
         return false;
     }
 
@@ -220,8 +204,7 @@ class Translator
                     if (j < to && t[j].Op(".")) { j++; continue; }
                     break;
                 }
-                if (j < to && t[j].Op("(") && !tablePos) o.Add(parts[^1].ToString());
-                else if (parts.Count >= 3 && parts[^1] != null && parts[^3] != null) o.Add($"\"{S.Alias(parts[^3].V)}\"." + parts[^1]);
+                if (parts.Count >= 3 && parts[^1] != null && parts[^3] != null) o.Add($"\"{S.Alias(parts[^3].V)}\"." + parts[^1]);
                 else if (parts.Count == 2 && parts[0] != null && Dbo(parts[0]) && parts[1] != null) o.Add(tablePos ? Qual(parts[1]) : parts[1].ToString());
                 else o.Add(string.Join(".", parts.Select(p => p?.ToString() ?? "")));
                 i = j - 1; continue;
@@ -230,44 +213,31 @@ class Translator
             {
                 string u = k.U;
                 if (u is "FROM" or "JOIN") inFrom[^1] = true; else if (FromEnd.Contains(u)) inFrom[^1] = false;
-                if (u == "INSERT" && (next == null || !next.Is("INTO"))) { o.Add("INSERT INTO"); continue; }
                 if (u == "DELETE" && (next == null || !next.Is("FROM"))) { o.Add("DELETE FROM"); continue; }
-                if (u == "TOP" && prev != null && (prev.Is("SELECT") || prev.Is("DISTINCT")) && next != null)
+                if (u == "TOP" && prev != null && prev.Is("SELECT") && next != null)
                 {
-                    if (next.Op("(")) { int m = Match(i + 1); lim[^1] = Emit(i + 2, m); i = m; }
-                    else { lim[^1] = next.K == K.Var ? VarRef(next) : next.V; i++; }
+                    // TOP n or TOP(n), with n a number.
+                    int n = next.Op("(") ? i + 2 : i + 1;
+                    if (n >= to || t[n].K != K.Num || (next.Op("(") && (n + 1 >= to || !t[n + 1].Op(")")))) throw SqlErr.Syntax("TOP");
+                    lim[^1] = t[n].V; i = next.Op("(") ? n + 1 : n;
                     continue;
                 }
-                if (u == "WITH" && next != null && next.Op("(") && i + 2 < to && (t[i + 2].Is("NOLOCK") || t[i + 2].Is("ROWLOCK") || t[i + 2].Is("UPDLOCK"))) { i = Match(i + 1); continue; }
-                if (u == "CURRENT_TIMESTAMP") { o.Add(NowSql); continue; }
                 if (next != null && next.Op("("))
                 {
                     switch (u)
                     {
-                        case "GETDATE": case "SYSDATETIME": case "GETUTCDATE": o.Add(NowSql); i = Match(i + 1); continue;
-                        case "NEWID": o.Add("lower(hex(randomblob(16)))"); i = Match(i + 1); continue;
-                        case "SCOPE_IDENTITY": o.Add(Bind(S.Identity)); i = Match(i + 1); continue;
-                        case "ERROR_MESSAGE": o.Add(Bind(S.LastError?.Message)); i = Match(i + 1); continue;
-                        case "ERROR_NUMBER": o.Add(Bind((long?)S.LastError?.Number)); i = Match(i + 1); continue;
+                        case "GETDATE": o.Add(NowSql); i = Match(i + 1); continue;
                         case "ISNULL": o.Add("ifnull"); continue;
-                        case "LEN": o.Add("tlen"); continue;
-                        case "SUBSTRING": o.Add("substr"); continue;
-                        case "CHARINDEX": case "LEFT": case "RIGHT": case "YEAR": case "MONTH": case "DAY": o.Add("t" + u.ToLowerInvariant()); continue;
-                        case "DATEADD": case "DATEDIFF": case "DATEPART":
-                            o.Add("t" + u.ToLowerInvariant()); o.Add("("); o.Add("'" + t[i + 2].V + "'");
-                            inFrom.Add(false); lim.Add(null); i += 2; continue;
                         case "CONVERT":
                             {
-                                int m = Match(i + 1), c = i + 2;
-                                for (int d = 0; c < m; c++) { if (t[c].Op("(")) d++; else if (t[c].Op(")")) d--; else if (d == 0 && t[c].Op(",")) break; }
-                                var type = string.Concat(t.GetRange(i + 2, c - i - 2).Select(x => x.V));
-                                o.Add($"tconvert('{type}', {Emit(c + 1, m)})"); i = m; continue;
-                            }
-                        case "CAST":
-                            {
-                                int m = Match(i + 1), a = FindAs(i + 2, m);
-                                var type = string.Concat(t.GetRange(a + 1, m - a - 1).Select(x => x.V));
-                                o.Add($"tconvert('{type}', {Emit(i + 2, a)})"); i = m; continue;
+                                // CONVERT(varchar, x[, 105]) or CONVERT(date, x).
+                                int m = Match(i + 1), c = i + 3, e = c + 1;
+                                string type = t[i + 2].U;
+                                if (!(type is "VARCHAR" or "DATE") || c >= m || !t[c].Op(",")) throw SqlErr.Syntax("CONVERT");
+                                for (int d = 0; e < m; e++) { if (t[e].Op("(")) d++; else if (t[e].Op(")")) d--; else if (d == 0 && t[e].Op(",")) break; }
+                                bool style = e < m;
+                                if (style && (type != "VARCHAR" || e + 2 != m || t[e + 1].V != "105")) throw SqlErr.Syntax("CONVERT");
+                                o.Add($"tconvert('{type.ToLowerInvariant()}', {Emit(c + 1, e)}, {(style ? 105 : 0)})"); i = m; continue;
                             }
                     }
                     o.Add(k.ToString()); continue;
