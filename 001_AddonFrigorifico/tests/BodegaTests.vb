@@ -18,8 +18,11 @@ Public Class BodegaTests
         Dim otra As New Bodega(StrCon) With {.codbod = "3"}
         Assert.True(otra.Leer())
         Assert.Equal("Despacho", otra.nombod)
-        Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM Bodega")))
         Assert.False(New Bodega(StrCon) With {.codbod = "4"}.Leer())
+        ' A code that is not a number is neither read nor stored.
+        Assert.True(New Bodega(StrCon) With {.codbod = "B1", .nombod = "Otra"}.Grabar())
+        Assert.False(New Bodega(StrCon) With {.codbod = "B1"}.Leer())
+        Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM Bodega")))
     End Sub
 
     ''' <summary>

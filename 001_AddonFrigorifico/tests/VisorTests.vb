@@ -7,7 +7,8 @@ Public Class VisorTests
 
     ''' <summary>
     ''' A double click on a text of the "Informe Faena" tagged "33@1001" opens invoice 1001 (SII
-    ''' code 33); a tag whose SII code is no document type opens nothing.
+    ''' code 33); a tag whose SII code is no document type opens nothing, and a document that does
+    ''' not exist is reported.
     ''' </summary>
     <Fact>
     Public Sub DobleClicEnUnDocumentoDelInformeFaenaLoMuestra()
@@ -18,6 +19,7 @@ Public Class VisorTests
         informe.Pages.Add(pagina)
         pagina.Components.Add(New StiText With {.Name = "Factura", .Text = "Factura 1001", .TagValue = "33@1001"})
         pagina.Components.Add(New StiText With {.Name = "Otro", .Text = "Otro", .TagValue = "99@5"})
+        pagina.Components.Add(New StiText With {.Name = "Guia", .Text = "Guía 7", .TagValue = "52@7"})
         Dim cerrado As Boolean
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub()
@@ -25,17 +27,20 @@ Public Class VisorTests
                           visor.Show()
                           Dim control = Pantalla.Control(Of StiViewerControl)(visor, "StiViewerControl1")
                           control.Report = informe
-                          control.DoubleClickLine(0)
+                          ' Line 0 is the page's heading.
                           control.DoubleClickLine(1)
+                          control.DoubleClickLine(2)
+                          control.DoubleClickLine(3)
                           control.InvokeClose()
                           cerrado = visor.IsDisposed
                       End Sub)
         pantalla.Ejecutar(AddressOf MdlVariables.Iniciar)
 
-        Assert.Single(pantalla.Mensajes)
+        Assert.Equal(2, pantalla.Mensajes.Count)
         Assert.StartsWith("Documento 1 N° 1001", pantalla.Mensajes(0))
         Assert.Contains("Cliente: 76123456", pantalla.Mensajes(0))
         Assert.Contains("Total: 119000", pantalla.Mensajes(0))
+        Assert.Equal("No existe el Documento 3 N° 7", pantalla.Mensajes(1))
         Assert.True(cerrado)
     End Sub
 
