@@ -330,3 +330,61 @@ CREATE TABLE venEncabezado (
     PRIMARY KEY (grudoc, coddoc, numinv)
 )
 GO
+
+-- Customer and supplier accounts.
+CREATE TABLE conCtacte (
+    rutcte int NOT NULL PRIMARY KEY,
+    digcte varchar(1) NULL,
+    nomcte varchar(100) NULL,
+    girocte varchar(100) NULL,
+    dircte varchar(100) NULL,
+    comcte varchar(50) NULL,
+    ciucte varchar(50) NULL,
+    fonocte varchar(20) NULL,
+    emacte varchar(100) NULL,
+    codpag int NULL,
+    plapag int NULL,
+    codlis int NULL,
+    codven int NULL,
+    retenedor int NULL DEFAULT 0,
+    estado int NULL DEFAULT 0
+)
+GO
+
+-- Articles, found by their search code codbus.
+CREATE TABLE InvArticulos (
+    codbus varchar(30) NOT NULL PRIMARY KEY,
+    codfam varchar(10) NULL,
+    codsub varchar(10) NULL,
+    codart varchar(20) NULL,
+    nomart varchar(100) NULL,
+    coduni int NULL,
+    precio decimal(18,6) NULL DEFAULT 0,
+    costo decimal(18,6) NULL DEFAULT 0,
+    imp_adi int NULL DEFAULT 0,
+    exento int NULL DEFAULT 0,
+    controlstock int NULL DEFAULT 1
+)
+GO
+
+-- The company's branches.
+CREATE TABLE priSucursales (
+    codsuc int NOT NULL PRIMARY KEY,
+    nomsuc varchar(50) NULL
+)
+GO
+INSERT INTO priSucursales (codsuc, nomsuc) VALUES (1, 'CASA MATRIZ')
+GO
+
+-- Animal movements: farms and fairs, regions and communes, ODEPA prices.
+
+-- Master data and price lists.
+
+-- Inventory documents, stock and periods.
+
+-- Sales documents and order notes.
+
+-- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
+
+-- Reports.
+
