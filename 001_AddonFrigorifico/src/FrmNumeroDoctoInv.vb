@@ -20,7 +20,9 @@ Public Class FrmNumeroDoctoInv
     End Sub
 
 
+    ' Proposes the next free movement number.
     Private Sub BuscaCorrelativo()
+        TxtNumDocto.Text = unEncabezado.UltimoDocto + 1
     End Sub
 
 
@@ -30,6 +32,7 @@ Public Class FrmNumeroDoctoInv
         If TxtNumDocto.Text <> "" Then
             codigodoc = 1
             numerodoc = TxtNumDocto.Text
+            unEncabezado.correlativo = numerodoc
             ' True means the number is already taken, so the dialog stays open for another entry.
             If (unEncabezado.Leer) Then
                 MsgBox("Documento YA Existe", MsgBoxStyle.Information, "Atención")
