@@ -354,6 +354,7 @@ GO
 -- Articles, found by their search code codbus.
 CREATE TABLE InvArticulos (
     codbus varchar(30) NOT NULL PRIMARY KEY,
+    codbar varchar(30) NULL,
     codfam varchar(10) NULL,
     codsub varchar(10) NULL,
     codart varchar(20) NULL,
