@@ -379,6 +379,140 @@ GO
 -- Animal movements: farms and fairs, regions and communes, ODEPA prices.
 
 -- Master data and price lists.
+-- Cost centres.
+CREATE TABLE CentroCosto (
+    codcen int NOT NULL PRIMARY KEY,
+    nomcen varchar(50) NOT NULL DEFAULT '',
+    coment varchar(250) NOT NULL DEFAULT ''
+)
+GO
+INSERT INTO CentroCosto (codcen, nomcen, coment) VALUES (1, 'FAENA', '')
+GO
+
+-- Payment terms: candia days, tippag 0 cash / 1 credit.
+CREATE TABLE CondicionPago (
+    codpag int NOT NULL PRIMARY KEY,
+    nompag varchar(50) NULL,
+    candia int NULL DEFAULT 0,
+    tippag int NULL DEFAULT 0,
+    coment varchar(250) NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL
+)
+GO
+INSERT INTO CondicionPago (codpag, nompag, candia, tippag, coment) VALUES (1, 'CONTADO', 0, 0, '')
+INSERT INTO CondicionPago (codpag, nompag, candia, tippag, coment) VALUES (2, 'CREDITO 30 DIAS', 30, 1, '')
+GO
+
+-- Currencies; mandec 'S' when amounts carry decimals.
+CREATE TABLE conMonedas (
+    codmon int NOT NULL PRIMARY KEY,
+    nommon varchar(30) NOT NULL DEFAULT '',
+    sigmon varchar(5) NOT NULL DEFAULT '',
+    mandec varchar(1) NOT NULL DEFAULT 'N'
+)
+GO
+INSERT INTO conMonedas (codmon, nommon, sigmon, mandec) VALUES (1, 'PESO', '$', 'N')
+INSERT INTO conMonedas (codmon, nommon, sigmon, mandec) VALUES (2, 'DOLAR', 'US$', 'S')
+GO
+
+-- Exchange rate of a currency on a date.
+CREATE TABLE conParidades (
+    codmon int NOT NULL,
+    fecpar date NOT NULL,
+    monpar decimal(18,4) NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL,
+    PRIMARY KEY (codmon, fecpar)
+)
+GO
+
+-- Business units (documents keep theirs in codcen).
+CREATE TABLE conUnidadNegocio (
+    idUniNeg int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NOT NULL DEFAULT '',
+    comentario varchar(250) NOT NULL DEFAULT '',
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL
+)
+GO
+INSERT INTO conUnidadNegocio (idUniNeg, descripcion, comentario) VALUES (1, 'FRIGORIFICO', '')
+GO
+
+-- Sales taxes; valor is a percentage, kept as the text the user typed.
+CREATE TABLE VenImpuestos (
+    codigo int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NULL,
+    valor varchar(10) NULL
+)
+GO
+INSERT INTO VenImpuestos (codigo, descripcion, valor) VALUES (14, 'IVA', '19')
+INSERT INTO VenImpuestos (codigo, descripcion, valor) VALUES (18, 'IVA ANTICIPADO CARNE', '5')
+GO
+
+-- Price lists: header and one price per article.
+CREATE TABLE VenListaEncabezado (
+    codlis int NOT NULL PRIMARY KEY,
+    nomlis varchar(50) NULL,
+    fecini datetime NULL,
+    fecfin datetime NULL
+)
+GO
+
+CREATE TABLE VenListaDetalle (
+    codlis int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    prelis int NULL DEFAULT 0,
+    coment varchar(50) NULL,
+    PRIMARY KEY (codlis, codbus)
+)
+GO
+
+-- Range price lists: per article up to seven brackets, rfN the last quantity priced at valorN.
+CREATE TABLE VenListaEncabezadoRango (
+    codlis int NOT NULL PRIMARY KEY,
+    nomlis varchar(50) NULL,
+    fecini datetime NULL,
+    fecfin datetime NULL
+)
+GO
+
+CREATE TABLE VenListaDetalleRango (
+    codlis int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    rf1 int NULL DEFAULT 0, valor1 decimal(18,2) NULL DEFAULT 0,
+    rf2 int NULL DEFAULT 0, valor2 decimal(18,2) NULL DEFAULT 0,
+    rf3 int NULL DEFAULT 0, valor3 decimal(18,2) NULL DEFAULT 0,
+    rf4 int NULL DEFAULT 0, valor4 decimal(18,2) NULL DEFAULT 0,
+    rf5 int NULL DEFAULT 0, valor5 decimal(18,2) NULL DEFAULT 0,
+    rf6 int NULL DEFAULT 0, valor6 decimal(18,2) NULL DEFAULT 0,
+    rf7 int NULL DEFAULT 0, valor7 decimal(18,2) NULL DEFAULT 0,
+    PRIMARY KEY (codlis, codbus)
+)
+GO
+INSERT INTO VenListaEncabezadoRango (codlis, nomlis, fecini, fecfin) VALUES (1, 'LISTA GENERAL', '01-01-2026', '31-12-2030')
+GO
+
+-- Price of an article in a range list for a quantity: the first bracket whose rf reaches it (brackets start above 0); none past the last.
+CREATE PROCEDURE sp_venPreciorango
+    @codlis int,
+    @codbus varchar(30),
+    @cantidad decimal(18,2)
+AS
+BEGIN
+    SELECT CASE WHEN @cantidad <= rf1 THEN valor1 WHEN @cantidad <= rf2 THEN valor2 WHEN @cantidad <= rf3 THEN valor3
+                WHEN @cantidad <= rf4 THEN valor4 WHEN @cantidad <= rf5 THEN valor5 WHEN @cantidad <= rf6 THEN valor6
+                ELSE valor7 END AS Precio
+    FROM VenListaDetalleRango
+    WHERE codlis = @codlis AND codbus = @codbus AND @cantidad > 0
+      AND (@cantidad <= rf1 OR @cantidad <= rf2 OR @cantidad <= rf3 OR @cantidad <= rf4 OR @cantidad <= rf5 OR @cantidad <= rf6 OR @cantidad <= rf7)
+END
+GO
 
 -- Inventory documents, stock and periods.
 
