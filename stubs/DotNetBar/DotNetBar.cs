@@ -101,17 +101,29 @@ namespace DevComponents.DotNetBar
         public eButtonColor ColorTable { get; set; }
         public eDotNetBarStyle Style { get; set; }
     }
+
+    /// <summary>The ribbon strip of an Office2007RibbonForm: shows its items' Text.</summary>
+    public class RibbonControl : Bar { }
+    public class Office2007StartButton : BaseItem { }
+    public class ItemContainer : BaseItem { }
+    public class LabelX : Label { }
+    public class Balloon : Form { }
+}
+
+namespace DevComponents.DotNetBar.Validator
+{
+    public class Highlighter : System.ComponentModel.Component { }
 }
 
 namespace DevComponents.DotNetBar.Controls
 {
     public class InputButtonSettings
     {
-        readonly TextBoxX owner;
-        internal InputButtonSettings(TextBoxX owner) { this.owner = owner; }
-        public Image Image { get { return owner.Button.Image; } set { owner.Button.Image = value; } }
+        readonly Button button;
+        internal InputButtonSettings(Button button) { this.button = button; }
+        public Image Image { get { return button.Image; } set { button.Image = value; } }
         public eShortcut Shortcut { get; set; }
-        public bool Visible { get { return owner.Button.Visible; } set { owner.Button.Visible = value; } }
+        public bool Visible { get { return button.Visible; } set { button.Visible = value; } }
     }
 
     /// <summary>A text box with a small custom button inside; the button, or its shortcut key, raises ButtonCustomClick.</summary>
@@ -120,7 +132,7 @@ namespace DevComponents.DotNetBar.Controls
         internal readonly Button Button = new Button { Dock = DockStyle.Right, Width = 20, Visible = false, Cursor = Cursors.Default, TabStop = false };
         public TextBoxX()
         {
-            ButtonCustom = new InputButtonSettings(this);
+            ButtonCustom = new InputButtonSettings(Button);
             Controls.Add(Button);
             Button.Click += (s, e) => PerformButtonCustomClick();
         }
@@ -152,6 +164,8 @@ namespace DevComponents.DotNetBar.Controls
 
     public class DataGridViewX : DataGridView { }
 
+    public class CheckBoxX : CheckBox { }
+
     public class DataGridViewDoubleInputColumn : DataGridViewTextBoxColumn
     {
         public ElementStyle BackgroundStyle { get; } = new ElementStyle();
@@ -181,7 +195,18 @@ namespace DevComponents.Editors
     /// <summary>A numeric box for whole numbers between MinValue and MaxValue.</summary>
     public class IntegerInput : System.Windows.Forms.NumericUpDown
     {
-        public IntegerInput() { Minimum = int.MinValue; Maximum = int.MaxValue; DecimalPlaces = 0; }
+        readonly Button button = new Button { Dock = DockStyle.Right, Width = 20, Visible = false, TabStop = false };
+        public IntegerInput()
+        {
+            Minimum = int.MinValue; Maximum = int.MaxValue; DecimalPlaces = 0;
+            ButtonCustom = new DotNetBar.Controls.InputButtonSettings(button);
+            Controls.Add(button);
+            button.Click += (s, e) => PerformButtonCustomClick();
+        }
+        /// <summary>A small button in the box; a click raises ButtonCustomClick.</summary>
+        public DotNetBar.Controls.InputButtonSettings ButtonCustom { get; }
+        public event EventHandler ButtonCustomClick;
+        public void PerformButtonCustomClick() { ButtonCustomClick?.Invoke(this, EventArgs.Empty); }
         public new int Value { get { return (int)base.Value; } set { base.Value = Math.Max(MinValue, Math.Min(MaxValue, value)); } }
         public int MinValue { get { return (int)Minimum; } set { Minimum = value; } }
         public int MaxValue { get { return (int)Maximum; } set { Maximum = value; } }
