@@ -261,7 +261,10 @@ CREATE TABLE venDocumentos (
     coddoc int NOT NULL PRIMARY KEY,
     grudoc int NOT NULL,
     nomdoc varchar(50) NOT NULL,
-    codsii int NOT NULL
+    codsii int NOT NULL,
+    afecto char(1) NOT NULL DEFAULT 'T',
+    lineas_detalle int NOT NULL DEFAULT 60,
+    largo_glosadet int NOT NULL DEFAULT 250
 )
 GO
 INSERT INTO venDocumentos (coddoc, grudoc, nomdoc, codsii) VALUES (1, 10, 'FACTURA ELECTRONICA', 33)
@@ -284,6 +287,8 @@ CREATE TABLE venEncabezado (
     tipref1 int NULL, docref1 int NULL, fecref1 datetime NULL,
     tipref2 int NULL, docref2 int NULL, fecref2 datetime NULL,
     tipref3 int NULL, docref3 int NULL, fecref3 datetime NULL,
+    tipref4 int NULL, docref4 int NULL, fecref4 datetime NULL,
+    tipref5 int NULL, docref5 int NULL, fecref5 datetime NULL,
     codmon int NULL,
     monpar decimal(18,4) NULL,
     codbod int NULL,
@@ -298,6 +303,8 @@ CREATE TABLE venEncabezado (
     neto decimal(18,2) NULL,
     iva decimal(18,2) NULL,
     total decimal(18,2) NULL,
+    poriva decimal(5,2) NULL,
+    totimpadi decimal(18,2) NULL,
     subtotaladi decimal(18,2) NULL,
     descuentosadi decimal(18,2) NULL,
     recargosadi decimal(18,2) NULL,
@@ -520,6 +527,96 @@ GO
 -- Sales documents and order notes.
 
 -- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
+-- Sales parameters (one row): VAT rate, highest global discount percentage, document type proposed.
+CREATE TABLE venParametros (
+    moniva decimal(5,2) NOT NULL DEFAULT 19,
+    Max_desc_global int NOT NULL DEFAULT 0,
+    default_docto int NOT NULL DEFAULT 1
+)
+GO
+INSERT INTO venParametros (moniva, Max_desc_global, default_docto) VALUES (19, 10, 1)
+GO
+
+-- The add-on's parameters (one row): the article of an invoice's certification line.
+CREATE TABLE addFrigParametros (
+    codbuscert varchar(30) NOT NULL
+)
+GO
+INSERT INTO addFrigParametros (codbuscert) VALUES ('CERT')
+GO
+
+-- Animal types and the article each is invoiced as.
+CREATE TABLE addFrigTipoAnimal (
+    tipoanimal int NOT NULL PRIMARY KEY,
+    descripcion varchar(30) NOT NULL,
+    codbus varchar(30) NOT NULL
+)
+GO
+INSERT INTO addFrigTipoAnimal (tipoanimal, descripcion, codbus) VALUES (1, 'BOVINO', 'BOV')
+INSERT INTO addFrigTipoAnimal (tipoanimal, descripcion, codbus) VALUES (2, 'PORCINO', 'POR')
+INSERT INTO addFrigTipoAnimal (tipoanimal, descripcion, codbus) VALUES (3, 'CORDERO', 'COR')
+INSERT INTO addFrigTipoAnimal (tipoanimal, descripcion, codbus) VALUES (4, 'OVEJA', 'OVE')
+INSERT INTO addFrigTipoAnimal (tipoanimal, descripcion, codbus) VALUES (5, 'EQUINO', 'EQU')
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('BOV', '', '', 'BOV', 'CARNE BOVINO', 1)
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('POR', '', '', 'POR', 'CARNE PORCINO', 1)
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('COR', '', '', 'COR', 'CARNE CORDERO', 1)
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('OVE', '', '', 'OVE', 'CARNE OVEJA', 1)
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('EQU', '', '', 'EQU', 'CARNE EQUINO', 1)
+INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('CERT', '', '', 'CERT', 'CERTIFICACION', 1)
+GO
+
+-- What the document types carry: afecto 'T' when amounts carry VAT, most lines, longest line text.
+UPDATE venDocumentos SET afecto = 'N' WHERE codsii = 34
+GO
+
+-- Payment terms offered on sales documents.
+CREATE TABLE VenCondicionPago (
+    codpag int NOT NULL PRIMARY KEY,
+    nompag varchar(50) NOT NULL
+)
+GO
+INSERT INTO VenCondicionPago (codpag, nompag) VALUES (1, 'CONTADO')
+INSERT INTO VenCondicionPago (codpag, nompag) VALUES (2, 'CREDITO 30 DIAS')
+GO
+
+-- Analysis codes; tipoAnalisis 1 are the sales ones.
+CREATE TABLE conAnalisis (
+    codigoAnalisis int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NOT NULL,
+    tipoAnalisis int NOT NULL
+)
+GO
+INSERT INTO conAnalisis (codigoAnalisis, descripcion, tipoAnalisis) VALUES (1, 'VENTAS', 1)
+GO
+
+-- Salespeople.
+CREATE TABLE venVendedores (
+    codven int NOT NULL PRIMARY KEY,
+    nomven varchar(50) NOT NULL
+)
+GO
+INSERT INTO venVendedores (codven, nomven) VALUES (1, 'OFICINA')
+GO
+
+-- Customers' branches, each with its dispatch address.
+CREATE TABLE conCtacteSucursal (
+    rutcte int NOT NULL,
+    codsuc int NOT NULL,
+    nomsuc varchar(50) NOT NULL,
+    dirdes varchar(100) NOT NULL DEFAULT '',
+    comdes varchar(50) NOT NULL DEFAULT '',
+    ciudes varchar(50) NOT NULL DEFAULT '',
+    PRIMARY KEY (rutcte, codsuc)
+)
+GO
+
+-- Concepts listed by FrmPrediosFerias, by type.
+CREATE TABLE remConceptos (
+    idConcepto int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NOT NULL,
+    tipoConcepto varchar(10) NOT NULL DEFAULT ''
+)
+GO
 
 -- Reports.
 

@@ -24,12 +24,14 @@ Partial Class FrmMenu
         Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVentas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuGeneracionMasiva = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuVentas, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -62,6 +64,17 @@ Partial Class FrmMenu
         Me.MnuDisenoOrdenFaena.Name = "MnuDisenoOrdenFaena"
         Me.MnuDisenoOrdenFaena.Text = "Diseñador de Orden Faena"
         '
+        'MnuVentas
+        '
+        Me.MnuVentas.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuGeneracionMasiva})
+        Me.MnuVentas.Name = "MnuVentas"
+        Me.MnuVentas.Text = "Ventas"
+        '
+        'MnuGeneracionMasiva
+        '
+        Me.MnuGeneracionMasiva.Name = "MnuGeneracionMasiva"
+        Me.MnuGeneracionMasiva.Text = "Facturación Masiva"
+        '
         'MnuSalir
         '
         Me.MnuSalir.Name = "MnuSalir"
@@ -91,4 +104,6 @@ Partial Class FrmMenu
     Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVentas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGeneracionMasiva As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -50,6 +50,11 @@ Public Class FrmMenu
         End If
     End Sub
 
+    Private Sub MnuGeneracionMasiva_Click(sender As Object, e As EventArgs) Handles MnuGeneracionMasiva.Click
+        Dim masiva As New FrmGeneracionMasiva
+        masiva.Show()
+    End Sub
+
     Private Sub MnuSalir_Click(sender As Object, e As EventArgs) Handles MnuSalir.Click
         Me.Close()
     End Sub

@@ -17,6 +17,7 @@ Public Class FrmMovimiento
     ''' ODEPA reference price per animal type and category, read by FrmGeneracionFactura.
     ''' </summary>
     Public tablaodepa As New DataTable
+    Private factura As FrmGeneracionFactura
 
     Public Sub New()
         InitializeComponent()
@@ -76,6 +77,26 @@ Public Class FrmMovimiento
         Finally
             cargando = False
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the invoice of this movement's lines not yet invoiced, for its customer.
+    ''' </summary>
+    Private Sub BtnFacturar_Click(sender As Object, e As EventArgs) Handles BtnFacturar.Click
+        codigocte = TxtRut.Text
+        factura = New FrmGeneracionFactura
+        factura.Owner = Me
+        factura.Tag = New String() {"0"}
+        factura.CargaMovimientos({CLng(Val(TxtCorrelativo.Text))})
+        factura.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Called by the invoice once saved as document codsii N° numinv: marks the invoiced lines and
+    ''' the movement's state.
+    ''' </summary>
+    Public Sub ActualizaDocumentos(codsii As String, numinv As String)
+        factura.MarcaMovimientos(codsii, numinv)
     End Sub
 
     Private Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
