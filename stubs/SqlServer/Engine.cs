@@ -8,6 +8,8 @@ using SQLitePCL;
 class Schema
 {
     public Dictionary<string, List<(string Col, string Decl)>> Tables = new(StringComparer.OrdinalIgnoreCase);
+    // CREATE SYNONYM name FOR db.dbo.object: name -> (catalog, object).
+    public Dictionary<string, (string Cat, string Table)> Syn = new(StringComparer.OrdinalIgnoreCase);
     public string Decl(string table, string col) =>
         Tables.TryGetValue(table, out var cols) ? cols.FirstOrDefault(c => c.Col.Equals(col, StringComparison.OrdinalIgnoreCase)).Decl : null;
 }
@@ -152,6 +154,8 @@ partial class Session : IDisposable
             s.Tables[name] = Query($"PRAGMA \"{a}\".table_info(\"{name.Replace("\"", "\"\"")}\")", null).Rows
                 .Select(c => ((string)c[1], (string)c[2])).ToList();
         }
+        if (s.Tables.ContainsKey("__synonyms"))
+            foreach (var r in Query($"SELECT name, cat, obj FROM \"{a}\".__synonyms", null).Rows) s.Syn[(string)r[0]] = ((string)r[1], (string)r[2]);
         return Catalogs.Schemas[k] = s;
     }
 
@@ -344,6 +348,13 @@ partial class Session : IDisposable
         if (w == "CREATE")
         {
             if (t.Count > 1 && t[1].Is("TABLE")) { CreateTable(t, c); return; }
+            if (t.Count == 9 && t[1].Is("SYNONYM") && t[3].Is("FOR") && t[5].Op(".") && t[6].Is("dbo") && t[7].Op("."))
+            {
+                Query($"CREATE TABLE IF NOT EXISTS \"{Alias(c.Cat)}\".__synonyms(name TEXT PRIMARY KEY COLLATE NOCASE, cat TEXT, obj TEXT)", null);
+                Query($"INSERT INTO \"{Alias(c.Cat)}\".__synonyms VALUES (@n, @c, @o)", new() { ["n"] = t[2].V, ["c"] = t[4].V, ["o"] = t[8].V });
+                Catalogs.Invalidate(c.Cat);
+                return;
+            }
             throw SqlErr.Syntax(t.Count > 1 ? t[1].V : "CREATE");
         }
         var b = new Dictionary<string, object>();
@@ -399,6 +410,7 @@ partial class Session : IDisposable
         while (i < t.Count && (t[i].Name || t[i].Op("."))) { if (t[i].Name) parts.Add(t[i]); i++; }
         if (parts.Count == 0) return (c.Cat, null);
         bool db = parts.Count >= 3 || (i > 2 && t.GetRange(1, i - 1).Count(x => x.Op(".")) == 2 && parts.Count == 2);
-        return (db ? parts[0].V : c.Cat, parts[^1].V);
+        var cat = db ? parts[0].V : c.Cat;
+        return Sch(cat).Syn.TryGetValue(parts[^1].V, out var syn) ? syn : (cat, parts[^1].V);
     }
 }

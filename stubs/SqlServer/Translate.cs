@@ -40,6 +40,7 @@ class Translator
             else if (Dot(i - 1) || Dot(i + 1)) continue;
             else cat = C.Cat;
             if (S.Sch(cat).Tables.ContainsKey(t[i].V)) refs.Add((cat, t[i].V));
+            else if (S.Sch(cat).Syn.TryGetValue(t[i].V, out var syn)) refs.Add(syn);
         }
     }
 
@@ -171,6 +172,7 @@ class Translator
 
     string Qual(Tok k)
     {
+        if (S.Sch(C.Cat).Syn.TryGetValue(k.V, out var syn)) return $"\"{S.Alias(syn.Cat)}\".\"{syn.Table}\"";
         if (Catalogs.Key(C.Cat) == S.MainKey || !S.Sch(C.Cat).Tables.ContainsKey(k.V)) return k.ToString();
         return $"\"{S.Alias(C.Cat)}\"." + k;
     }
@@ -222,7 +224,7 @@ class Translator
                     lim[^1] = t[n].V; i = next.Op("(") ? n + 1 : n;
                     continue;
                 }
-                if (next != null && next.Op("("))
+                if (next != null && next.Op("(") && !tablePos)
                 {
                     switch (u)
                     {
