@@ -514,6 +514,236 @@ BEGIN
 END
 GO
 
+-- Product families; a family is in use while an article belongs to it.
+CREATE TABLE InvFamilia (
+    codfam varchar(10) NOT NULL PRIMARY KEY,
+    nomfam varchar(50) NULL,
+    facturable int NOT NULL DEFAULT 1,
+    controlstock int NOT NULL DEFAULT 1,
+    exento int NOT NULL DEFAULT 0,
+    materiaprima int NULL DEFAULT 0,
+    productoterminado int NULL DEFAULT 0
+)
+GO
+
+CREATE PROCEDURE sp_InvBusca_Familia
+    @codfam varchar(10)
+AS
+BEGIN
+    SELECT codbus, nomart FROM InvArticulos WHERE codfam = @codfam
+END
+GO
+
+-- How many sales, quote and inventory documents name a business unit.
+CREATE PROCEDURE sp_conUnidadNegocio_uso
+    @idUniNeg int
+AS
+BEGIN
+    SELECT (SELECT COUNT(*) FROM venEncabezado WHERE codcen = @idUniNeg) AS TOTVEN,
+           (SELECT COUNT(*) FROM CotNotaPedido WHERE codcen = @idUniNeg) AS TOTCOT,
+           (SELECT COUNT(*) FROM invEncabezado WHERE codcen = @idUniNeg) AS TOTINV
+END
+GO
+
+-- Sales premises and who is in charge of each.
+CREATE TABLE Locales (
+    codloc int NOT NULL PRIMARY KEY,
+    nomloc varchar(50) NOT NULL DEFAULT '',
+    emaloc varchar(50) NOT NULL DEFAULT ''
+)
+GO
+
+CREATE PROCEDURE sp_Local_Sel
+    @codloc int
+AS
+BEGIN
+    SELECT codloc, nomloc, emaloc FROM Locales WHERE codloc = @codloc
+END
+GO
+
+CREATE PROCEDURE sp_Local_Ins
+    @codloc int,
+    @nomloc varchar(50),
+    @emaloc varchar(50)
+AS
+BEGIN
+    INSERT INTO Locales (codloc, nomloc, emaloc) VALUES (@codloc, @nomloc, @emaloc)
+END
+GO
+
+CREATE PROCEDURE sp_Local_Up
+    @codloc int,
+    @nomloc varchar(50),
+    @emaloc varchar(50)
+AS
+BEGIN
+    UPDATE Locales SET nomloc = @nomloc, emaloc = @emaloc WHERE codloc = @codloc
+END
+GO
+
+-- Price list procedures (ClsListaPrecio, Cls_ListaPrecio).
+CREATE PROCEDURE Sp_VenListaEncabezado_Sel
+    @codlis int
+AS
+BEGIN
+    SELECT codlis, nomlis, fecini, fecfin FROM VenListaEncabezado WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaEncabezadoRango_Sel
+    @codlis int
+AS
+BEGIN
+    SELECT codlis, nomlis, fecini, fecfin FROM VenListaEncabezadoRango WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalle_Sel
+    @codlis int,
+    @codbus varchar(30)
+AS
+BEGIN
+    SELECT d.codlis, d.codbus, a.nomart, d.prelis
+    FROM VenListaDetalle d LEFT JOIN InvArticulos a ON a.codbus = d.codbus
+    WHERE d.codlis = @codlis AND d.codbus = @codbus
+END
+GO
+
+CREATE PROCEDURE Sp_VenActualiza_Precio
+    @codlis int,
+    @codbus varchar(30),
+    @prelis int
+AS
+BEGIN
+    UPDATE VenListaDetalle SET prelis = @prelis WHERE codlis = @codlis AND codbus = @codbus
+END
+GO
+
+CREATE PROCEDURE Sp_venListaEncabezado_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaEncabezado WHERE codlis = @codlis)
+        UPDATE VenListaEncabezado SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+    ELSE
+        INSERT INTO VenListaEncabezado (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_venListaEncabezadoRango_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaEncabezadoRango WHERE codlis = @codlis)
+        UPDATE VenListaEncabezadoRango SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+    ELSE
+        INSERT INTO VenListaEncabezadoRango (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalle_Ins
+    @codlis int,
+    @codbus varchar(30),
+    @prelis int,
+    @coment varchar(50)
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaDetalle WHERE codlis = @codlis AND codbus = @codbus)
+        UPDATE VenListaDetalle SET prelis = @prelis, coment = @coment WHERE codlis = @codlis AND codbus = @codbus
+    ELSE
+        INSERT INTO VenListaDetalle (codlis, codbus, prelis, coment) VALUES (@codlis, @codbus, @prelis, @coment)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalleRango_Ins
+    @codlis int,
+    @codbus varchar(30),
+    @rf1 int, @valor1 decimal(18,2),
+    @rf2 int, @valor2 decimal(18,2),
+    @rf3 int, @valor3 decimal(18,2),
+    @rf4 int, @valor4 decimal(18,2),
+    @rf5 int, @valor5 decimal(18,2),
+    @rf6 int, @valor6 decimal(18,2),
+    @rf7 int, @valor7 decimal(18,2)
+AS
+BEGIN
+    DELETE VenListaDetalleRango WHERE codlis = @codlis AND codbus = @codbus
+    INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1, rf2, valor2, rf3, valor3, rf4, valor4, rf5, valor5, rf6, valor6, rf7, valor7)
+    VALUES (@codlis, @codbus, @rf1, @valor1, @rf2, @valor2, @rf3, @valor3, @rf4, @valor4, @rf5, @valor5, @rf6, @valor6, @rf7, @valor7)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaEncabezado_Del
+    @codlis int
+AS
+BEGIN
+    DELETE VenListaDetalle WHERE codlis = @codlis
+    DELETE VenListaEncabezado WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_ListaEncabezado_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    INSERT INTO VenListaEncabezado (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_ListaEncabezado_Up
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    UPDATE VenListaEncabezado SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_ListaDetalle_Del
+    @codlis int,
+    @codbus varchar(30)
+AS
+BEGIN
+    DELETE VenListaDetalle WHERE codlis = @codlis AND codbus = @codbus
+END
+GO
+
+-- Users live in the shared catalog.
+CREATE SYNONYM Usuarios FOR Peldarex.dbo.Usuarios
+GO
+
+-- Systems each user is authorized for in each company (sistema & login, company, login).
+CREATE TABLE AutSistemas (
+    sistema varchar(50) NOT NULL,
+    rutempresa varchar(20) NOT NULL,
+    login varchar(20) NOT NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (sistema, rutempresa)
+)
+GO
+
+CREATE PROCEDURE sp_AutSistemas
+    @sistema varchar(50),
+    @rutempresa varchar(20),
+    @login varchar(20)
+AS
+BEGIN
+    IF NOT EXISTS (SELECT sistema FROM AutSistemas WHERE sistema = @sistema AND rutempresa = @rutempresa)
+        INSERT INTO AutSistemas (sistema, rutempresa, login) VALUES (@sistema, @rutempresa, @login)
+END
+GO
+
 -- Inventory documents, stock and periods.
 
 -- Sales documents and order notes.

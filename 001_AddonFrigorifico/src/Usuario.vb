@@ -197,12 +197,12 @@ Public Class Usuario
             sql = " UPDATE Usuarios "
             sql = sql & " SET    login = '" & Replace(Me._login, "'", "''") & "'"
             sql = sql & "       ,nombre = '" & Replace(Me._nombre, "'", "''") & "'"
-            sql = sql & "where   ,clave = '" & Replace(Me._clave, "'", "''") & "'"
-            sql = sql & "where   ,cargo = '" & Replace(Me._cargo, "'", "''") & "'"
+            sql = sql & "       ,clave = '" & Replace(Me._clave, "'", "''") & "'"
+            sql = sql & "       ,cargo = '" & Replace(Me._cargo, "'", "''") & "' WHERE login = '" & Replace(Me._login, "'", "''") & "'"
 
         Else
             ' Insert
-            sql = " INSERT INTO usuario(login"
+            sql = " INSERT INTO Usuarios(login"
             sql = sql & "                     ,nombre"
             sql = sql & "                     ,clave"
             sql = sql & "                     ,cargo"
