@@ -381,6 +381,407 @@ GO
 -- Master data and price lists.
 
 -- Inventory documents, stock and periods.
+CREATE TABLE InvBodega (
+    codbod int NOT NULL PRIMARY KEY,
+    nombod varchar(50) NULL
+)
+GO
+INSERT INTO InvBodega (codbod, nombod) VALUES (1, 'BODEGA PRINCIPAL')
+INSERT INTO InvBodega (codbod, nombod) VALUES (2, 'CAMARA DE FRIO')
+GO
+
+-- Stock of each article (codbus) in each warehouse, moved by the inventory and sales document lines.
+CREATE TABLE InvStock (
+    codbod int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    stock decimal(18,4) NULL DEFAULT 0,
+    PRIMARY KEY (codbod, codbus)
+)
+GO
+
+-- Inventory settings: one row.
+CREATE TABLE InvParametros (
+    larfam varchar(10) NULL,
+    larsub varchar(10) NULL,
+    larart varchar(10) NULL,
+    manejaitem int NULL,
+    conventa int NULL,
+    moniva int NULL,
+    cenxdetalle int NULL,
+    modfecha int NULL,
+    validaoc int NULL,
+    año int NULL,
+    fecha varchar(10) NULL,
+    coment varchar(250) NULL,
+    version varchar(20) NULL,
+    firma1nombre varchar(100) NULL,
+    firma1cargo varchar(100) NULL,
+    firma1email varchar(100) NULL,
+    firma2nombre varchar(100) NULL,
+    firma2cargo varchar(100) NULL,
+    firma2email varchar(100) NULL,
+    cuerpomailOC varchar(2000) NULL,
+    ctaexistencia varchar(20) NULL
+)
+GO
+INSERT INTO InvParametros (larfam, larsub, larart, manejaitem, conventa, moniva, cenxdetalle, modfecha, validaoc, año, fecha, coment, version, firma1nombre, firma1cargo, firma1email, firma2nombre, firma2cargo, firma2email, cuerpomailOC, ctaexistencia)
+VALUES ('2', '2', '4', 0, 0, 19, 0, 1, 0, 2026, '01-01-2026', '', '1.0', '', '', '', '', '', '', '', '')
+GO
+
+-- Months of each year (1 = open).
+CREATE TABLE InvPeriodos (
+    año int NOT NULL PRIMARY KEY,
+    mes01 int NULL, mes02 int NULL, mes03 int NULL, mes04 int NULL, mes05 int NULL, mes06 int NULL,
+    mes07 int NULL, mes08 int NULL, mes09 int NULL, mes10 int NULL, mes11 int NULL, mes12 int NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL
+)
+GO
+INSERT INTO InvPeriodos (año, mes01, mes02, mes03, mes04, mes05, mes06, mes07, mes08, mes09, mes10, mes11, mes12, loging, fecing)
+VALUES (2026, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 'ADMIN', GETDATE())
+GO
+
+-- Moves the stock by the lines of document (@coddoc, @numinv) (line @numlin, or all lines when 0):
+-- @signo times the quantity in the line's warehouse and, for a transfer (@traspaso = 1), the opposite in boddes.
+CREATE PROCEDURE sp_InvMueve_Stock
+    @coddoc int,
+    @numinv int,
+    @numlin int,
+    @signo int,
+    @traspaso int = 0
+AS
+BEGIN
+    INSERT INTO InvStock (codbod, codbus, stock)
+    SELECT DISTINCT d.codbod, d.codbus, 0 FROM invDetalle d
+    WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+      AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.codbod AND s.codbus = d.codbus)
+    UPDATE InvStock
+    SET    stock = stock + @signo * (SELECT SUM(d.cantidad) FROM invDetalle d
+                                     WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                       AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    WHERE  EXISTS (SELECT 1 FROM invDetalle d WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                     AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    IF @traspaso = 1
+    BEGIN
+        INSERT INTO InvStock (codbod, codbus, stock)
+        SELECT DISTINCT d.boddes, d.codbus, 0 FROM invDetalle d
+        WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+          AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.boddes AND s.codbus = d.codbus)
+        UPDATE InvStock
+        SET    stock = stock - @signo * (SELECT SUM(d.cantidad) FROM invDetalle d
+                                         WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                           AND d.boddes = InvStock.codbod AND d.codbus = InvStock.codbus)
+        WHERE  EXISTS (SELECT 1 FROM invDetalle d WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                         AND d.boddes = InvStock.codbod AND d.codbus = InvStock.codbus)
+    END
+END
+GO
+
+-- Saves one inventory document header (a new one, or over the stored one keeping its creation and closing data).
+CREATE PROCEDURE sp_InvGrabar_Encabezado_N
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @subtotaladi decimal(18,2), @descuentosadi decimal(18,2), @recargosadi decimal(18,2), @netoadi decimal(18,2), @ivaadi decimal(18,2), @totaladi decimal(18,2),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @tipo int = 0, @marcaexento int = 0, @item int = 0
+AS
+BEGIN
+    DECLARE @cerrado int, @motivo varchar(250)
+    SET @cerrado = ISNULL((SELECT cerrado FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), 0)
+    SET @motivo = (SELECT motivoCierre FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv)
+    SET @loging = ISNULL((SELECT loging FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), @loging)
+    SET @fecing = ISNULL((SELECT fecing FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), @fecing)
+    DELETE invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+    INSERT INTO invEncabezado (coddoc, numinv, numleg, fecdoc, fecven, rutcte, tipref1, docref1, tipref2, docref2, tipref3, docref3,
+        codmon, monpar, codbod, boddes, codcen, flgimp, glosa, gloser, subtotal, descuentos, recargos, neto, iva, total, cantidad_total,
+        subtotaladi, descuentosadi, recargosadi, netoadi, ivaadi, totaladi, estado, codpag, plapag, codlis, coment, codsuc, codcon, conpro,
+        exento, loging, fecing, logmod, fecmod, bodori, desori, tipo, item, cerrado, motivoCierre, marcaexento)
+    VALUES (@coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        @subtotaladi, @descuentosadi, @recargosadi, @netoadi, @ivaadi, @totaladi, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, @tipo, @item, @cerrado, @motivo, @marcaexento)
+END
+GO
+
+-- Purchase orders: the N header without its tail.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_OC
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @subtotaladi decimal(18,2), @descuentosadi decimal(18,2), @recargosadi decimal(18,2), @netoadi decimal(18,2), @ivaadi decimal(18,2), @totaladi decimal(18,2),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        @subtotaladi, @descuentosadi, @recargosadi, @netoadi, @ivaadi, @totaladi, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori
+GO
+
+-- Entries (tail: tipo): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_A
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @tipo int = 0
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, @tipo, 0
+GO
+
+-- Exits (tail: item): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_R
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @item int = 0
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, 0, 0, @item
+GO
+
+-- Transfers (no tail): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_T
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, 0, 0
+GO
+
+-- Saves one inventory document line; the N lines move no stock. The stored line of that number, if any,
+-- gives its stock back first. @signo/@traspaso are the stock rule of the A, R and T procedures that call this.
+CREATE PROCEDURE sp_InvGrabar_Detalle_N
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @preuniadi decimal(18,6), @pretotadi decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @signo int = 0, @traspaso int = 0
+AS
+BEGIN
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, @numlin, -@signo, @traspaso
+    DELETE invDetalle WHERE coddoc = @coddoc AND numinv = @numinv AND numlin = @numlin
+    INSERT INTO invDetalle (coddoc, numinv, numlin, loging, fecing, logmod, fecmod, codbod, boddes, codfam, codsub, codart, nomart, codbus,
+        coduni, cantidad, salcan, unialt, canalt, preuni, pretot, preuniadi, pretotadi, glolin, costo, fecent, fecdoc, numlinorden)
+    VALUES (@coddoc, @numinv, @numlin, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @codfam, @codsub, @codart, @nomart, @codbus,
+        @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @preuniadi, @pretotadi, @glolin, @costo, @fecent, @fecdoc, @numlinorden)
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, @numlin, @signo, @traspaso
+END
+GO
+
+-- Entries: the quantity goes into the warehouse.
+CREATE PROCEDURE sp_InvGrabar_Detalle_A
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, 1, 0
+GO
+
+-- Exits: the quantity leaves the warehouse.
+CREATE PROCEDURE sp_InvGrabar_Detalle_R
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, -1, 0
+GO
+
+-- Transfers: the quantity goes from codbod to boddes.
+CREATE PROCEDURE sp_InvGrabar_Detalle_T
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, -1, 1
+GO
+
+-- Deletes a document's lines; the N documents give no stock back. @tipo_anu: 0 deletes the header too,
+-- 1 voids it (header kept with estado 2), 2 deletes only the lines (to save them again).
+CREATE PROCEDURE sp_InvBorrar_Documento_N
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0,
+    @signo int = 0, @traspaso int = 0
+AS
+BEGIN
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, 0, @signo, @traspaso
+    DELETE invDetalle WHERE coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 0
+        DELETE invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 1
+        UPDATE invEncabezado SET estado = 2 WHERE coddoc = @coddoc AND numinv = @numinv
+END
+GO
+
+-- Deleting an exit puts its quantities back into the warehouse.
+CREATE PROCEDURE sp_InvBorrar_Documento_A
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 1, 0
+GO
+
+-- Deleting an entry takes its quantities out of the warehouse.
+CREATE PROCEDURE sp_InvBorrar_Documento_R
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, -1, 0
+GO
+
+-- Deleting a transfer moves its quantities back from boddes to codbod.
+CREATE PROCEDURE sp_InvBorrar_Documento_T
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 1, 1
+GO
+
+CREATE PROCEDURE sp_InvEncabezado_Sel
+    @coddoc int,
+    @numinv int
+AS
+    SELECT * FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+GO
+
+CREATE PROCEDURE sp_InvEncabezado_SelOrden
+    @coddoc int,
+    @numinv int,
+    @rutcte int = 0
+AS
+    SELECT * FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv AND (rutcte = @rutcte OR @rutcte = 0)
+GO
+
+-- The highest number stored for the document type (0 when none).
+CREATE PROCEDURE sp_InvUltimo_Docto
+    @coddoc int
+AS
+    SELECT ISNULL(MAX(numinv), 0) AS numinv FROM invEncabezado WHERE coddoc = @coddoc
+GO
+
+-- Stock of an article in a warehouse.
+CREATE PROCEDURE sp_InvSaldo_Art_Bodega
+    @codbod int,
+    @codbus varchar(30)
+AS
+    SELECT stock AS saltot FROM InvStock WHERE codbod = @codbod AND codbus = @codbus
+GO
+
+-- Quantity still pending of an article in production order @docref.
+CREATE PROCEDURE sp_InvSaldo_Art_Orden
+    @docref int,
+    @codbus varchar(30)
+AS
+    SELECT salcan FROM invDetalle WHERE coddoc = 6 AND numinv = @docref AND codbus = @codbus ORDER BY numlin
+GO
+
+-- A line received against an order (@coddoc 6 or 8, number @docref) lowers the order line's pending quantity.
+CREATE PROCEDURE sp_invActualiza_Salcan
+    @coddoc int,
+    @docref int,
+    @codbus varchar(30),
+    @cantidad decimal(18,4),
+    @numlinorden int = 0
+AS
+    UPDATE invDetalle SET salcan = salcan - @cantidad
+    WHERE coddoc = @coddoc AND numinv = @docref AND codbus = @codbus AND (numlin = @numlinorden OR @numlinorden = 0)
+GO
+
+-- Price of an article: the last one the account @rutcte was given for it, else the article's list price.
+CREATE PROCEDURE sp_InvBuscaPrecio
+    @codbus varchar(30),
+    @rutcte int = 0
+AS
+    IF @rutcte <> 0 AND EXISTS (SELECT 1 FROM invDetalle d INNER JOIN invEncabezado e ON e.coddoc = d.coddoc AND e.numinv = d.numinv
+                                WHERE d.codbus = @codbus AND e.rutcte = @rutcte)
+        SELECT TOP 1 d.preuni FROM invDetalle d INNER JOIN invEncabezado e ON e.coddoc = d.coddoc AND e.numinv = d.numinv
+        WHERE d.codbus = @codbus AND e.rutcte = @rutcte ORDER BY e.fecdoc DESC, e.numinv DESC
+    ELSE
+        SELECT precio AS preuni FROM InvArticulos WHERE codbus = @codbus
+GO
+
+-- The document that consumed request (coddoc 8) @numsol.
+CREATE PROCEDURE sp_InvBuscaSolicitudenConsumo
+    @numsol int
+AS
+    SELECT numinv FROM invEncabezado
+    WHERE coddoc <> 8 AND ((tipref1 = 8 AND docref1 = @numsol) OR (tipref2 = 8 AND docref2 = @numsol) OR (tipref3 = 8 AND docref3 = @numsol))
+GO
+
+-- The request (coddoc 8) made for order note @numdoc.
+CREATE PROCEDURE sp_invBuscaPedidoenSolicitud
+    @numdoc int
+AS
+    SELECT numinv FROM invEncabezado WHERE coddoc = 8 AND (docref1 = @numdoc OR docref2 = @numdoc OR docref3 = @numdoc)
+GO
+
+-- Print mark of an inventory document.
+CREATE PROCEDURE sp_VenMarca_Impreso
+    @coddoc int,
+    @grudoc int,
+    @numinv int,
+    @flgimp varchar(1)
+AS
+    UPDATE invEncabezado SET flgimp = @flgimp WHERE coddoc = @coddoc AND numinv = @numinv
+GO
+
+-- An inventory document with its account, as the signed document shows it.
+CREATE PROCEDURE sp_Vendocumento_signature_enc
+    @coddoc int,
+    @grudoc int,
+    @numinv int
+AS
+    SELECT @coddoc AS codsii, e.fecdoc, e.codpag, e.fecven, e.rutcte, c.digcte, c.nomcte, c.girocte AS gircte, c.dircte AS dirsuc,
+           e.subtotal, e.exento, e.descuentos, e.total, e.iva, e.coment,
+           e.tipref1, e.docref1, NULL AS fecref1, e.tipref2, e.docref2, NULL AS fecref2, e.tipref3, e.docref3, NULL AS fecref3,
+           0 AS motivo, (SELECT moniva FROM InvParametros) AS maniva, e.neto
+    FROM invEncabezado e LEFT JOIN conCtacte c ON c.rutcte = e.rutcte
+    WHERE e.coddoc = @coddoc AND e.numinv = @numinv
+GO
 
 -- Sales documents and order notes.
 
