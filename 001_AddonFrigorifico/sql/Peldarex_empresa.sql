@@ -784,6 +784,269 @@ AS
 GO
 
 -- Sales documents and order notes.
+-- Sales document lines. signo is the stock each unit of the line moved in codbod (1 in, -1 out, 0 none).
+CREATE TABLE venDetalle (
+    grudoc int NOT NULL,
+    coddoc int NOT NULL,
+    numinv int NOT NULL,
+    numlin int NOT NULL,
+    codfam varchar(10) NULL,
+    codsub varchar(10) NULL,
+    codart varchar(20) NULL,
+    nomart varchar(100) NULL,
+    codbus varchar(30) NULL,
+    coduni int NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    salcan decimal(18,4) NULL DEFAULT 0,
+    unialt int NULL,
+    canalt decimal(18,4) NULL DEFAULT 0,
+    preuni decimal(18,6) NULL DEFAULT 0,
+    pretot decimal(18,2) NULL DEFAULT 0,
+    preuniadi decimal(18,6) NULL DEFAULT 0,
+    pretotadi decimal(18,2) NULL DEFAULT 0,
+    codbod int NULL,
+    boddes int NULL,
+    glolin varchar(250) NULL,
+    costo decimal(18,6) NULL DEFAULT 0,
+    fecent datetime NULL,
+    fecdoc datetime NULL,
+    numlinorden int NULL,
+    porcdescuento decimal(18,4) NULL DEFAULT 0,
+    descuento decimal(18,2) NULL DEFAULT 0,
+    porcadicional decimal(18,4) NULL DEFAULT 0,
+    adicional decimal(18,2) NULL DEFAULT 0,
+    codcen int NULL,
+    codana int NULL,
+    tip_adicional int NULL,
+    codloc int NULL,
+    preunibruto decimal(18,6) NULL DEFAULT 0,
+    np int NULL,
+    saldoGral decimal(18,4) NULL,
+    stockGral decimal(18,4) NULL,
+    fechacosto datetime NULL,
+    costoBodega decimal(18,6) NULL,
+    stockBodega decimal(18,4) NULL,
+    idlinea varchar(50) NULL,
+    imp_base decimal(18,2) NULL,
+    imp_variable decimal(18,2) NULL,
+    signo int NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL,
+    fecmod datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (grudoc, coddoc, numinv, numlin)
+)
+GO
+
+-- Moves the stock by what the lines of a sales document moved (line @numlin, or all when 0): @factor 1 applies it, -1 gives it back.
+CREATE PROCEDURE sp_VenMueve_Stock
+    @grudoc int,
+    @coddoc int,
+    @numinv int,
+    @numlin int,
+    @factor int
+AS
+BEGIN
+    INSERT INTO InvStock (codbod, codbus, stock)
+    SELECT DISTINCT d.codbod, d.codbus, 0 FROM venDetalle d
+    WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0) AND d.signo <> 0
+      AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.codbod AND s.codbus = d.codbus)
+    UPDATE InvStock
+    SET    stock = stock + @factor * (SELECT SUM(d.signo * d.cantidad) FROM venDetalle d
+                                      WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                        AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    WHERE  EXISTS (SELECT 1 FROM venDetalle d WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv
+                     AND (d.numlin = @numlin OR @numlin = 0) AND d.signo <> 0 AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+END
+GO
+
+-- Saves one sales line ("=": no stock moved). A stored line of that number gives its stock back first;
+-- @saltarstock = 1 (a document made from a dispatch guide) moves none. @signo is the rule of the A and R procedures.
+CREATE PROCEDURE sp_VenGrabar_Detalle_N
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4) = 0, @descuento decimal(18,2) = 0, @porcadicional decimal(18,4) = 0, @adicional decimal(18,2) = 0,
+    @codcen int = 0, @codana int = 0, @tip_adicional int = 0, @saltarstock int = 0, @codloc int = 0, @preunibruto decimal(18,6) = 0,
+    @np int = 0, @saldoGral decimal(18,4) = 0, @stockGral decimal(18,4) = 0, @fechacosto datetime = NULL, @costoBodega decimal(18,6) = 0,
+    @stockBodega decimal(18,4) = 0, @idlinea varchar(50) = '', @imp_base decimal(18,2) = 0, @imp_variable decimal(18,2) = 0,
+    @signo int = 0
+AS
+BEGIN
+    IF @saltarstock = 1
+        SET @signo = 0
+    EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, @numlin, -1
+    DELETE venDetalle WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv AND numlin = @numlin
+    INSERT INTO venDetalle (grudoc, coddoc, numinv, numlin, codfam, codsub, codart, nomart, codbus, coduni, cantidad, salcan, unialt, canalt,
+        preuni, pretot, codbod, boddes, glolin, costo, fecent, fecdoc, numlinorden, porcdescuento, descuento, porcadicional, adicional,
+        codcen, codana, tip_adicional, codloc, preunibruto, np, saldoGral, stockGral, fechacosto, costoBodega, stockBodega, idlinea,
+        imp_base, imp_variable, signo, loging, fecing, logmod, fecmod)
+    VALUES (@grudoc, @coddoc, @numinv, @numlin, @codfam, @codsub, @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt,
+        @preuni, @pretot, @codbod, @boddes, @glolin, @costo, @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional,
+        @codcen, @codana, @tip_adicional, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, @signo, @loging, @fecing, @logmod, @fecmod)
+    EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, @numlin, 1
+END
+GO
+
+-- "+": the quantity goes into the warehouse.
+CREATE PROCEDURE sp_VenGrabar_Detalle_A
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @porcadicional decimal(18,4), @adicional decimal(18,2),
+    @codcen int, @codana int, @tip_adicional int, @saltarstock int, @codloc int, @preunibruto decimal(18,6),
+    @np int, @saldoGral decimal(18,4), @stockGral decimal(18,4), @fechacosto datetime, @costoBodega decimal(18,6),
+    @stockBodega decimal(18,4), @idlinea varchar(50), @imp_base decimal(18,2), @imp_variable decimal(18,2)
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional, @codcen, @codana, @tip_adicional,
+        @saltarstock, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, 1
+GO
+
+-- The same line saved by ClsDetDoc (its first 29 arguments).
+CREATE PROCEDURE sp_Grabar_Detalle_A
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, NULL, 0, 0, '', 0, 0, 1
+GO
+
+-- Any other operation (a sale): the quantity leaves the warehouse.
+CREATE PROCEDURE sp_VenGrabar_Detalle_R
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @porcadicional decimal(18,4), @adicional decimal(18,2),
+    @codcen int, @codana int, @tip_adicional int, @saltarstock int, @codloc int, @preunibruto decimal(18,6),
+    @np int, @saldoGral decimal(18,4), @stockGral decimal(18,4), @fechacosto datetime, @costoBodega decimal(18,6),
+    @stockBodega decimal(18,4), @idlinea varchar(50), @imp_base decimal(18,2), @imp_variable decimal(18,2)
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional, @codcen, @codana, @tip_adicional,
+        @saltarstock, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, -1
+GO
+
+-- The same line saved by ClsDetDoc (its first 29 arguments).
+CREATE PROCEDURE sp_Grabar_Detalle_R
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, NULL, 0, 0, '', 0, 0, -1
+GO
+
+CREATE PROCEDURE sp_Grabar_Detalle_N
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden
+GO
+
+-- Deletes a sales document's lines, giving back the stock they moved (none when @saltarstock = 1).
+-- @tipo_anu: 0 deletes the header too; 1 voids the document (lines and header kept, header estado 2); 2 deletes only the lines.
+CREATE PROCEDURE sp_VenBorrar_Documento_N
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+BEGIN
+    IF @saltarstock = 0
+        EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, 0, -1
+    IF @tipo_anu = 1
+    BEGIN
+        UPDATE venDetalle SET signo = 0 WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+        UPDATE venEncabezado SET estado = 2 WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+    END
+    ELSE
+        DELETE venDetalle WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 0
+        DELETE venEncabezado WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+END
+GO
+
+CREATE PROCEDURE sp_VenBorrar_Documento_A
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_VenBorrar_Documento_R
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_VenAnular_Documento
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 1, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_N
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_A
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_R
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Saldo_Art_Bodega
+    @codbod int,
+    @codbus varchar(30)
+AS
+    SELECT stock AS saltot FROM InvStock WHERE codbod = @codbod AND codbus = @codbus
+GO
+
+-- The highest number stored for the sales document type (0 when none).
+CREATE PROCEDURE sp_venUltimo_Docto
+    @coddoc int,
+    @grudoc int
+AS
+    SELECT ISNULL(MAX(numinv), 0) AS numinv FROM venEncabezado WHERE coddoc = @coddoc AND grudoc = @grudoc
+GO
+
+-- Print mark of a sales document ('S' printed, '' not).
+CREATE PROCEDURE sp_Marca_Impreso
+    @coddoc int,
+    @grudoc int,
+    @numinv int,
+    @flgimp varchar(1) = 'S'
+AS
+    UPDATE venEncabezado SET flgimp = @flgimp WHERE coddoc = @coddoc AND grudoc = @grudoc AND numinv = @numinv
+GO
 
 -- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
 

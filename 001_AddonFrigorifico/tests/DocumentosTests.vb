@@ -25,6 +25,15 @@ Public Class DocumentosTests
             .fecent = "14-12-2026", .fecdoc = "14-12-2026", .numlinorden = "0"}
     End Function
 
+    Private Shared Function LineaVen(numinv As String, numlin As Integer, codbus As String, cantidad As String) As ClsDetalleVen
+        Return New ClsDetalleVen(StrCon) With {.Grudoc = "10", .numinv = numinv, .numlin = CStr(numlin), .codbod = "1", .boddes = "0",
+            .codfam = "F", .codsub = "S", .codart = codbus, .nomart = "ARTICULO", .codbus = codbus, .coduni = "1", .cantidad = cantidad,
+            .salcan = "0", .unialt = "0", .canalt = "0", .preuni = "1000", .pretot = "5000", .glolin = "", .costo = "0",
+            .fecent = "14-12-2026", .fecdoc = "14-12-2026", .numlinorden = "0", .porcdescuento = "0", .descuento = "0",
+            .porcadicional = "0", .adicional = "0", .codcen = "0", .codana = "0", .tip_adicional = "0", .codloc = "0", .np = "0",
+            .saldoGral = "0", .stockGral = "0", .stockBodega = "0", .tipo_anu = "0", .Operatoria = "-"}
+    End Function
+
     ''' <summary>
     ''' An entry (type 1) saved with two lines raises the stock; the lines deleted for saving again
     ''' give it back and keep the header; the whole document deleted (4 arguments) leaves nothing.
@@ -72,6 +81,85 @@ Public Class DocumentosTests
         Assert.Equal(0D, Stock(1, "DOC-1"))
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM invDetalle WHERE coddoc = 1 AND numinv = 912001")))
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM invEncabezado WHERE coddoc = 1 AND numinv = 912001")))
+    End Sub
+
+    ''' <summary>
+    ''' An invoice (header in ventas, two lines) lowers the stock and is read back; printed and
+    ''' unprinted; voided, it gives the stock back once, so deleting it afterwards moves nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaFacturaRebajaElStockYAnuladaLoDevuelveUnaSolaVez()
+        BaseDatos.Ejecutar("DELETE FROM InvStock WHERE codbus IN ('DOC-3', 'DOC-4')")
+        Dim leido As New ClsEncDoc(StrCon) With {.grudoc = "10", .numinv = "912002"}
+        Dim linea As New ClsDetalleVen(StrCon) With {.Grudoc = "10", .numinv = "912002"}
+        Dim ultimo As New ClsEncDoc(StrCon) With {.grudoc = "10"}
+        Dim vendido As Double
+        Const Impreso = "SELECT flgimp FROM venEncabezado WHERE grudoc = 10 AND coddoc = 1 AND numinv = 912002"
+        Correr(Sub()
+                   MdlVariables.codigodoc = "1"
+                   Dim enc As New ClsEncDoc(StrCon) With {.grudoc = "10", .codsii = "33", .numinv = "912002", .fecdoc = "14-12-2026",
+                       .fecven = "14-12-2026", .rutcte = "76543210", .monpar = "0", .codbod = "1", .flgimp = "N", .glosa = "VENTA DOC",
+                       .total = "14875", .motivo = "9999", .Operatoria = "-"}
+                   Assert.True(enc.Grabar(1))
+                   Assert.True(LineaVen("912002", 1, "DOC-3", "5").Grabar_Detalle())
+                   Assert.True(LineaVen("912002", 2, "DOC-4", "2.5").Grabar_Detalle())
+                   leido.Leer()
+                   linea.Leer_Detalle()
+                   vendido = linea.Stock_articulo(1, 912002, "DOC-4")
+                   enc.MarcaImpreso()
+                   ultimo.UltimoDocto()
+               End Sub)
+        Assert.Equal("VENTA DOC", leido.glosa)
+        Assert.Equal(14875D, CDec(leido.total))
+        Assert.Equal("DOC-3", linea.codbus)
+        Assert.Equal(2.5, vendido)
+        Assert.Equal(-5D, Stock(1, "DOC-3"))
+        Assert.Equal(-2.5D, Stock(1, "DOC-4"))
+        Assert.Equal("S", BaseDatos.Valor(Impreso))
+        Assert.Equal(CStr(BaseDatos.Valor("SELECT MAX(numinv) FROM venEncabezado WHERE grudoc = 10 AND coddoc = 1")), ultimo.numinv)
+
+        Correr(Sub()
+                   MdlVariables.codigodoc = "1"
+                   Assert.True(New ClsEncDoc(StrCon) With {.grudoc = "10", .numinv = "912002"}.DesMarcaImpreso())
+                   LineaVen("912002", 0, "", "0").Anular_Detalle()
+               End Sub)
+        Assert.Equal("", BaseDatos.Valor(Impreso))
+        Assert.Equal(0D, Stock(1, "DOC-3"))
+        Assert.Equal(2, CInt(BaseDatos.Valor("SELECT estado FROM venEncabezado WHERE grudoc = 10 AND coddoc = 1 AND numinv = 912002")))
+
+        Correr(Sub()
+                   MdlVariables.codigodoc = "1"
+                   LineaVen("912002", 0, "", "0").Borrar_Detalle()
+               End Sub)
+        Assert.Equal(0D, Stock(1, "DOC-4"))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE grudoc = 10 AND coddoc = 1 AND numinv = 912002")))
+        Assert.Null(BaseDatos.Valor(Impreso))
+    End Sub
+
+    ''' <summary>
+    ''' A "+" document saved through ClsDetDoc puts its quantity into the warehouse; deleted, it
+    ''' takes it out again.
+    ''' </summary>
+    <Fact>
+    Public Sub UnDocumentoQueSumaGuardaYBorraSuStock()
+        BaseDatos.Ejecutar("DELETE FROM InvStock WHERE codbus = 'DOC-5'")
+        Dim saldo As New ClsDetDoc(StrCon) With {.codbod = "2", .codbus = "DOC-5"}
+        Dim leido As New ClsDetDoc(StrCon) With {.Grudoc = "10", .numinv = "912003"}
+        Correr(Sub()
+                   MdlVariables.codigodoc = "5"
+                   Dim det As New ClsDetDoc(StrCon) With {.Grudoc = "10", .numinv = "912003", .codbod = "2", .boddes = "0", .numlin = "1",
+                       .codfam = "F", .codsub = "S", .codart = "A5", .nomart = "ARTICULO", .codbus = "DOC-5", .coduni = "1", .cantidad = "4",
+                       .salcan = "0", .unialt = "0", .canalt = "0", .preuni = "10", .pretot = "40", .glolin = " ", .costo = "0",
+                       .fecent = "14-12-2026", .fecdoc = "14-12-2026", .numlinorden = "0", .tipo_anu = "0", .Operatoria = "+"}
+                   det.Grabar_Detalle()
+                   saldo.Busca_Articulo_Bodega()
+                   leido.Leer_Detalle()
+                   det.Borrar_Detalle()
+               End Sub)
+        Assert.Equal(4D, CDec(saldo.saltot))
+        Assert.Equal("DOC-5", leido.codbus)
+        Assert.Equal(0D, Stock(2, "DOC-5"))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE grudoc = 10 AND coddoc = 5 AND numinv = 912003")))
     End Sub
 
 End Class
