@@ -1048,6 +1048,242 @@ AS
     UPDATE venEncabezado SET flgimp = @flgimp WHERE coddoc = @coddoc AND grudoc = @grudoc AND numinv = @numinv
 GO
 
+-- Quotes (coddoc 1) and order notes (coddoc 2): header, with the main article.
+CREATE TABLE CotNotaPedido (
+    coddoc int NOT NULL,
+    numdoc int NOT NULL,
+    cotizacion int NULL DEFAULT 0,
+    fecha_ingreso datetime NULL,
+    orden_compra varchar(50) NULL,
+    cliente int NULL,
+    sucursal int NULL,
+    contacto int NULL,
+    dir_des varchar(100) NULL,
+    plazo_entrega varchar(50) NULL,
+    vendedor int NULL,
+    analisis int NULL,
+    comentarios varchar(250) NULL,
+    cod_articulo varchar(30) NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    moneda int NULL,
+    tasa decimal(18,4) NULL,
+    precio decimal(18,6) NULL DEFAULT 0,
+    costo decimal(18,6) NULL DEFAULT 0,
+    forma_pago int NULL,
+    cantidad_dias int NULL,
+    listaprecio int NULL,
+    descuento decimal(18,4) NULL DEFAULT 0,
+    poriva decimal(18,4) NULL DEFAULT 0,
+    estado int NULL DEFAULT 0,
+    impreso varchar(1) NULL,
+    fecha_validez datetime NULL,
+    codloc int NULL,
+    codbod int NULL,
+    com_des varchar(50) NULL,
+    ciu_des varchar(50) NULL,
+    exento int NULL DEFAULT 0,
+    mon_iva decimal(18,2) NULL DEFAULT 0,
+    mon_exento decimal(18,2) NULL DEFAULT 0,
+    totimpadi decimal(18,2) NULL DEFAULT 0,
+    fecha_termino datetime NULL,
+    Motivo varchar(250) NULL,
+    tipoVenta int NULL DEFAULT 0,
+    desde_Cotizacion int NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL,
+    fecmod datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (coddoc, numdoc)
+)
+GO
+
+CREATE TABLE CotNotaPedido_Detalle (
+    coddoc int NOT NULL,
+    numdoc int NOT NULL,
+    numlin int NOT NULL,
+    cod_articulo varchar(30) NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    precio decimal(18,6) NULL DEFAULT 0,
+    porcdescuento decimal(18,4) NULL DEFAULT 0,
+    descuento decimal(18,2) NULL DEFAULT 0,
+    prelis decimal(18,6) NULL DEFAULT 0,
+    glosa varchar(250) NULL,
+    canalt decimal(18,4) NULL DEFAULT 0,
+    porcadicional decimal(18,4) NULL DEFAULT 0,
+    adicional decimal(18,2) NULL DEFAULT 0,
+    codcen int NULL,
+    codana int NULL,
+    tip_adicional int NULL,
+    fechaentrega datetime NULL,
+    fechatermino datetime NULL,
+    dirdes varchar(100) NULL,
+    nomart varchar(100) NULL,
+    PRIMARY KEY (coddoc, numdoc, numlin)
+)
+GO
+
+-- What each document (Tip_ref = its SII code, Num_ref = its number) delivered of an order note's article.
+CREATE TABLE cotReferencias (
+    Num_NP int NOT NULL,
+    Cod_bus varchar(30) NOT NULL,
+    Tip_ref int NOT NULL,
+    Num_ref int NOT NULL,
+    Cantidad decimal(18,4) NULL DEFAULT 0,
+    Fecha_Entrega datetime NULL,
+    Dirdes varchar(100) NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE()
+)
+GO
+
+-- Texts of the printed quote: one row.
+CREATE TABLE cotParametros (
+    coment varchar(250) NULL,
+    nombre_iso_cot varchar(50) NULL,
+    version_iso_cot varchar(20) NULL,
+    ultactualizacion varchar(20) NULL
+)
+GO
+INSERT INTO cotParametros (coment, nombre_iso_cot, version_iso_cot, ultactualizacion) VALUES ('', 'COTIZACION', '1', '01-01-2026')
+GO
+
+-- A quote or order note with each of its lines and the quantity still to deliver (saldo).
+-- @cliente and @estado filter when not 0; the other arguments are not used.
+CREATE PROCEDURE sp_CotNotaPedido_Sel
+    @coddoc int, @numdoc int, @cliente int = 0, @p4 int = 0, @p5 int = 0, @p6 varchar(20) = '', @p7 int = 0, @estado int = 0
+AS
+    SELECT n.*, l.numlin, l.cod_articulo AS cod_articulo_lin, l.cantidad AS cantidad_lin, l.precio AS precio_lin, l.nomart,
+           l.cantidad - ISNULL((SELECT SUM(r.Cantidad) FROM cotReferencias r WHERE r.Num_NP = n.numdoc AND r.Cod_bus = l.cod_articulo), 0) AS saldo
+    FROM CotNotaPedido n LEFT JOIN CotNotaPedido_Detalle l ON l.coddoc = n.coddoc AND l.numdoc = n.numdoc
+    WHERE n.coddoc = @coddoc AND n.numdoc = @numdoc AND (n.cliente = @cliente OR @cliente = 0) AND (n.estado = @estado OR @estado = 0)
+    ORDER BY l.numlin
+GO
+
+-- Saves a quote or order note header (a new one, or over the stored one keeping its creation data and print mark).
+CREATE PROCEDURE sp_CotGraba_NotaPedido
+    @coddoc int, @numdoc int, @cotizacion int, @fecha_ingreso datetime, @orden_compra varchar(50), @cliente int, @sucursal int,
+    @contacto int, @dir_des varchar(100), @plazo_entrega varchar(50), @vendedor int, @analisis int, @comentarios varchar(250),
+    @cod_articulo varchar(30), @cantidad decimal(18,4), @moneda int, @tasa decimal(18,4), @precio decimal(18,6), @forma_pago int,
+    @cantidad_dias int, @listaprecio int, @descuento decimal(18,4), @poriva decimal(18,4), @estado int, @fecha_validez datetime,
+    @login varchar(20), @codloc int, @costo decimal(18,6), @codbod int, @com_des varchar(50), @ciu_des varchar(50), @exento int,
+    @mon_iva decimal(18,2), @mon_exento decimal(18,2), @totimpadi decimal(18,2), @fecha_termino datetime, @tipoVenta int, @desde_cotizacion int
+AS
+BEGIN
+    DECLARE @loging varchar(20), @fecing datetime, @impreso varchar(1), @motivo varchar(250)
+    SET @loging = ISNULL((SELECT loging FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), @login)
+    SET @fecing = ISNULL((SELECT fecing FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), GETDATE())
+    SET @impreso = ISNULL((SELECT impreso FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), '')
+    SET @motivo = ISNULL((SELECT Motivo FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), '')
+    DELETE CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc
+    INSERT INTO CotNotaPedido (coddoc, numdoc, cotizacion, fecha_ingreso, orden_compra, cliente, sucursal, contacto, dir_des, plazo_entrega,
+        vendedor, analisis, comentarios, cod_articulo, cantidad, moneda, tasa, precio, costo, forma_pago, cantidad_dias, listaprecio,
+        descuento, poriva, estado, impreso, fecha_validez, codloc, codbod, com_des, ciu_des, exento, mon_iva, mon_exento, totimpadi,
+        fecha_termino, Motivo, tipoVenta, desde_Cotizacion, loging, fecing, logmod, fecmod)
+    VALUES (@coddoc, @numdoc, @cotizacion, @fecha_ingreso, @orden_compra, @cliente, @sucursal, @contacto, @dir_des, @plazo_entrega,
+        @vendedor, @analisis, @comentarios, @cod_articulo, @cantidad, @moneda, @tasa, @precio, @costo, @forma_pago, @cantidad_dias, @listaprecio,
+        @descuento, @poriva, @estado, @impreso, @fecha_validez, @codloc, @codbod, @com_des, @ciu_des, @exento, @mon_iva, @mon_exento, @totimpadi,
+        @fecha_termino, @motivo, @tipoVenta, @desde_cotizacion, @loging, @fecing, @login, GETDATE())
+END
+GO
+
+CREATE PROCEDURE sp_CotGraba_NotaPedido_Detalle
+    @coddoc int, @numdoc int, @numlin int, @cod_articulo varchar(30), @cantidad decimal(18,4), @precio decimal(18,6),
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @prelis decimal(18,6), @glosa varchar(250), @canalt decimal(18,4),
+    @porcadicional decimal(18,4), @adicional decimal(18,2), @codcen int, @codana int, @tip_adicional int,
+    @fechaentrega datetime, @fechatermino datetime, @dirdes varchar(100), @nomart varchar(100)
+AS
+BEGIN
+    DELETE CotNotaPedido_Detalle WHERE coddoc = @coddoc AND numdoc = @numdoc AND numlin = @numlin
+    INSERT INTO CotNotaPedido_Detalle (coddoc, numdoc, numlin, cod_articulo, cantidad, precio, porcdescuento, descuento, prelis, glosa, canalt,
+        porcadicional, adicional, codcen, codana, tip_adicional, fechaentrega, fechatermino, dirdes, nomart)
+    VALUES (@coddoc, @numdoc, @numlin, @cod_articulo, @cantidad, @precio, @porcdescuento, @descuento, @prelis, @glosa, @canalt,
+        @porcadicional, @adicional, @codcen, @codana, @tip_adicional, @fechaentrega, @fechatermino, @dirdes, @nomart)
+END
+GO
+
+-- @tipo_eliminacion 1 deletes only the lines (to save them again); otherwise the whole document.
+CREATE PROCEDURE sp_CotNotaPedido_Del
+    @coddoc int, @numdoc int, @login varchar(20), @tipo_eliminacion int = 0
+AS
+BEGIN
+    DELETE CotNotaPedido_Detalle WHERE coddoc = @coddoc AND numdoc = @numdoc
+    IF @tipo_eliminacion <> 1
+        DELETE CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc
+END
+GO
+
+CREATE PROCEDURE sp_CotMarca_Impreso
+    @coddoc int, @numdoc int, @impreso varchar(1)
+AS
+    UPDATE CotNotaPedido SET impreso = @impreso WHERE coddoc = @coddoc AND numdoc = @numdoc
+GO
+
+-- The highest number stored for quotes or order notes (0 when none).
+CREATE PROCEDURE sp_CotUltimo_Docto
+    @coddoc int
+AS
+    SELECT ISNULL(MAX(numdoc), 0) AS numdoc FROM CotNotaPedido WHERE coddoc = @coddoc
+GO
+
+CREATE PROCEDURE sp_CotGraba_Estado
+    @coddoc int, @numdoc int, @estado int
+AS
+    UPDATE CotNotaPedido SET estado = @estado WHERE coddoc = @coddoc AND numdoc = @numdoc
+GO
+
+-- What document (@tip_ref, @num_ref) delivers of order note @numdoc's article; saved again, it replaces the quantity.
+CREATE PROCEDURE sp_cotGraba_Referencia
+    @numdoc int, @cod_articulo varchar(30), @tip_ref int, @num_ref int, @cantidad decimal(18,4),
+    @fechaentrega datetime, @dirdes varchar(100), @login varchar(20)
+AS
+BEGIN
+    DELETE cotReferencias WHERE Num_NP = @numdoc AND Cod_bus = @cod_articulo AND Tip_ref = @tip_ref AND Num_ref = @num_ref
+    INSERT INTO cotReferencias (Num_NP, Cod_bus, Tip_ref, Num_ref, Cantidad, Fecha_Entrega, Dirdes, loging)
+    VALUES (@numdoc, @cod_articulo, @tip_ref, @num_ref, @cantidad, @fechaentrega, @dirdes, @login)
+END
+GO
+
+CREATE PROCEDURE sp_VenInsertReferencias
+    @coddoc int, @numdoc int, @cod_articulo varchar(30), @cantidad decimal(18,4), @tip_ref int, @num_ref int, @login varchar(20)
+AS
+    EXEC sp_cotGraba_Referencia @numdoc, @cod_articulo, @tip_ref, @num_ref, @cantidad, NULL, '', @login
+GO
+
+-- State of order note @numdoc from what its documents delivered: 2 partly delivered, 3 all delivered; otherwise unchanged.
+CREATE PROCEDURE sp_cotActualiza_EstadoNP
+    @numdoc int
+AS
+BEGIN
+    DECLARE @entregado decimal(18,4), @pendiente decimal(18,4)
+    SET @entregado = ISNULL((SELECT SUM(Cantidad) FROM cotReferencias WHERE Num_NP = @numdoc), 0)
+    SET @pendiente = ISNULL((SELECT SUM(l.cantidad - ISNULL((SELECT SUM(r.Cantidad) FROM cotReferencias r
+                                                             WHERE r.Num_NP = l.numdoc AND r.Cod_bus = l.cod_articulo), 0))
+                             FROM CotNotaPedido_Detalle l WHERE l.coddoc = 2 AND l.numdoc = @numdoc), 0)
+    IF @entregado > 0 AND @pendiente > 0
+        UPDATE CotNotaPedido SET estado = 2 WHERE coddoc = 2 AND numdoc = @numdoc
+    IF @entregado > 0 AND @pendiente <= 0
+        UPDATE CotNotaPedido SET estado = 3 WHERE coddoc = 2 AND numdoc = @numdoc
+    SELECT estado FROM CotNotaPedido WHERE coddoc = 2 AND numdoc = @numdoc
+END
+GO
+
+CREATE PROCEDURE sp_cotPlantilla_Empresa
+    @rutempresa int
+AS
+    SELECT empresa, rutemp, digemp, diremp, ciudad, comuna, fonemp1, emaemp, giremp FROM Peldarex..Empresas WHERE rutemp = @rutempresa
+GO
+
+-- Printed quote or order note: its header with the customer, then its lines.
+CREATE PROCEDURE sp_cotPlantillaCotizacion
+    @tipo int, @numcot int, @diseño int = 0
+AS
+BEGIN
+    SELECT n.*, c.digcte, c.nomcte, c.dircte, c.girocte FROM CotNotaPedido n LEFT JOIN conCtacte c ON c.rutcte = n.cliente
+    WHERE n.coddoc = @tipo AND n.numdoc = @numcot
+    SELECT * FROM CotNotaPedido_Detalle WHERE coddoc = @tipo AND numdoc = @numcot ORDER BY numlin
+END
+GO
+
 -- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
 
 -- Reports.

@@ -162,4 +162,154 @@ Public Class DocumentosTests
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE grudoc = 10 AND coddoc = 5 AND numinv = 912003")))
     End Sub
 
+    ''' <summary>
+    ''' A release saved with its line is received into a stock entry saved through ClsDetalle; the
+    ''' release then finds its entry, and its cost per unit is carried to the entry's price.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaLiberacionRecibidaLlevaSuCostoALaEntrada()
+        BaseDatos.Ejecutar("DELETE FROM InvStock WHERE codbus = 'DOC-6'")
+        Dim leida As New ClsLiberacion(StrCon) With {.numdoc = "912004"}
+        Dim ultima As New ClsLiberacion(StrCon)
+        Correr(Sub()
+                   MdlVariables.codigodoc = "1"
+                   Dim libe As New ClsLiberacion(StrCon) With {.numdoc = "912004", .bodega = "1", .fecha_docto = "14-12-2026",
+                       .fecha_liberacion = "14-12-2026", .firma_liberacion = "JEFE PLANTA", .fecha_recepcion = "", .firma_recepcion = "",
+                       .tipo_unidad_adi = "1", .estado = "0", .entrada = "0", .numlin = "1", .nota_venta = "912005",
+                       .codigo_articulo = "DOC-6", .cantidad_kilos = "100", .cantidad_adi = "50", .costo = "2.5"}
+                   libe.Grabar_Enc()
+                   libe.Grabar_Det()
+                   Dim entrada As New ClsDetalle(StrCon) With {.numinv = "912004", .numlin = "1", .codbod = "1", .boddes = "0",
+                       .codfam = "F", .codsub = "S", .codart = "A6", .nomart = "ARTICULO", .codbus = "DOC-6", .coduni = "1",
+                       .cantidad = "50", .salcan = "50", .unialt = "0", .canalt = "0", .preuni = "0", .pretot = 0, .costo = "0",
+                       .glolin = " ", .fecent = "15-12-2026", .fecdoc = "15-12-2026", .numlinorden = "0", .docref = "0"}
+                   entrada.Grabar_Detalle()
+                   libe.entrada = "912004"
+                   libe.fecha_recepcion = "15-12-2026"
+                   libe.Grabar_Entrada()
+                   Assert.True(libe.MarcaImpreso())
+                   leida.BuscaLiberacion()
+                   leida.Leer()
+                   entrada.preuni = CStr(CDec(leida.costo_tot_kg) / CDec(leida.cantidad_adi)).Replace(",", ".")
+                   Assert.True(entrada.ActualizaEntrada())
+                   ultima.UltimoDocto()
+               End Sub)
+        Assert.Equal("912004", leida.nument)
+        Assert.Equal("BODEGA PRINCIPAL", leida.nombod)
+        Assert.Equal("S", leida.impreso)
+        Assert.Equal(50D, Stock(1, "DOC-6"))
+        Assert.Equal(5D, CDec(BaseDatos.Valor("SELECT preuni FROM invDetalle WHERE coddoc = 1 AND numinv = 912004 AND numlin = 1")))
+        Assert.Equal(CStr(BaseDatos.Valor("SELECT MAX(numdoc) FROM DalraLio..Liberacion_Enc")), ultima.numdoc)
+
+        Correr(Sub()
+                   Dim libe As New ClsLiberacion(StrCon) With {.numdoc = "912004"}
+                   libe.Leer()
+                   Assert.True(libe.DesMarcaImpreso())
+                   Assert.True(libe.Borrar_Doc())
+               End Sub)
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM DalraLio..Liberacion_Det WHERE numdoc = 912004")))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM DalraLio..Liberacion_Enc WHERE numdoc = 912004")))
+    End Sub
+
+    ''' <summary>
+    ''' An order note of 10 units is partly delivered by one document (state 2) and completed by
+    ''' another (state 3); its references are found by article and by document, one is removed, and
+    ''' the note is closed, printed and deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaNotaDePedidoSeEntregaPorPartesYSeCierra()
+        Dim leida As New ClsPedido(StrCon) With {.coddoc = "2", .numdoc = "912005"}
+        Dim ultima As New ClsPedido(StrCon) With {.coddoc = "2"}
+        Dim parcial, completa As Integer
+        Dim porArticulo As New ClsPedido(StrCon) With {.cod_articulo = "DOC-7", .tip_ref = "33", .num_ref = "912002"}
+        Dim porDocumento As New ClsPedido(StrCon) With {.tip_ref = "52", .num_ref = "912006"}
+        Correr(Sub()
+                   Dim nota As New ClsPedido(StrCon) With {.coddoc = "2", .numdoc = "912005", .fecha_ingreso = "14-12-2026",
+                       .cliente = "76543210", .sucursal = "1", .vendedor = "1", .cod_articulo = "DOC-7", .cantidad = "10", .precio = "1500",
+                       .cantidad_dias = "30", .descuentoglo = "0", .poriva = "19", .estado = "1", .FechaValidez = "31-12-2026",
+                       .fechatermino = "31-12-2026", .numlin = "1", .nomart = "ARTICULO"}
+                   Assert.True(nota.Grabar())
+                   nota.Grabar_Detalle()
+                   Assert.True(nota.MarcaImpreso())
+                   ultima.UltimoDocto()
+                   leida.Leer()
+                   Dim entrega As New ClsPedido(StrCon) With {.numdoc = "912005", .cod_articulo = "DOC-7", .tip_ref = "33",
+                       .num_ref = "912002", .cantidad_des = "4", .fechaentrega = "15-12-2026", .dirdes = ""}
+                   Assert.True(entrega.Graba_Referencia())
+                   parcial = entrega.ActualizaEstadoNP()
+                   Dim resto As New ClsPedido(StrCon) With {.coddoc = "2", .numdoc = "912005", .cod_articulo = "DOC-7",
+                       .cantidad = "6", .tip_ref = "52", .num_ref = "912006"}
+                   Assert.True(resto.ActualizaCantReferencia())
+                   completa = resto.ActualizaEstadoNP()
+                   porArticulo.LeerRef()
+                   porDocumento.DocRef()
+                   Assert.True(resto.EliminaReferencia(52, 912006))
+                   nota.estado = "4"
+                   nota.motivo = "CERRADA"
+                   Assert.True(nota.Cerrar())
+               End Sub)
+        Assert.Equal("76543210", leida.cliente)
+        Assert.Equal("S", leida.impreso)
+        Assert.Equal(CStr(BaseDatos.Valor("SELECT MAX(numdoc) FROM CotNotaPedido WHERE coddoc = 2")), ultima.numdoc)
+        Assert.Equal(2, parcial)
+        Assert.Equal(3, completa)
+        Assert.Equal("912005", porArticulo.numdoc)
+        Assert.Equal("912005", porDocumento.numdoc)
+        Assert.Equal(4D, CDec(BaseDatos.Valor("SELECT SUM(Cantidad) FROM cotReferencias WHERE Num_NP = 912005")))
+        Assert.Equal("CERRADA", BaseDatos.Valor("SELECT Motivo FROM CotNotaPedido WHERE coddoc = 2 AND numdoc = 912005 AND estado = 4"))
+
+        Correr(Sub()
+                   Dim nota As New ClsPedido(StrCon) With {.coddoc = "2", .numdoc = "912005", .tipo_eliminacion = "0"}
+                   nota.Leer()
+                   Assert.True(nota.Borrar())
+               End Sub)
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM CotNotaPedido_Detalle WHERE coddoc = 2 AND numdoc = 912005")))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM CotNotaPedido WHERE coddoc = 2 AND numdoc = 912005")))
+        BaseDatos.Ejecutar("DELETE FROM cotReferencias WHERE Num_NP = 912005")
+    End Sub
+
+    ''' <summary>
+    ''' The inventory and plant parameters saved are read back, and a year's periods are inserted
+    ''' the first time and updated after.
+    ''' </summary>
+    <Fact>
+    Public Sub LosParametrosGrabadosSeLeenDeVuelta()
+        Dim inv As New ParametrosInv(StrCon), periodo As New ParametrosInv(StrCon) With {.año = "2031"}
+        Dim ped As New ParametrosPed(StrCon)
+        Dim habia As Boolean
+        Correr(Sub()
+                   Assert.True(inv.Leer())
+                   inv.coment = "CIERRE DOC"
+                   inv.Grabar()
+                   habia = periodo.Leer_Periodo()
+                   For Each mes In {"mes01", "mes02", "mes03", "mes04", "mes05", "mes06", "mes07", "mes08", "mes09", "mes10", "mes11", "mes12"}
+                       CallByName(periodo, mes, CallType.Let, "1")
+                   Next
+                   periodo.Grabar_Periodo()
+                   periodo = New ParametrosInv(StrCon) With {.año = "2031"}
+                   periodo.Leer_Periodo()
+                   periodo.mes12 = "0"
+                   periodo.Grabar_Periodo()
+                   inv = New ParametrosInv(StrCon)
+                   inv.Leer()
+                   Assert.True(ped.Leer())
+                   ped.corre_liberacion = "77"
+                   ped.GrabarFolio()
+                   ped.corre_notapedido = "12"
+                   ped.tf15_fea = "1.5"
+                   ped.Grabar()
+                   ped = New ParametrosPed(StrCon)
+                   ped.Leer()
+               End Sub)
+        Assert.False(habia)
+        Assert.Equal("CIERRE DOC", inv.coment)
+        Assert.Equal(19L, inv.moniva)
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT mes12 FROM InvPeriodos WHERE año = 2031")))
+        Assert.Equal(1, CInt(BaseDatos.Valor("SELECT mes11 FROM InvPeriodos WHERE año = 2031")))
+        Assert.Equal("77", ped.corre_liberacion)
+        Assert.Equal("12", ped.corre_notapedido)
+        Assert.Equal(1.5D, CDec(ped.tf15_fea))
+        BaseDatos.Ejecutar("DELETE FROM InvPeriodos WHERE año = 2031")
+    End Sub
+
 End Class
