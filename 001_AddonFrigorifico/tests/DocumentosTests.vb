@@ -84,6 +84,41 @@ Public Class DocumentosTests
     End Sub
 
     ''' <summary>
+    ''' A production order (type 6) moves no stock; an entry received against it lowers the order
+    ''' line's pending quantity; a transfer (type 3) moves stock from codbod to boddes and its
+    ''' deletion moves it back.
+    ''' </summary>
+    <Fact>
+    Public Sub LaOrdenNoMueveStockYElTraspasoPasaDeBodegaABodega()
+        BaseDatos.Ejecutar("DELETE FROM InvStock WHERE codbus = 'DOC-8'")
+        Dim pendiente As New ClsDetalleInv(StrCon) With {.docref = "912007", .codbus = "DOC-8"}
+        Dim enDestino As Decimal
+        Correr(Sub()
+                   MdlVariables.codigodoc = "6"
+                   LineaInv("912007", 1, "DOC-8", "8").Grabar_Detalle()
+                   Assert.Equal(0D, Stock(1, "DOC-8"))
+                   MdlVariables.codigodoc = "1"
+                   Dim recibida As New ClsDetalle(StrCon) With {.numinv = "912007", .numlin = "1", .codbod = "1", .boddes = "0",
+                       .codfam = "F", .codsub = "S", .codart = "A8", .nomart = "ARTICULO", .codbus = "DOC-8", .coduni = "1",
+                       .cantidad = "5", .salcan = "5", .unialt = "0", .canalt = "0", .preuni = "0", .pretot = 0, .costo = "0",
+                       .glolin = " ", .fecent = "15-12-2026", .fecdoc = "15-12-2026", .numlinorden = "1", .docref = "912007"}
+                   recibida.Grabar_Detalle()
+                   pendiente.Busca_Articulo_Orden()
+                   MdlVariables.codigodoc = "3"
+                   LineaInv("912007", 1, "DOC-8", "2").Grabar_Detalle()
+                   enDestino = Stock(2, "DOC-8")
+                   Dim traspaso As New ClsDetalleInv(StrCon) With {.numinv = "912007", .codbod = "1", .boddes = "2"}
+                   traspaso.Borrar_Detalle()
+                   MdlVariables.codigodoc = "6"
+                   traspaso.Borrar_Detalle()
+               End Sub)
+        Assert.Equal(3D, CDec(pendiente.salcan))
+        Assert.Equal(2D, enDestino)
+        Assert.Equal(5D, Stock(1, "DOC-8"))
+        Assert.Equal(0D, Stock(2, "DOC-8"))
+    End Sub
+
+    ''' <summary>
     ''' An invoice (header in ventas, two lines) lowers the stock and is read back; printed and
     ''' unprinted; voided, it gives the stock back once, so deleting it afterwards moves nothing.
     ''' </summary>
