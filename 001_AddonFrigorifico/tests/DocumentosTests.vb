@@ -50,7 +50,7 @@ Public Class DocumentosTests
                        .estado = "0", .grudoc = "50"}
                    Assert.True(enc.Grabar(1, 0))
                    LineaInv("912001", 1, "DOC-1", "5").Grabar_Detalle()
-                   LineaInv("912001", 2, "DOC-2", "10,5".Replace(",", ".")).Grabar_Detalle()
+                   LineaInv("912001", 2, "DOC-2", "10.5").Grabar_Detalle()
                    leido = New ClsEncabezadoInv(StrCon) With {.numinv = "912001"}
                    leido.Leer()
                    saldo.Busca_Articulo_Bodega()
