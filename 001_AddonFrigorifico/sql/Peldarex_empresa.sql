@@ -753,8 +753,908 @@ END
 GO
 
 -- Inventory documents, stock and periods.
+CREATE TABLE InvBodega (
+    codbod int NOT NULL PRIMARY KEY,
+    nombod varchar(50) NULL
+)
+GO
+INSERT INTO InvBodega (codbod, nombod) VALUES (1, 'BODEGA PRINCIPAL')
+INSERT INTO InvBodega (codbod, nombod) VALUES (2, 'CAMARA DE FRIO')
+GO
+
+-- Stock of each article (codbus) in each warehouse, moved by the inventory and sales document lines.
+CREATE TABLE InvStock (
+    codbod int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    stock decimal(18,4) NULL DEFAULT 0,
+    PRIMARY KEY (codbod, codbus)
+)
+GO
+
+-- Inventory settings: one row.
+CREATE TABLE InvParametros (
+    larfam varchar(10) NULL,
+    larsub varchar(10) NULL,
+    larart varchar(10) NULL,
+    manejaitem int NULL,
+    conventa int NULL,
+    moniva int NULL,
+    cenxdetalle int NULL,
+    modfecha int NULL,
+    validaoc int NULL,
+    año int NULL,
+    fecha varchar(10) NULL,
+    coment varchar(250) NULL,
+    version varchar(20) NULL,
+    firma1nombre varchar(100) NULL,
+    firma1cargo varchar(100) NULL,
+    firma1email varchar(100) NULL,
+    firma2nombre varchar(100) NULL,
+    firma2cargo varchar(100) NULL,
+    firma2email varchar(100) NULL,
+    cuerpomailOC varchar(2000) NULL,
+    ctaexistencia varchar(20) NULL
+)
+GO
+INSERT INTO InvParametros (larfam, larsub, larart, manejaitem, conventa, moniva, cenxdetalle, modfecha, validaoc, año, fecha, coment, version, firma1nombre, firma1cargo, firma1email, firma2nombre, firma2cargo, firma2email, cuerpomailOC, ctaexistencia)
+VALUES ('2', '2', '4', 0, 0, 19, 0, 1, 0, 2026, '01-01-2026', '', '1.0', '', '', '', '', '', '', '', '')
+GO
+
+-- Months of each year (1 = open).
+CREATE TABLE InvPeriodos (
+    año int NOT NULL PRIMARY KEY,
+    mes01 int NULL, mes02 int NULL, mes03 int NULL, mes04 int NULL, mes05 int NULL, mes06 int NULL,
+    mes07 int NULL, mes08 int NULL, mes09 int NULL, mes10 int NULL, mes11 int NULL, mes12 int NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL
+)
+GO
+INSERT INTO InvPeriodos (año, mes01, mes02, mes03, mes04, mes05, mes06, mes07, mes08, mes09, mes10, mes11, mes12, loging, fecing)
+VALUES (2026, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 'ADMIN', GETDATE())
+GO
+
+-- Moves the stock by the lines of document (@coddoc, @numinv) (line @numlin, or all lines when 0):
+-- @signo times the quantity in the line's warehouse and, for a transfer (@traspaso = 1), the opposite in boddes.
+CREATE PROCEDURE sp_InvMueve_Stock
+    @coddoc int,
+    @numinv int,
+    @numlin int,
+    @signo int,
+    @traspaso int = 0
+AS
+BEGIN
+    INSERT INTO InvStock (codbod, codbus, stock)
+    SELECT DISTINCT d.codbod, d.codbus, 0 FROM invDetalle d
+    WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+      AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.codbod AND s.codbus = d.codbus)
+    UPDATE InvStock
+    SET    stock = stock + @signo * (SELECT SUM(d.cantidad) FROM invDetalle d
+                                     WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                       AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    WHERE  EXISTS (SELECT 1 FROM invDetalle d WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                     AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    IF @traspaso = 1
+    BEGIN
+        INSERT INTO InvStock (codbod, codbus, stock)
+        SELECT DISTINCT d.boddes, d.codbus, 0 FROM invDetalle d
+        WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+          AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.boddes AND s.codbus = d.codbus)
+        UPDATE InvStock
+        SET    stock = stock - @signo * (SELECT SUM(d.cantidad) FROM invDetalle d
+                                         WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                           AND d.boddes = InvStock.codbod AND d.codbus = InvStock.codbus)
+        WHERE  EXISTS (SELECT 1 FROM invDetalle d WHERE d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                         AND d.boddes = InvStock.codbod AND d.codbus = InvStock.codbus)
+    END
+END
+GO
+
+-- Saves one inventory document header (a new one, or over the stored one keeping its creation and closing data).
+CREATE PROCEDURE sp_InvGrabar_Encabezado_N
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @subtotaladi decimal(18,2), @descuentosadi decimal(18,2), @recargosadi decimal(18,2), @netoadi decimal(18,2), @ivaadi decimal(18,2), @totaladi decimal(18,2),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @tipo int = 0, @marcaexento int = 0, @item int = 0
+AS
+BEGIN
+    DECLARE @cerrado int, @motivo varchar(250)
+    SET @cerrado = ISNULL((SELECT cerrado FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), 0)
+    SET @motivo = (SELECT motivoCierre FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv)
+    SET @loging = ISNULL((SELECT loging FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), @loging)
+    SET @fecing = ISNULL((SELECT fecing FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv), @fecing)
+    DELETE invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+    INSERT INTO invEncabezado (coddoc, numinv, numleg, fecdoc, fecven, rutcte, tipref1, docref1, tipref2, docref2, tipref3, docref3,
+        codmon, monpar, codbod, boddes, codcen, flgimp, glosa, gloser, subtotal, descuentos, recargos, neto, iva, total, cantidad_total,
+        subtotaladi, descuentosadi, recargosadi, netoadi, ivaadi, totaladi, estado, codpag, plapag, codlis, coment, codsuc, codcon, conpro,
+        exento, loging, fecing, logmod, fecmod, bodori, desori, tipo, item, cerrado, motivoCierre, marcaexento)
+    VALUES (@coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        @subtotaladi, @descuentosadi, @recargosadi, @netoadi, @ivaadi, @totaladi, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, @tipo, @item, @cerrado, @motivo, @marcaexento)
+END
+GO
+
+-- Purchase orders: the N header without its tail.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_OC
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @subtotaladi decimal(18,2), @descuentosadi decimal(18,2), @recargosadi decimal(18,2), @netoadi decimal(18,2), @ivaadi decimal(18,2), @totaladi decimal(18,2),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        @subtotaladi, @descuentosadi, @recargosadi, @netoadi, @ivaadi, @totaladi, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori
+GO
+
+-- Entries (tail: tipo): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_A
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @tipo int = 0
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, @tipo, 0
+GO
+
+-- Exits (tail: item): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_R
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int,
+    @item int = 0
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, 0, 0, @item
+GO
+
+-- Transfers (no tail): the N header without the additional-tax totals.
+CREATE PROCEDURE sp_InvGrabar_Encabezado_T
+    @coddoc int, @numinv int, @numleg int, @fecdoc datetime, @fecven datetime, @rutcte int,
+    @tipref1 int, @docref1 int, @tipref2 int, @docref2 int, @tipref3 int, @docref3 int,
+    @codmon int, @monpar decimal(18,6), @codbod int, @boddes int, @codcen int,
+    @flgimp varchar(1), @glosa varchar(250), @gloser varchar(250),
+    @subtotal decimal(18,2), @descuentos decimal(18,2), @recargos decimal(18,2), @neto decimal(18,2), @iva decimal(18,2), @total decimal(18,2),
+    @cantidad_total decimal(18,4),
+    @estado int, @codpag int, @plapag int, @codlis int, @coment varchar(250), @codsuc int, @codcon int, @conpro int, @exento decimal(18,2),
+    @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime, @bodori int, @desori int
+AS
+    EXEC sp_InvGrabar_Encabezado_N @coddoc, @numinv, @numleg, @fecdoc, @fecven, @rutcte, @tipref1, @docref1, @tipref2, @docref2, @tipref3, @docref3,
+        @codmon, @monpar, @codbod, @boddes, @codcen, @flgimp, @glosa, @gloser, @subtotal, @descuentos, @recargos, @neto, @iva, @total, @cantidad_total,
+        0, 0, 0, 0, 0, 0, @estado, @codpag, @plapag, @codlis, @coment, @codsuc, @codcon, @conpro,
+        @exento, @loging, @fecing, @logmod, @fecmod, @bodori, @desori, 0, 0
+GO
+
+-- Saves one inventory document line; the N lines move no stock. The stored line of that number, if any,
+-- gives its stock back first. @signo/@traspaso are the stock rule of the A, R and T procedures that call this.
+CREATE PROCEDURE sp_InvGrabar_Detalle_N
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @preuniadi decimal(18,6), @pretotadi decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @signo int = 0, @traspaso int = 0
+AS
+BEGIN
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, @numlin, -@signo, @traspaso
+    DELETE invDetalle WHERE coddoc = @coddoc AND numinv = @numinv AND numlin = @numlin
+    INSERT INTO invDetalle (coddoc, numinv, numlin, loging, fecing, logmod, fecmod, codbod, boddes, codfam, codsub, codart, nomart, codbus,
+        coduni, cantidad, salcan, unialt, canalt, preuni, pretot, preuniadi, pretotadi, glolin, costo, fecent, fecdoc, numlinorden)
+    VALUES (@coddoc, @numinv, @numlin, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @codfam, @codsub, @codart, @nomart, @codbus,
+        @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @preuniadi, @pretotadi, @glolin, @costo, @fecent, @fecdoc, @numlinorden)
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, @numlin, @signo, @traspaso
+END
+GO
+
+-- Entries: the quantity goes into the warehouse.
+CREATE PROCEDURE sp_InvGrabar_Detalle_A
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, 1, 0
+GO
+
+-- Exits: the quantity leaves the warehouse.
+CREATE PROCEDURE sp_InvGrabar_Detalle_R
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, -1, 0
+GO
+
+-- Transfers: the quantity goes from codbod to boddes.
+CREATE PROCEDURE sp_InvGrabar_Detalle_T
+    @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2),
+    @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6), @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_InvGrabar_Detalle_N @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub, @codart, @nomart,
+        @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, 0, 0,
+        @codbod2, @boddes2, @glolin, @costo, @fecent, @fecdoc, @numlinorden, -1, 1
+GO
+
+-- Deletes a document's lines; the N documents give no stock back. @tipo_anu: 0 deletes the header too,
+-- 1 voids it (header kept with estado 2), 2 deletes only the lines (to save them again).
+CREATE PROCEDURE sp_InvBorrar_Documento_N
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0,
+    @signo int = 0, @traspaso int = 0
+AS
+BEGIN
+    IF @signo <> 0
+        EXEC sp_InvMueve_Stock @coddoc, @numinv, 0, @signo, @traspaso
+    DELETE invDetalle WHERE coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 0
+        DELETE invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 1
+        UPDATE invEncabezado SET estado = 2 WHERE coddoc = @coddoc AND numinv = @numinv
+END
+GO
+
+-- Deleting an exit puts its quantities back into the warehouse.
+CREATE PROCEDURE sp_InvBorrar_Documento_A
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 1, 0
+GO
+
+-- Deleting an entry takes its quantities out of the warehouse.
+CREATE PROCEDURE sp_InvBorrar_Documento_R
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, -1, 0
+GO
+
+-- Deleting a transfer moves its quantities back from boddes to codbod.
+CREATE PROCEDURE sp_InvBorrar_Documento_T
+    @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_InvBorrar_Documento_N @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 1, 1
+GO
+
+CREATE PROCEDURE sp_InvEncabezado_Sel
+    @coddoc int,
+    @numinv int
+AS
+    SELECT * FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv
+GO
+
+CREATE PROCEDURE sp_InvEncabezado_SelOrden
+    @coddoc int,
+    @numinv int,
+    @rutcte int = 0
+AS
+    SELECT * FROM invEncabezado WHERE coddoc = @coddoc AND numinv = @numinv AND (rutcte = @rutcte OR @rutcte = 0)
+GO
+
+-- The highest number stored for the document type (0 when none).
+CREATE PROCEDURE sp_InvUltimo_Docto
+    @coddoc int
+AS
+    SELECT ISNULL(MAX(numinv), 0) AS numinv FROM invEncabezado WHERE coddoc = @coddoc
+GO
+
+-- Stock of an article in a warehouse.
+CREATE PROCEDURE sp_InvSaldo_Art_Bodega
+    @codbod int,
+    @codbus varchar(30)
+AS
+    SELECT stock AS saltot FROM InvStock WHERE codbod = @codbod AND codbus = @codbus
+GO
+
+-- Quantity still pending of an article in production order @docref.
+CREATE PROCEDURE sp_InvSaldo_Art_Orden
+    @docref int,
+    @codbus varchar(30)
+AS
+    SELECT salcan FROM invDetalle WHERE coddoc = 6 AND numinv = @docref AND codbus = @codbus ORDER BY numlin
+GO
+
+-- A line received against an order (@coddoc 6 or 8, number @docref) lowers the order line's pending quantity.
+CREATE PROCEDURE sp_invActualiza_Salcan
+    @coddoc int,
+    @docref int,
+    @codbus varchar(30),
+    @cantidad decimal(18,4),
+    @numlinorden int = 0
+AS
+    UPDATE invDetalle SET salcan = salcan - @cantidad
+    WHERE coddoc = @coddoc AND numinv = @docref AND codbus = @codbus AND (numlin = @numlinorden OR @numlinorden = 0)
+GO
+
+-- Price of an article: the last one the account @rutcte was given for it, else the article's list price.
+CREATE PROCEDURE sp_InvBuscaPrecio
+    @codbus varchar(30),
+    @rutcte int = 0
+AS
+    IF @rutcte <> 0 AND EXISTS (SELECT 1 FROM invDetalle d INNER JOIN invEncabezado e ON e.coddoc = d.coddoc AND e.numinv = d.numinv
+                                WHERE d.codbus = @codbus AND e.rutcte = @rutcte)
+        SELECT TOP 1 d.preuni FROM invDetalle d INNER JOIN invEncabezado e ON e.coddoc = d.coddoc AND e.numinv = d.numinv
+        WHERE d.codbus = @codbus AND e.rutcte = @rutcte ORDER BY e.fecdoc DESC, e.numinv DESC
+    ELSE
+        SELECT precio AS preuni FROM InvArticulos WHERE codbus = @codbus
+GO
+
+-- The document that consumed request (coddoc 8) @numsol.
+CREATE PROCEDURE sp_InvBuscaSolicitudenConsumo
+    @numsol int
+AS
+    SELECT numinv FROM invEncabezado
+    WHERE coddoc <> 8 AND ((tipref1 = 8 AND docref1 = @numsol) OR (tipref2 = 8 AND docref2 = @numsol) OR (tipref3 = 8 AND docref3 = @numsol))
+GO
+
+-- The request (coddoc 8) made for order note @numdoc.
+CREATE PROCEDURE sp_invBuscaPedidoenSolicitud
+    @numdoc int
+AS
+    SELECT numinv FROM invEncabezado WHERE coddoc = 8 AND (docref1 = @numdoc OR docref2 = @numdoc OR docref3 = @numdoc)
+GO
+
+-- Print mark of an inventory document.
+CREATE PROCEDURE sp_VenMarca_Impreso
+    @coddoc int,
+    @grudoc int,
+    @numinv int,
+    @flgimp varchar(1)
+AS
+    UPDATE invEncabezado SET flgimp = @flgimp WHERE coddoc = @coddoc AND numinv = @numinv
+GO
+
+-- An inventory document with its account, as the signed document shows it.
+CREATE PROCEDURE sp_Vendocumento_signature_enc
+    @coddoc int,
+    @grudoc int,
+    @numinv int
+AS
+    SELECT @coddoc AS codsii, e.fecdoc, e.codpag, e.fecven, e.rutcte, c.digcte, c.nomcte, c.girocte AS gircte, c.dircte AS dirsuc,
+           e.subtotal, e.exento, e.descuentos, e.total, e.iva, e.coment,
+           e.tipref1, e.docref1, NULL AS fecref1, e.tipref2, e.docref2, NULL AS fecref2, e.tipref3, e.docref3, NULL AS fecref3,
+           0 AS motivo, (SELECT moniva FROM InvParametros) AS maniva, e.neto
+    FROM invEncabezado e LEFT JOIN conCtacte c ON c.rutcte = e.rutcte
+    WHERE e.coddoc = @coddoc AND e.numinv = @numinv
+GO
 
 -- Sales documents and order notes.
+-- Sales document lines. signo is the stock each unit of the line moved in codbod (1 in, -1 out, 0 none).
+CREATE TABLE venDetalle (
+    grudoc int NOT NULL,
+    coddoc int NOT NULL,
+    numinv int NOT NULL,
+    numlin int NOT NULL,
+    codfam varchar(10) NULL,
+    codsub varchar(10) NULL,
+    codart varchar(20) NULL,
+    nomart varchar(100) NULL,
+    codbus varchar(30) NULL,
+    coduni int NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    salcan decimal(18,4) NULL DEFAULT 0,
+    unialt int NULL,
+    canalt decimal(18,4) NULL DEFAULT 0,
+    preuni decimal(18,6) NULL DEFAULT 0,
+    pretot decimal(18,2) NULL DEFAULT 0,
+    preuniadi decimal(18,6) NULL DEFAULT 0,
+    pretotadi decimal(18,2) NULL DEFAULT 0,
+    codbod int NULL,
+    boddes int NULL,
+    glolin varchar(250) NULL,
+    costo decimal(18,6) NULL DEFAULT 0,
+    fecent datetime NULL,
+    fecdoc datetime NULL,
+    numlinorden int NULL,
+    porcdescuento decimal(18,4) NULL DEFAULT 0,
+    descuento decimal(18,2) NULL DEFAULT 0,
+    porcadicional decimal(18,4) NULL DEFAULT 0,
+    adicional decimal(18,2) NULL DEFAULT 0,
+    codcen int NULL,
+    codana int NULL,
+    tip_adicional int NULL,
+    codloc int NULL,
+    preunibruto decimal(18,6) NULL DEFAULT 0,
+    np int NULL,
+    saldoGral decimal(18,4) NULL,
+    stockGral decimal(18,4) NULL,
+    fechacosto datetime NULL,
+    costoBodega decimal(18,6) NULL,
+    stockBodega decimal(18,4) NULL,
+    idlinea varchar(50) NULL,
+    imp_base decimal(18,2) NULL,
+    imp_variable decimal(18,2) NULL,
+    signo int NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL,
+    fecmod datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (grudoc, coddoc, numinv, numlin)
+)
+GO
+
+-- Moves the stock by what the lines of a sales document moved (line @numlin, or all when 0): @factor 1 applies it, -1 gives it back.
+CREATE PROCEDURE sp_VenMueve_Stock
+    @grudoc int,
+    @coddoc int,
+    @numinv int,
+    @numlin int,
+    @factor int
+AS
+BEGIN
+    INSERT INTO InvStock (codbod, codbus, stock)
+    SELECT DISTINCT d.codbod, d.codbus, 0 FROM venDetalle d
+    WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0) AND d.signo <> 0
+      AND NOT EXISTS (SELECT 1 FROM InvStock s WHERE s.codbod = d.codbod AND s.codbus = d.codbus)
+    UPDATE InvStock
+    SET    stock = stock + @factor * (SELECT SUM(d.signo * d.cantidad) FROM venDetalle d
+                                      WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv AND (d.numlin = @numlin OR @numlin = 0)
+                                        AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+    WHERE  EXISTS (SELECT 1 FROM venDetalle d WHERE d.grudoc = @grudoc AND d.coddoc = @coddoc AND d.numinv = @numinv
+                     AND (d.numlin = @numlin OR @numlin = 0) AND d.signo <> 0 AND d.codbod = InvStock.codbod AND d.codbus = InvStock.codbus)
+END
+GO
+
+-- Saves one sales line ("=": no stock moved). A stored line of that number gives its stock back first;
+-- @saltarstock = 1 (a document made from a dispatch guide) moves none. @signo is the rule of the A and R procedures.
+CREATE PROCEDURE sp_VenGrabar_Detalle_N
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4) = 0, @descuento decimal(18,2) = 0, @porcadicional decimal(18,4) = 0, @adicional decimal(18,2) = 0,
+    @codcen int = 0, @codana int = 0, @tip_adicional int = 0, @saltarstock int = 0, @codloc int = 0, @preunibruto decimal(18,6) = 0,
+    @np int = 0, @saldoGral decimal(18,4) = 0, @stockGral decimal(18,4) = 0, @fechacosto datetime = NULL, @costoBodega decimal(18,6) = 0,
+    @stockBodega decimal(18,4) = 0, @idlinea varchar(50) = '', @imp_base decimal(18,2) = 0, @imp_variable decimal(18,2) = 0,
+    @signo int = 0
+AS
+BEGIN
+    IF @saltarstock = 1
+        SET @signo = 0
+    EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, @numlin, -1
+    DELETE venDetalle WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv AND numlin = @numlin
+    INSERT INTO venDetalle (grudoc, coddoc, numinv, numlin, codfam, codsub, codart, nomart, codbus, coduni, cantidad, salcan, unialt, canalt,
+        preuni, pretot, codbod, boddes, glolin, costo, fecent, fecdoc, numlinorden, porcdescuento, descuento, porcadicional, adicional,
+        codcen, codana, tip_adicional, codloc, preunibruto, np, saldoGral, stockGral, fechacosto, costoBodega, stockBodega, idlinea,
+        imp_base, imp_variable, signo, loging, fecing, logmod, fecmod)
+    VALUES (@grudoc, @coddoc, @numinv, @numlin, @codfam, @codsub, @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt,
+        @preuni, @pretot, @codbod, @boddes, @glolin, @costo, @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional,
+        @codcen, @codana, @tip_adicional, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, @signo, @loging, @fecing, @logmod, @fecmod)
+    EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, @numlin, 1
+END
+GO
+
+-- "+": the quantity goes into the warehouse.
+CREATE PROCEDURE sp_VenGrabar_Detalle_A
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @porcadicional decimal(18,4), @adicional decimal(18,2),
+    @codcen int, @codana int, @tip_adicional int, @saltarstock int, @codloc int, @preunibruto decimal(18,6),
+    @np int, @saldoGral decimal(18,4), @stockGral decimal(18,4), @fechacosto datetime, @costoBodega decimal(18,6),
+    @stockBodega decimal(18,4), @idlinea varchar(50), @imp_base decimal(18,2), @imp_variable decimal(18,2)
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional, @codcen, @codana, @tip_adicional,
+        @saltarstock, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, 1
+GO
+
+-- The same line saved by ClsDetDoc (its first 29 arguments).
+CREATE PROCEDURE sp_Grabar_Detalle_A
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, NULL, 0, 0, '', 0, 0, 1
+GO
+
+-- Any other operation (a sale): the quantity leaves the warehouse.
+CREATE PROCEDURE sp_VenGrabar_Detalle_R
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int,
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @porcadicional decimal(18,4), @adicional decimal(18,2),
+    @codcen int, @codana int, @tip_adicional int, @saltarstock int, @codloc int, @preunibruto decimal(18,6),
+    @np int, @saldoGral decimal(18,4), @stockGral decimal(18,4), @fechacosto datetime, @costoBodega decimal(18,6),
+    @stockBodega decimal(18,4), @idlinea varchar(50), @imp_base decimal(18,2), @imp_variable decimal(18,2)
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, @porcdescuento, @descuento, @porcadicional, @adicional, @codcen, @codana, @tip_adicional,
+        @saltarstock, @codloc, @preunibruto, @np, @saldoGral, @stockGral, @fechacosto, @costoBodega, @stockBodega, @idlinea,
+        @imp_base, @imp_variable, -1
+GO
+
+-- The same line saved by ClsDetDoc (its first 29 arguments).
+CREATE PROCEDURE sp_Grabar_Detalle_R
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, NULL, 0, 0, '', 0, 0, -1
+GO
+
+CREATE PROCEDURE sp_Grabar_Detalle_N
+    @grudoc int, @coddoc int, @numinv int, @loging varchar(20), @fecing datetime, @logmod varchar(20), @fecmod datetime,
+    @codbod int, @boddes int, @numlin int, @codfam varchar(10), @codsub varchar(10), @codart varchar(20), @nomart varchar(100),
+    @codbus varchar(30), @coduni int, @cantidad decimal(18,4), @salcan decimal(18,4), @unialt int, @canalt decimal(18,4),
+    @preuni decimal(18,6), @pretot decimal(18,2), @codbod2 int, @boddes2 int, @glolin varchar(250), @costo decimal(18,6),
+    @fecent datetime, @fecdoc datetime, @numlinorden int
+AS
+    EXEC sp_VenGrabar_Detalle_N @grudoc, @coddoc, @numinv, @loging, @fecing, @logmod, @fecmod, @codbod, @boddes, @numlin, @codfam, @codsub,
+        @codart, @nomart, @codbus, @coduni, @cantidad, @salcan, @unialt, @canalt, @preuni, @pretot, @codbod2, @boddes2, @glolin, @costo,
+        @fecent, @fecdoc, @numlinorden
+GO
+
+-- Deletes a sales document's lines, giving back the stock they moved (none when @saltarstock = 1).
+-- @tipo_anu: 0 deletes the header too; 1 voids the document (lines and header kept, header estado 2); 2 deletes only the lines.
+CREATE PROCEDURE sp_VenBorrar_Documento_N
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+BEGIN
+    IF @saltarstock = 0
+        EXEC sp_VenMueve_Stock @grudoc, @coddoc, @numinv, 0, -1
+    IF @tipo_anu = 1
+    BEGIN
+        UPDATE venDetalle SET signo = 0 WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+        UPDATE venEncabezado SET estado = 2 WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+    END
+    ELSE
+        DELETE venDetalle WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+    IF @tipo_anu = 0
+        DELETE venEncabezado WHERE grudoc = @grudoc AND coddoc = @coddoc AND numinv = @numinv
+END
+GO
+
+CREATE PROCEDURE sp_VenBorrar_Documento_A
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_VenBorrar_Documento_R
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_VenAnular_Documento
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 1, @saltarstock int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, @saltarstock
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_N
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_A
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Borrar_Documento_R
+    @grudoc int, @coddoc int, @numinv int, @codbod int = 0, @boddes int = 0, @tipo_anu int = 0
+AS
+    EXEC sp_VenBorrar_Documento_N @grudoc, @coddoc, @numinv, @codbod, @boddes, @tipo_anu, 0
+GO
+
+CREATE PROCEDURE sp_Saldo_Art_Bodega
+    @codbod int,
+    @codbus varchar(30)
+AS
+    SELECT stock AS saltot FROM InvStock WHERE codbod = @codbod AND codbus = @codbus
+GO
+
+-- The highest number stored for the sales document type (0 when none).
+CREATE PROCEDURE sp_venUltimo_Docto
+    @coddoc int,
+    @grudoc int
+AS
+    SELECT ISNULL(MAX(numinv), 0) AS numinv FROM venEncabezado WHERE coddoc = @coddoc AND grudoc = @grudoc
+GO
+
+-- Print mark of a sales document ('S' printed, '' not).
+CREATE PROCEDURE sp_Marca_Impreso
+    @coddoc int,
+    @grudoc int,
+    @numinv int,
+    @flgimp varchar(1) = 'S'
+AS
+    UPDATE venEncabezado SET flgimp = @flgimp WHERE coddoc = @coddoc AND grudoc = @grudoc AND numinv = @numinv
+GO
+
+-- Quotes (coddoc 1) and order notes (coddoc 2): header, with the main article.
+CREATE TABLE CotNotaPedido (
+    coddoc int NOT NULL,
+    numdoc int NOT NULL,
+    cotizacion int NULL DEFAULT 0,
+    fecha_ingreso datetime NULL,
+    orden_compra varchar(50) NULL,
+    cliente int NULL,
+    sucursal int NULL,
+    contacto int NULL,
+    dir_des varchar(100) NULL,
+    plazo_entrega varchar(50) NULL,
+    vendedor int NULL,
+    analisis int NULL,
+    comentarios varchar(250) NULL,
+    cod_articulo varchar(30) NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    moneda int NULL,
+    tasa decimal(18,4) NULL,
+    precio decimal(18,6) NULL DEFAULT 0,
+    costo decimal(18,6) NULL DEFAULT 0,
+    forma_pago int NULL,
+    cantidad_dias int NULL,
+    listaprecio int NULL,
+    descuento decimal(18,4) NULL DEFAULT 0,
+    poriva decimal(18,4) NULL DEFAULT 0,
+    estado int NULL DEFAULT 0,
+    impreso varchar(1) NULL,
+    fecha_validez datetime NULL,
+    codloc int NULL,
+    codbod int NULL,
+    com_des varchar(50) NULL,
+    ciu_des varchar(50) NULL,
+    exento int NULL DEFAULT 0,
+    mon_iva decimal(18,2) NULL DEFAULT 0,
+    mon_exento decimal(18,2) NULL DEFAULT 0,
+    totimpadi decimal(18,2) NULL DEFAULT 0,
+    fecha_termino datetime NULL,
+    Motivo varchar(250) NULL,
+    tipoVenta int NULL DEFAULT 0,
+    desde_Cotizacion int NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL,
+    fecmod datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (coddoc, numdoc)
+)
+GO
+
+CREATE TABLE CotNotaPedido_Detalle (
+    coddoc int NOT NULL,
+    numdoc int NOT NULL,
+    numlin int NOT NULL,
+    cod_articulo varchar(30) NULL,
+    cantidad decimal(18,4) NULL DEFAULT 0,
+    precio decimal(18,6) NULL DEFAULT 0,
+    porcdescuento decimal(18,4) NULL DEFAULT 0,
+    descuento decimal(18,2) NULL DEFAULT 0,
+    prelis decimal(18,6) NULL DEFAULT 0,
+    glosa varchar(250) NULL,
+    canalt decimal(18,4) NULL DEFAULT 0,
+    porcadicional decimal(18,4) NULL DEFAULT 0,
+    adicional decimal(18,2) NULL DEFAULT 0,
+    codcen int NULL,
+    codana int NULL,
+    tip_adicional int NULL,
+    fechaentrega datetime NULL,
+    fechatermino datetime NULL,
+    dirdes varchar(100) NULL,
+    nomart varchar(100) NULL,
+    PRIMARY KEY (coddoc, numdoc, numlin)
+)
+GO
+
+-- What each document (Tip_ref = its SII code, Num_ref = its number) delivered of an order note's article.
+CREATE TABLE cotReferencias (
+    Num_NP int NOT NULL,
+    Cod_bus varchar(30) NOT NULL,
+    Tip_ref int NOT NULL,
+    Num_ref int NOT NULL,
+    Cantidad decimal(18,4) NULL DEFAULT 0,
+    Fecha_Entrega datetime NULL,
+    Dirdes varchar(100) NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE()
+)
+GO
+
+-- Texts of the printed quote: one row.
+CREATE TABLE cotParametros (
+    coment varchar(250) NULL,
+    nombre_iso_cot varchar(50) NULL,
+    version_iso_cot varchar(20) NULL,
+    ultactualizacion varchar(20) NULL
+)
+GO
+INSERT INTO cotParametros (coment, nombre_iso_cot, version_iso_cot, ultactualizacion) VALUES ('', 'COTIZACION', '1', '01-01-2026')
+GO
+
+-- A quote or order note with each of its lines and the quantity still to deliver (saldo).
+-- @cliente and @estado filter when not 0; the other arguments are not used.
+CREATE PROCEDURE sp_CotNotaPedido_Sel
+    @coddoc int, @numdoc int, @cliente int = 0, @p4 int = 0, @p5 int = 0, @p6 varchar(20) = '', @p7 int = 0, @estado int = 0
+AS
+    SELECT n.*, l.numlin, l.cod_articulo AS cod_articulo_lin, l.cantidad AS cantidad_lin, l.precio AS precio_lin, l.nomart,
+           l.cantidad - ISNULL((SELECT SUM(r.Cantidad) FROM cotReferencias r WHERE r.Num_NP = n.numdoc AND r.Cod_bus = l.cod_articulo), 0) AS saldo
+    FROM CotNotaPedido n LEFT JOIN CotNotaPedido_Detalle l ON l.coddoc = n.coddoc AND l.numdoc = n.numdoc
+    WHERE n.coddoc = @coddoc AND n.numdoc = @numdoc AND (n.cliente = @cliente OR @cliente = 0) AND (n.estado = @estado OR @estado = 0)
+    ORDER BY l.numlin
+GO
+
+-- Saves a quote or order note header (a new one, or over the stored one keeping its creation data and print mark).
+CREATE PROCEDURE sp_CotGraba_NotaPedido
+    @coddoc int, @numdoc int, @cotizacion int, @fecha_ingreso datetime, @orden_compra varchar(50), @cliente int, @sucursal int,
+    @contacto int, @dir_des varchar(100), @plazo_entrega varchar(50), @vendedor int, @analisis int, @comentarios varchar(250),
+    @cod_articulo varchar(30), @cantidad decimal(18,4), @moneda int, @tasa decimal(18,4), @precio decimal(18,6), @forma_pago int,
+    @cantidad_dias int, @listaprecio int, @descuento decimal(18,4), @poriva decimal(18,4), @estado int, @fecha_validez datetime,
+    @login varchar(20), @codloc int, @costo decimal(18,6), @codbod int, @com_des varchar(50), @ciu_des varchar(50), @exento int,
+    @mon_iva decimal(18,2), @mon_exento decimal(18,2), @totimpadi decimal(18,2), @fecha_termino datetime, @tipoVenta int, @desde_cotizacion int
+AS
+BEGIN
+    DECLARE @loging varchar(20), @fecing datetime, @impreso varchar(1), @motivo varchar(250)
+    SET @loging = ISNULL((SELECT loging FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), @login)
+    SET @fecing = ISNULL((SELECT fecing FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), GETDATE())
+    SET @impreso = ISNULL((SELECT impreso FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), '')
+    SET @motivo = ISNULL((SELECT Motivo FROM CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc), '')
+    DELETE CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc
+    INSERT INTO CotNotaPedido (coddoc, numdoc, cotizacion, fecha_ingreso, orden_compra, cliente, sucursal, contacto, dir_des, plazo_entrega,
+        vendedor, analisis, comentarios, cod_articulo, cantidad, moneda, tasa, precio, costo, forma_pago, cantidad_dias, listaprecio,
+        descuento, poriva, estado, impreso, fecha_validez, codloc, codbod, com_des, ciu_des, exento, mon_iva, mon_exento, totimpadi,
+        fecha_termino, Motivo, tipoVenta, desde_Cotizacion, loging, fecing, logmod, fecmod)
+    VALUES (@coddoc, @numdoc, @cotizacion, @fecha_ingreso, @orden_compra, @cliente, @sucursal, @contacto, @dir_des, @plazo_entrega,
+        @vendedor, @analisis, @comentarios, @cod_articulo, @cantidad, @moneda, @tasa, @precio, @costo, @forma_pago, @cantidad_dias, @listaprecio,
+        @descuento, @poriva, @estado, @impreso, @fecha_validez, @codloc, @codbod, @com_des, @ciu_des, @exento, @mon_iva, @mon_exento, @totimpadi,
+        @fecha_termino, @motivo, @tipoVenta, @desde_cotizacion, @loging, @fecing, @login, GETDATE())
+END
+GO
+
+CREATE PROCEDURE sp_CotGraba_NotaPedido_Detalle
+    @coddoc int, @numdoc int, @numlin int, @cod_articulo varchar(30), @cantidad decimal(18,4), @precio decimal(18,6),
+    @porcdescuento decimal(18,4), @descuento decimal(18,2), @prelis decimal(18,6), @glosa varchar(250), @canalt decimal(18,4),
+    @porcadicional decimal(18,4), @adicional decimal(18,2), @codcen int, @codana int, @tip_adicional int,
+    @fechaentrega datetime, @fechatermino datetime, @dirdes varchar(100), @nomart varchar(100)
+AS
+BEGIN
+    DELETE CotNotaPedido_Detalle WHERE coddoc = @coddoc AND numdoc = @numdoc AND numlin = @numlin
+    INSERT INTO CotNotaPedido_Detalle (coddoc, numdoc, numlin, cod_articulo, cantidad, precio, porcdescuento, descuento, prelis, glosa, canalt,
+        porcadicional, adicional, codcen, codana, tip_adicional, fechaentrega, fechatermino, dirdes, nomart)
+    VALUES (@coddoc, @numdoc, @numlin, @cod_articulo, @cantidad, @precio, @porcdescuento, @descuento, @prelis, @glosa, @canalt,
+        @porcadicional, @adicional, @codcen, @codana, @tip_adicional, @fechaentrega, @fechatermino, @dirdes, @nomart)
+END
+GO
+
+-- @tipo_eliminacion 1 deletes only the lines (to save them again); otherwise the whole document.
+CREATE PROCEDURE sp_CotNotaPedido_Del
+    @coddoc int, @numdoc int, @login varchar(20), @tipo_eliminacion int = 0
+AS
+BEGIN
+    DELETE CotNotaPedido_Detalle WHERE coddoc = @coddoc AND numdoc = @numdoc
+    IF @tipo_eliminacion <> 1
+        DELETE CotNotaPedido WHERE coddoc = @coddoc AND numdoc = @numdoc
+END
+GO
+
+CREATE PROCEDURE sp_CotMarca_Impreso
+    @coddoc int, @numdoc int, @impreso varchar(1)
+AS
+    UPDATE CotNotaPedido SET impreso = @impreso WHERE coddoc = @coddoc AND numdoc = @numdoc
+GO
+
+-- The highest number stored for quotes or order notes (0 when none).
+CREATE PROCEDURE sp_CotUltimo_Docto
+    @coddoc int
+AS
+    SELECT ISNULL(MAX(numdoc), 0) AS numdoc FROM CotNotaPedido WHERE coddoc = @coddoc
+GO
+
+CREATE PROCEDURE sp_CotGraba_Estado
+    @coddoc int, @numdoc int, @estado int
+AS
+    UPDATE CotNotaPedido SET estado = @estado WHERE coddoc = @coddoc AND numdoc = @numdoc
+GO
+
+-- What document (@tip_ref, @num_ref) delivers of order note @numdoc's article; saved again, it replaces the quantity.
+CREATE PROCEDURE sp_cotGraba_Referencia
+    @numdoc int, @cod_articulo varchar(30), @tip_ref int, @num_ref int, @cantidad decimal(18,4),
+    @fechaentrega datetime, @dirdes varchar(100), @login varchar(20)
+AS
+BEGIN
+    DELETE cotReferencias WHERE Num_NP = @numdoc AND Cod_bus = @cod_articulo AND Tip_ref = @tip_ref AND Num_ref = @num_ref
+    INSERT INTO cotReferencias (Num_NP, Cod_bus, Tip_ref, Num_ref, Cantidad, Fecha_Entrega, Dirdes, loging)
+    VALUES (@numdoc, @cod_articulo, @tip_ref, @num_ref, @cantidad, @fechaentrega, @dirdes, @login)
+END
+GO
+
+CREATE PROCEDURE sp_VenInsertReferencias
+    @coddoc int, @numdoc int, @cod_articulo varchar(30), @cantidad decimal(18,4), @tip_ref int, @num_ref int, @login varchar(20)
+AS
+    EXEC sp_cotGraba_Referencia @numdoc, @cod_articulo, @tip_ref, @num_ref, @cantidad, NULL, '', @login
+GO
+
+-- State of order note @numdoc from what its documents delivered: 2 partly delivered, 3 all delivered; otherwise unchanged.
+CREATE PROCEDURE sp_cotActualiza_EstadoNP
+    @numdoc int
+AS
+BEGIN
+    DECLARE @entregado decimal(18,4), @pendiente decimal(18,4)
+    SET @entregado = ISNULL((SELECT SUM(Cantidad) FROM cotReferencias WHERE Num_NP = @numdoc), 0)
+    SET @pendiente = ISNULL((SELECT SUM(l.cantidad - ISNULL((SELECT SUM(r.Cantidad) FROM cotReferencias r
+                                                             WHERE r.Num_NP = l.numdoc AND r.Cod_bus = l.cod_articulo), 0))
+                             FROM CotNotaPedido_Detalle l WHERE l.coddoc = 2 AND l.numdoc = @numdoc), 0)
+    IF @entregado > 0 AND @pendiente > 0
+        UPDATE CotNotaPedido SET estado = 2 WHERE coddoc = 2 AND numdoc = @numdoc
+    IF @entregado > 0 AND @pendiente <= 0
+        UPDATE CotNotaPedido SET estado = 3 WHERE coddoc = 2 AND numdoc = @numdoc
+    SELECT estado FROM CotNotaPedido WHERE coddoc = 2 AND numdoc = @numdoc
+END
+GO
+
+CREATE PROCEDURE sp_cotPlantilla_Empresa
+    @rutempresa int
+AS
+    SELECT empresa, rutemp, digemp, diremp, ciudad, comuna, fonemp1, emaemp, giremp FROM Peldarex..Empresas WHERE rutemp = @rutempresa
+GO
+
+-- Printed quote or order note: its header with the customer, then its lines.
+CREATE PROCEDURE sp_cotPlantillaCotizacion
+    @tipo int, @numcot int, @diseño int = 0
+AS
+BEGIN
+    SELECT n.*, c.digcte, c.nomcte, c.dircte, c.girocte FROM CotNotaPedido n LEFT JOIN conCtacte c ON c.rutcte = n.cliente
+    WHERE n.coddoc = @tipo AND n.numdoc = @numcot
+    SELECT * FROM CotNotaPedido_Detalle WHERE coddoc = @tipo AND numdoc = @numcot ORDER BY numlin
+END
+GO
 
 -- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
 -- Sales parameters (one row): VAT rate, highest global discount percentage, document type proposed.
