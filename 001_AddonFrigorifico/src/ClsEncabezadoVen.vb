@@ -80,7 +80,7 @@ Public Class ClsEncabezadoVen
     Property pkregistro As Boolean
 
     Private Function Numero(valor As String) As Object
-        Return Val((valor & "").Replace(",", "."))
+        Return CDec(Val((valor & "").Replace(",", ".")))
     End Function
 
     Private Function Fecha(valor As String) As Object

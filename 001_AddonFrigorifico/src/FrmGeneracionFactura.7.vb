@@ -126,7 +126,7 @@ Partial Public Class FrmGeneracionFactura
     Private Sub CargaBodegas()
         Try
             With CmbCodbod
-                .DataSource = Tabla("SELECT codbod, nombod FROM Bodega ORDER BY codbod")
+                .DataSource = Tabla("SELECT codbod, nombod FROM InvBodega ORDER BY codbod")
                 .DisplayMember = "nombod"
                 .ValueMember = "codbod"
             End With
