@@ -1694,6 +1694,14 @@ INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES
 INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('EQU', '', '', 'EQU', 'CARNE EQUINO', 1)
 INSERT INTO InvArticulos (codbus, codfam, codsub, codart, nomart, coduni) VALUES ('CERT', '', '', 'CERT', 'CERTIFICACION', 1)
 GO
+-- Their prices in the general range list: per kilo, and per animal for the certification.
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'BOV', 999999, 2500)
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'POR', 999999, 1800)
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'COR', 999999, 3500)
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'OVE', 999999, 2200)
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'EQU', 999999, 1500)
+INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1) VALUES (1, 'CERT', 999999, 3000)
+GO
 
 -- What the document types carry: afecto 'T' when amounts carry VAT, most lines, longest line text.
 UPDATE venDocumentos SET afecto = 'N' WHERE codsii = 34
