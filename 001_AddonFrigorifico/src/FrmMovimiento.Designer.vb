@@ -74,6 +74,8 @@ Partial Class FrmMovimiento
         Me.ColumnFechaFaena = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DgvDeco = New DevComponents.DotNetBar.Controls.DataGridViewX()
         Me.BtnGrabar = New DevComponents.DotNetBar.ButtonX()
+        Me.BtnParteEntrada = New DevComponents.DotNetBar.ButtonX()
+        Me.TxtParteEntrada = New DevComponents.DotNetBar.Controls.TextBoxX()
         CType(Me.DgvProceso, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DgvDeco, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -488,12 +490,31 @@ Partial Class FrmMovimiento
         Me.BtnGrabar.TabIndex = 19
         Me.BtnGrabar.Text = "Grabar"
         '
+        'BtnParteEntrada
+        '
+        Me.BtnParteEntrada.Location = New System.Drawing.Point(10, 530)
+        Me.BtnParteEntrada.Name = "BtnParteEntrada"
+        Me.BtnParteEntrada.Size = New System.Drawing.Size(100, 26)
+        Me.BtnParteEntrada.TabIndex = 20
+        Me.BtnParteEntrada.Text = "Parte Entrada"
+        '
+        'TxtParteEntrada
+        '
+        Me.TxtParteEntrada.Border.Class = "TextBoxBorder"
+        Me.TxtParteEntrada.Location = New System.Drawing.Point(115, 532)
+        Me.TxtParteEntrada.Name = "TxtParteEntrada"
+        Me.TxtParteEntrada.ReadOnly = True
+        Me.TxtParteEntrada.Size = New System.Drawing.Size(100, 22)
+        Me.TxtParteEntrada.TabIndex = 21
+        '
         'FrmMovimiento
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(780, 565)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.TxtCorrelativo, Me.Label2, Me.DtpFechaIngreso, Me.Label3, Me.CmbDestino, Me.Label4, Me.TxtRut, Me.Label5, Me.TxtNombre, Me.Label6, Me.ComboBoxtIPOoRIGEN, Me.Label7, Me.CmbOrigenPredioFeria, Me.Label8, Me.CmbRegion, Me.Label9, Me.CmbComcte, Me.Label10, Me.TxtCiudad, Me.Label11, Me.TxtRecepcion, Me.Label12, Me.CmbTipoReferencia, Me.Label13, Me.TxtGuiaFactura, Me.Label14, Me.LibreTransito, Me.Label15, Me.TxtMarca, Me.Label16, Me.TxtCorral, Me.Label17, Me.TxtObservaciones, Me.DgvProceso, Me.DgvDeco, Me.BtnGrabar})
+        Me.Controls.Add(Me.BtnParteEntrada)
+        Me.Controls.Add(Me.TxtParteEntrada)
         Me.Name = "FrmMovimiento"
         Me.Text = "Movimiento de Animales"
         CType(Me.DgvProceso, System.ComponentModel.ISupportInitialize).EndInit()
@@ -557,4 +578,6 @@ Partial Class FrmMovimiento
     Friend WithEvents ColumnFechaFaena As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DgvDeco As DevComponents.DotNetBar.Controls.DataGridViewX
     Friend WithEvents BtnGrabar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents BtnParteEntrada As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents TxtParteEntrada As DevComponents.DotNetBar.Controls.TextBoxX
 End Class

@@ -122,6 +122,7 @@ Public Class FrmMovimiento
             TxtMarca.Text = .MarcaCliente
             TxtCorral.Text = .Corral
             TxtObservaciones.Text = .glosa
+            TxtParteEntrada.Text = .parteentrada & ""
         End With
         unDetalle.ID = correlativo
         DgvProceso.Rows.Clear()
@@ -331,4 +332,32 @@ Public Class FrmMovimiento
         If IsNumeric(valor) Then Return CDec(valor)
         Return 0
     End Function
+
+    ''' <summary>
+    ''' Opens the warehouse entry part of this movement with its lines: type, category, article
+    ''' (the initial code), its name, the initial kilos and price.
+    ''' </summary>
+    Private Sub BtnParteEntrada_Click(sender As Object, e As EventArgs) Handles BtnParteEntrada.Click
+        Dim parte As New GeneracionParteEntrada
+        Dim unArticulo As New Articulos(StrCon)
+        parte.Owner = Me
+        parte.rutcte = Val(TxtRut.Text)
+        For Each fila As DataGridViewRow In DgvProceso.Rows
+            If fila.IsNewRow Then Continue For
+            codigobus = fila.Cells(ColumnCodigoProceso.Index).Value & ""
+            parte.DgvDetalle.Rows.Add(fila.Cells(ColumnLinea.Index).Value, fila.Cells(ColumnTipoAnimal.Index).Value,
+                                      fila.Cells(ColumnCategoria.Index).Value, codigobus,
+                                      If(unArticulo.LeerBus, unArticulo.nomart, ""),
+                                      Numero(fila.Cells(ColumnKgsInicial.Index).Value), Numero(fila.Cells(ColumnPrecioInicial.Index).Value))
+        Next
+        parte.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Called by GeneracionParteEntrada once its document is saved: stores its number on the movement.
+    ''' </summary>
+    Public Sub GrabarParteEntrada(folio As String)
+        unEncabezado.GrabarParteEntrada(CLng(folio))
+        TxtParteEntrada.Text = folio
+    End Sub
 End Class
