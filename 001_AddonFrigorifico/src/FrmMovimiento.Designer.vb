@@ -75,6 +75,8 @@ Partial Class FrmMovimiento
         Me.DgvDeco = New DevComponents.DotNetBar.Controls.DataGridViewX()
         Me.BtnGrabar = New DevComponents.DotNetBar.ButtonX()
         Me.BtnFacturar = New DevComponents.DotNetBar.ButtonX()
+        Me.BtnParteEntrada = New DevComponents.DotNetBar.ButtonX()
+        Me.TxtParteEntrada = New DevComponents.DotNetBar.Controls.TextBoxX()
         CType(Me.DgvProceso, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DgvDeco, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -494,8 +496,25 @@ Partial Class FrmMovimiento
         Me.BtnFacturar.Location = New System.Drawing.Point(560, 530)
         Me.BtnFacturar.Name = "BtnFacturar"
         Me.BtnFacturar.Size = New System.Drawing.Size(100, 26)
-        Me.BtnFacturar.TabIndex = 20
+        Me.BtnFacturar.TabIndex = 22
         Me.BtnFacturar.Text = "Facturar"
+        '
+        'BtnParteEntrada
+        '
+        Me.BtnParteEntrada.Location = New System.Drawing.Point(10, 530)
+        Me.BtnParteEntrada.Name = "BtnParteEntrada"
+        Me.BtnParteEntrada.Size = New System.Drawing.Size(100, 26)
+        Me.BtnParteEntrada.TabIndex = 20
+        Me.BtnParteEntrada.Text = "Parte Entrada"
+        '
+        'TxtParteEntrada
+        '
+        Me.TxtParteEntrada.Border.Class = "TextBoxBorder"
+        Me.TxtParteEntrada.Location = New System.Drawing.Point(115, 532)
+        Me.TxtParteEntrada.Name = "TxtParteEntrada"
+        Me.TxtParteEntrada.ReadOnly = True
+        Me.TxtParteEntrada.Size = New System.Drawing.Size(100, 22)
+        Me.TxtParteEntrada.TabIndex = 21
         '
         'FrmMovimiento
         '
@@ -504,6 +523,8 @@ Partial Class FrmMovimiento
         Me.ClientSize = New System.Drawing.Size(780, 565)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.TxtCorrelativo, Me.Label2, Me.DtpFechaIngreso, Me.Label3, Me.CmbDestino, Me.Label4, Me.TxtRut, Me.Label5, Me.TxtNombre, Me.Label6, Me.ComboBoxtIPOoRIGEN, Me.Label7, Me.CmbOrigenPredioFeria, Me.Label8, Me.CmbRegion, Me.Label9, Me.CmbComcte, Me.Label10, Me.TxtCiudad, Me.Label11, Me.TxtRecepcion, Me.Label12, Me.CmbTipoReferencia, Me.Label13, Me.TxtGuiaFactura, Me.Label14, Me.LibreTransito, Me.Label15, Me.TxtMarca, Me.Label16, Me.TxtCorral, Me.Label17, Me.TxtObservaciones, Me.DgvProceso, Me.DgvDeco, Me.BtnGrabar})
         Me.Controls.Add(Me.BtnFacturar)
+        Me.Controls.Add(Me.BtnParteEntrada)
+        Me.Controls.Add(Me.TxtParteEntrada)
         Me.Name = "FrmMovimiento"
         Me.Text = "Movimiento de Animales"
         CType(Me.DgvProceso, System.ComponentModel.ISupportInitialize).EndInit()
@@ -568,4 +589,6 @@ Partial Class FrmMovimiento
     Friend WithEvents DgvDeco As DevComponents.DotNetBar.Controls.DataGridViewX
     Friend WithEvents BtnGrabar As DevComponents.DotNetBar.ButtonX
     Friend WithEvents BtnFacturar As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents BtnParteEntrada As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents TxtParteEntrada As DevComponents.DotNetBar.Controls.TextBoxX
 End Class
