@@ -540,7 +540,8 @@ CREATE PROCEDURE sp_conUnidadNegocio_uso
 AS
 BEGIN
     SELECT (SELECT COUNT(*) FROM venEncabezado WHERE codcen = @idUniNeg) AS TOTVEN,
-           (SELECT COUNT(*) FROM CotNotaPedido WHERE codcen = @idUniNeg) AS TOTCOT,
+           (SELECT COUNT(*) FROM CotNotaPedido c WHERE EXISTS (SELECT numlin FROM CotNotaPedido_Detalle d
+                WHERE d.coddoc = c.coddoc AND d.numdoc = c.numdoc AND d.codcen = @idUniNeg)) AS TOTCOT,
            (SELECT COUNT(*) FROM invEncabezado WHERE codcen = @idUniNeg) AS TOTINV
 END
 GO

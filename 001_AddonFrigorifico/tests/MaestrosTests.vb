@@ -98,9 +98,14 @@ Public Class MaestrosTests
         Assert.Equal(login_id, BaseDatos.Valor("SELECT logmod FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/1/2026#))
     End Sub
 
+    ''' <summary>A business unit's use counts the sales, quote and inventory documents that name it.</summary>
     <Fact>
-    Public Sub UnidadDeNegocioSeGrabaLeeYSeBorra()
+    Public Sub UnidadDeNegocioSeGrabaLeeCuentaSuUsoYSeBorra()
         BaseDatos.Ejecutar("DELETE FROM conUnidadNegocio WHERE idUniNeg = 91")
+        BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 9101")
+        BaseDatos.Ejecutar("DELETE FROM invEncabezado WHERE numinv = 9101")
+        BaseDatos.Ejecutar("DELETE FROM CotNotaPedido_Detalle WHERE numdoc = 9101")
+        BaseDatos.Ejecutar("DELETE FROM CotNotaPedido WHERE numdoc = 9101")
         Correr(Sub()
                    Assert.True(New UniNeg(StrCon) With {.codcen = "91", .nomcen = "Cecinas", .coment = "Planta 2"}.Grabar())
                    Dim unidad As New UniNeg(StrCon) With {.codcen = "91"}
@@ -109,9 +114,20 @@ Public Class MaestrosTests
                    unidad.nomcen = "Cecinería"
                    unidad.Grabar()
                    Assert.Equal("Cecinería", BaseDatos.Valor("SELECT descripcion FROM conUnidadNegocio WHERE idUniNeg = 91"))
+                   Assert.Equal("", unidad.Uso())
+                   BaseDatos.Ejecutar("INSERT INTO venEncabezado (grudoc, coddoc, numinv, codcen) VALUES (10, 1, 9101, 91)")
+                   Assert.Equal("* Sistema de Ventas" & vbCrLf, unidad.Uso())
+                   BaseDatos.Ejecutar("INSERT INTO invEncabezado (coddoc, numinv, codcen) VALUES (1, 9101, 91)")
+                   BaseDatos.Ejecutar("INSERT INTO CotNotaPedido_Detalle (coddoc, numdoc, numlin, codcen) VALUES (1, 9101, 1, 91)")
+                   BaseDatos.Ejecutar("INSERT INTO CotNotaPedido (coddoc, numdoc) VALUES (1, 9101)")
+                   Assert.Equal("* Sistema de Ventas" & vbCrLf & "* Cotizaciones" & vbCrLf & "* Sistema de Inventario" & vbCrLf, unidad.Uso())
                    Assert.True(unidad.Borrar())
                    Assert.False(New UniNeg(StrCon) With {.codcen = "91"}.Leer())
                End Sub)
+        BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 9101")
+        BaseDatos.Ejecutar("DELETE FROM invEncabezado WHERE numinv = 9101")
+        BaseDatos.Ejecutar("DELETE FROM CotNotaPedido_Detalle WHERE numdoc = 9101")
+        BaseDatos.Ejecutar("DELETE FROM CotNotaPedido WHERE numdoc = 9101")
     End Sub
 
     <Fact>
