@@ -56,9 +56,11 @@ namespace DevComponents.DotNetBar
     }
 
     /// <summary>A strip that draws the texts of its visible items, left to right.</summary>
-    public class Bar : Control
+    public class Bar : Control, System.ComponentModel.ISupportInitialize
     {
         public Bar() { Items = new ItemCollection(this); Height = 22; }
+        public void BeginInit() { }
+        public void EndInit() { }
         public ItemCollection Items { get; }
         public eBarType BarType { get; set; }
         public eDotNetBarStyle Style { get; set; }
