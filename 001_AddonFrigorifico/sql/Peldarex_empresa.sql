@@ -156,8 +156,8 @@ CREATE TABLE addFrigMovAnimalEnc (
     observaciones varchar(250) NULL,
     marca varchar(50) NULL,
     corral varchar(50) NULL,
-    parteentrada bigint NULL,
-    estado bigint NULL,
+    parteentrada bigint NULL DEFAULT 0,
+    estado bigint NULL DEFAULT 0,
     loging varchar(20) NULL,
     fecing datetime NULL DEFAULT GETDATE(),
     logmod varchar(20) NULL,
@@ -346,8 +346,7 @@ CREATE TABLE conCtacte (
     plapag int NULL,
     codlis int NULL,
     codven int NULL,
-    retenedor int NULL DEFAULT 0,
-    estado int NULL DEFAULT 0
+    retenedor int NULL DEFAULT 0
 )
 GO
 
@@ -377,6 +376,125 @@ INSERT INTO priSucursales (codsuc, nomsuc) VALUES (1, 'CASA MATRIZ')
 GO
 
 -- Animal movements: farms and fairs, regions and communes, ODEPA prices.
+-- Condemnation counts of a movement, one counter per organ (FrmMovimiento.DgvDeco).
+CREATE TABLE addFrigDeco (
+    idcorrelativo bigint NOT NULL PRIMARY KEY,
+    cabeza bigint NULL DEFAULT 0,
+    corazon bigint NULL DEFAULT 0,
+    higado bigint NULL DEFAULT 0,
+    guata bigint NULL DEFAULT 0,
+    tripa bigint NULL DEFAULT 0,
+    bazo bigint NULL DEFAULT 0,
+    riñon bigint NULL DEFAULT 0,
+    patas bigint NULL DEFAULT 0,
+    lengua bigint NULL DEFAULT 0,
+    lonco bigint NULL DEFAULT 0,
+    librillo bigint NULL DEFAULT 0,
+    potolin bigint NULL DEFAULT 0,
+    chunchul bigint NULL DEFAULT 0,
+    otro bigint NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL
+)
+GO
+
+-- Farms (tipo 1) and fairs (tipo 2), one line per grid row of FrmPrediosFerias.
+CREATE TABLE addFrigPrediosFerias (
+    tipo int NOT NULL,
+    linea int NOT NULL,
+    codigo int NULL,
+    descripcion varchar(100) NULL,
+    comuna int NULL,
+    ciudad varchar(50) NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL,
+    fecmod datetime NULL,
+    PRIMARY KEY (tipo, linea)
+)
+GO
+
+-- ODEPA reference price per animal type and category (FrmMovimiento.tablaodepa).
+CREATE TABLE addFrigOdepa (
+    tipoanimal int NOT NULL,
+    categoria int NOT NULL,
+    precio decimal(18,2) NULL,
+    PRIMARY KEY (tipoanimal, categoria)
+)
+GO
+
+CREATE TABLE priRegion (
+    idRegion int NOT NULL PRIMARY KEY,
+    descripcion varchar(100) NULL
+)
+GO
+
+CREATE TABLE priComuna (
+    idComuna int NOT NULL PRIMARY KEY,
+    descripcion varchar(100) NULL,
+    idRegion int NULL
+)
+GO
+INSERT INTO priRegion (idRegion, descripcion) VALUES (1, 'TARAPACÁ')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (2, 'ANTOFAGASTA')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (3, 'ATACAMA')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (4, 'COQUIMBO')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (5, 'VALPARAÍSO')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (6, 'LIBERTADOR GENERAL BERNARDO O''HIGGINS')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (7, 'MAULE')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (8, 'BIOBÍO')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (9, 'LA ARAUCANÍA')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (10, 'LOS LAGOS')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (11, 'AYSÉN')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (12, 'MAGALLANES')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (13, 'METROPOLITANA')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (14, 'LOS RÍOS')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (15, 'ARICA Y PARINACOTA')
+INSERT INTO priRegion (idRegion, descripcion) VALUES (16, 'ÑUBLE')
+GO
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (1101, 'Iquique', 1)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (1107, 'Alto Hospicio', 1)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (2101, 'Antofagasta', 2)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (2201, 'Calama', 2)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (3101, 'Copiapó', 3)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (3301, 'Vallenar', 3)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (4101, 'La Serena', 4)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (4102, 'Coquimbo', 4)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (4301, 'Ovalle', 4)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (5101, 'Valparaíso', 5)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (5109, 'Viña del Mar', 5)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (5501, 'Quillota', 5)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (5701, 'San Felipe', 5)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (6101, 'Rancagua', 6)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (6301, 'San Fernando', 6)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (7101, 'Talca', 7)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (7201, 'Cauquenes', 7)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (7301, 'Curicó', 7)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (7401, 'Linares', 7)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (8101, 'Concepción', 8)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (8301, 'Los Ángeles', 8)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (9101, 'Temuco', 9)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (9201, 'Angol', 9)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (9211, 'Victoria', 9)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (10101, 'Puerto Montt', 10)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (10109, 'Puerto Varas', 10)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (10201, 'Castro', 10)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (10301, 'Osorno', 10)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (11101, 'Coyhaique', 11)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (12101, 'Punta Arenas', 12)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (12401, 'Natales', 12)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (13101, 'Santiago', 13)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (13201, 'Puente Alto', 13)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (13401, 'San Bernardo', 13)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (13501, 'Melipilla', 13)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (14101, 'Valdivia', 14)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (14201, 'La Unión', 14)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (15101, 'Arica', 15)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (16101, 'Chillán', 16)
+INSERT INTO priComuna (idComuna, descripcion, idRegion) VALUES (16301, 'San Carlos', 16)
+GO
 
 -- Master data and price lists.
 

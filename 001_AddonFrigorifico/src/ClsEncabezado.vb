@@ -803,9 +803,8 @@ Public Class ClsEncabezado
         ' without its type.
         strSqlSt += "  UPDATE addFrigMovAnimalDetalle SET [tipodocizquierdo]= 0,[docizquierdo]=0"
         strSqlSt += "  WHERE NOT EXISTS (SELECT codsii,numinv FROM venEncabezado WHERE codsii=tipodocizquierdo AND numinv=docizquierdo)"
-        ' The detail table is filtered on its correlativo column here, while Borrar deletes detail
-        ' rows by idcorrelativo.
-        strSqlSt += "  AND correlativo=" & SqlNumero(_correlativo)
+        ' Only this movement's detail lines, keyed by idcorrelativo as in Borrar.
+        strSqlSt += "  AND idcorrelativo=" & SqlNumero(_correlativo)
         _bd.EjecutarSQL(strSqlSt, False, True)
         _isondatabase = True
         _bd.CerrarBD()

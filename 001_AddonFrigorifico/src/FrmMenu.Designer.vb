@@ -24,16 +24,47 @@ Partial Class FrmMenu
         Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMovimientos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOrdenesFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPredios = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuFerias = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuFaena, Me.MnuInventario, Me.MnuFormatos, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
         Me.MenuStrip1.TabIndex = 0
+        '
+        'MnuFaena
+        '
+        Me.MnuFaena.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuMovimientos, Me.MnuOrdenesFaena, Me.MnuPredios, Me.MnuFerias})
+        Me.MnuFaena.Name = "MnuFaena"
+        Me.MnuFaena.Text = "Faena"
+        '
+        'MnuMovimientos
+        '
+        Me.MnuMovimientos.Name = "MnuMovimientos"
+        Me.MnuMovimientos.Text = "Movimientos"
+        '
+        'MnuOrdenesFaena
+        '
+        Me.MnuOrdenesFaena.Name = "MnuOrdenesFaena"
+        Me.MnuOrdenesFaena.Text = "Órdenes de Faena"
+        '
+        'MnuPredios
+        '
+        Me.MnuPredios.Name = "MnuPredios"
+        Me.MnuPredios.Text = "Predios"
+        '
+        'MnuFerias
+        '
+        Me.MnuFerias.Name = "MnuFerias"
+        Me.MnuFerias.Text = "Ferias"
         '
         'MnuInventario
         '
@@ -91,4 +122,9 @@ Partial Class FrmMenu
     Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMovimientos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOrdenesFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPredios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuFerias As System.Windows.Forms.ToolStripMenuItem
 End Class

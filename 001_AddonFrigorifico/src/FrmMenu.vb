@@ -13,6 +13,33 @@ Public Class FrmMenu
         FrmRevalorizaEntradas.Show()
     End Sub
 
+    Private Sub MnuMovimientos_Click(sender As Object, e As EventArgs) Handles MnuMovimientos.Click
+        Dim lista As New ayuMovimientos
+        lista.Show()
+    End Sub
+
+    Private Sub MnuOrdenesFaena_Click(sender As Object, e As EventArgs) Handles MnuOrdenesFaena.Click
+        Dim lista As New ayuOrdenFaena
+        lista.Show()
+    End Sub
+
+    Private Sub MnuPredios_Click(sender As Object, e As EventArgs) Handles MnuPredios.Click
+        AbrirPrediosFerias(1)
+    End Sub
+
+    Private Sub MnuFerias_Click(sender As Object, e As EventArgs) Handles MnuFerias.Click
+        AbrirPrediosFerias(2)
+    End Sub
+
+    ''' <summary>
+    ''' tipo 1 lists the farms and 2 the fairs.
+    ''' </summary>
+    Private Sub AbrirPrediosFerias(tipo As Integer)
+        Dim lista As New FrmPrediosFerias
+        lista.Tag = tipo
+        lista.Show()
+    End Sub
+
     Private Sub MnuDisenoPesaje_Click(sender As Object, e As EventArgs) Handles MnuDisenoPesaje.Click
         AbrirDiseñador("1")
     End Sub

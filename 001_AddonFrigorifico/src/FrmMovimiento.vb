@@ -38,9 +38,9 @@ Public Class FrmMovimiento
             unDetalle = New ClsDetalleMovAnimal(StrCon)
             tablaodepa = Tabla("SELECT tipoanimal, categoria, precio FROM addFrigOdepa")
             With CmbRegion
-                .DataSource = Tabla("SELECT idRegion, descripcion FROM priRegion ORDER BY idRegion")
                 .DisplayMember = "descripcion"
                 .ValueMember = "idRegion"
+                .DataSource = Tabla("SELECT idRegion, descripcion FROM priRegion ORDER BY idRegion")
             End With
             ' One row whose columns are the organ counters of addFrigDeco.
             For Each col As DataColumn In Tabla("SELECT * FROM addFrigDeco WHERE 1=0").Columns
@@ -67,7 +67,6 @@ Public Class FrmMovimiento
                 CmbDestino.SelectedIndex = 0
                 ComboBoxtIPOoRIGEN.SelectedIndex = 0
                 CmbTipoReferencia.SelectedIndex = 0
-                CargaComunas()
             Else
                 Mostrar(datos("Id"))
             End If
@@ -110,9 +109,8 @@ Public Class FrmMovimiento
             ComboBoxtIPOoRIGEN.SelectedIndex = Math.Max(0, Val(.tipoorigen) - 1)
             CargaOrigenes()
             CmbOrigenPredioFeria.SelectedValue = CInt(Val(.origen))
-            Dim region As DataTable = Tabla("SELECT idRegion FROM priComuna WHERE idComuna=@p0", Val(.comuna))
+            Dim region As DataTable = Tabla("SELECT idRegion FROM priComuna WHERE idComuna=@p0", CLng(Val(.comuna)))
             If region.Rows.Count > 0 Then CmbRegion.SelectedValue = region.Rows(0)("idRegion")
-            CargaComunas()
             CmbComcte.SelectedValue = CInt(Val(.comuna))
             TxtCiudad.Text = .ciudad
             TxtRecepcion.Text = .irecepcion
@@ -146,7 +144,7 @@ Public Class FrmMovimiento
             fila.Cells(ColumnObsProceso.Index).Value = dr("obsproceso")
             If Not IsDBNull(dr("fechafaena")) Then fila.Cells(ColumnFechaFaena.Index).Value = CDate(dr("fechafaena")).ToShortDateString
         Next
-        Dim deco As DataTable = Tabla("SELECT * FROM addFrigDeco WHERE idcorrelativo=@p0", Val(correlativo))
+        Dim deco As DataTable = Tabla("SELECT * FROM addFrigDeco WHERE idcorrelativo=@p0", CLng(correlativo))
         If deco.Rows.Count > 0 Then
             For Each col As DataGridViewColumn In DgvDeco.Columns
                 If Not IsDBNull(deco.Rows(0)(col.Name)) Then DgvDeco.Rows(0).Cells(col.Index).Value = deco.Rows(0)(col.Name)
@@ -163,17 +161,17 @@ Public Class FrmMovimiento
 
     Private Sub CargaOrigenes()
         With CmbOrigenPredioFeria
-            .DataSource = Tabla("SELECT codigo, descripcion FROM addFrigPrediosFerias WHERE tipo=@p0 ORDER BY descripcion", ComboBoxtIPOoRIGEN.SelectedIndex + 1)
             .DisplayMember = "descripcion"
             .ValueMember = "codigo"
+            .DataSource = Tabla("SELECT codigo, descripcion FROM addFrigPrediosFerias WHERE tipo=@p0 ORDER BY descripcion", ComboBoxtIPOoRIGEN.SelectedIndex + 1)
         End With
     End Sub
 
     Private Sub CargaComunas()
         With CmbComcte
-            .DataSource = Tabla("SELECT idComuna, descripcion AS nomcomuna FROM priComuna WHERE idRegion=@p0 ORDER BY descripcion", If(CmbRegion.SelectedValue, 0))
             .DisplayMember = "nomcomuna"
             .ValueMember = "idComuna"
+            .DataSource = Tabla("SELECT idComuna, descripcion AS nomcomuna FROM priComuna WHERE idRegion=@p0 ORDER BY descripcion", CLng(Val(CmbRegion.SelectedValue & "")))
         End With
     End Sub
 
@@ -181,7 +179,7 @@ Public Class FrmMovimiento
         CargaOrigenes()
     End Sub
 
-    Private Sub CmbRegion_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles CmbRegion.SelectionChangeCommitted
+    Private Sub CmbRegion_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbRegion.SelectedIndexChanged
         CargaComunas()
     End Sub
 

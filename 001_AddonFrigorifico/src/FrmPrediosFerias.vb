@@ -259,6 +259,7 @@ Public Class FrmPrediosFerias
 
                 ' This skips the blank row the grid keeps for new entries.
                 If row.IsNewRow = True Then Continue For
+                linea = row.Index + 1
 
                 ssql = "   IF NOT EXISTS (SELECT codigo FROM addFrigPrediosFerias WHERE tipo=@tipo AND linea=@linea)"
                 ssql += "  BEGIN "
@@ -296,13 +297,13 @@ Public Class FrmPrediosFerias
                 ' the earlier lines written and skips the trailing delete.
                 qwe.ExecuteScalar()
             Next
-            ' This runs after the upserts and removes lines numbered above the grid's row count,
-            ' so a list that shrank does not keep old lines.
+            ' This runs after the upserts and removes lines numbered above the last row saved, so a
+            ' list that shrank does not keep old lines.
             If tipo = 1 Then
-                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=1 AND linea > " & Me.dgvAyuda.Rows.Count
+                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=1 AND linea > " & linea
 
             Else
-                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=2 AND linea > " & Me.dgvAyuda.Rows.Count
+                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=2 AND linea > " & linea
             End If
             qwe.Parameters.Clear()
             qwe.CommandText = ssql
@@ -476,5 +477,23 @@ Public Class FrmPrediosFerias
                 Me.dgvAyuda.CurrentRow.Cells(Me.ColumnRegion.Index).Value = Me.dgvAyuda.CurrentCell.Value
             End If
         End If
+    End Sub
+
+    Private Sub NuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoToolStripMenuItem.Click
+        Me.dgvAyuda.CurrentCell = Me.dgvAyuda.Rows(Me.dgvAyuda.NewRowIndex).Cells(0)
+        Me.dgvAyuda.BeginEdit(True)
+    End Sub
+
+    Private Sub EditarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditarToolStripMenuItem.Click
+        Me.dgvAyuda.BeginEdit(True)
+    End Sub
+
+    ''' <summary>
+    ''' Removes the current row from the grid; the table follows on the next save.
+    ''' </summary>
+    Private Sub EliminarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EliminarToolStripMenuItem.Click
+        If IsNothing(Me.dgvAyuda.CurrentRow) OrElse Me.dgvAyuda.CurrentRow.IsNewRow Then Exit Sub
+        Me.dgvAyuda.Rows.Remove(Me.dgvAyuda.CurrentRow)
+        cambios = True
     End Sub
 End Class
