@@ -330,4 +330,12 @@ Public Class ayuOrdenFaena
         TxbNumeroOrden.Clear()
         FILTRAR()
     End Sub
+
+    Private Sub TxbNumeroOrden_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxbNumeroOrden.KeyPress
+        ' Enter applies the number typed as the filter.
+        If e.KeyChar = Chr(13) Then
+            FILTRAR()
+            e.Handled = True
+        End If
+    End Sub
 End Class

@@ -17,6 +17,17 @@ Public Class MovimientoTests
         Return Pantalla.Control(Of T)(ventana, nombre)
     End Function
 
+    Private Shared Function Correlativos(lista As Form) As List(Of Long)
+        Return C(Of DataGridView)(lista, "dgvAyuda").Rows.Cast(Of DataGridViewRow).Select(Function(r) CLng(r.Cells("correlativo").Value)).ToList()
+    End Function
+
+    Private Shared Sub DobleClic(ventana As Form, columna As String)
+        Dim grilla = C(Of DataGridView)(ventana, "dgvAyuda")
+        grilla.CurrentCell = grilla.Rows(0).Cells(columna)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(grilla, {New DataGridViewCellEventArgs(grilla.CurrentCell.ColumnIndex, 0)})
+    End Sub
+
     Private Shared Sub Contextual(ventana As Form, texto As String)
         Dim grilla = C(Of DataGridView)(ventana, "dgvAyuda")
         grilla.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = texto).PerformClick()
@@ -93,6 +104,162 @@ Public Class MovimientoTests
         Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7101")))
         Assert.Equal(455D, CDec(BaseDatos.Valor("SELECT kgsinicial FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7101 AND linea = 1")))
         Assert.Equal(3L, CLng(BaseDatos.Valor("SELECT higado FROM addFrigDeco WHERE idcorrelativo = 7101")))
+    End Sub
+
+    ''' <summary>
+    ''' The list filters by name, destination, RUT and number; a second "Editar" of the movement
+    ''' already open brings that window forward instead of opening another; "Eliminar" takes the
+    ''' movement with its lines and condemnations; a double click returns the number and closes.
+    ''' </summary>
+    <Fact>
+    Public Sub LaListaFiltraEditaUnaVezEliminaYDevuelveElNumero()
+        Limpiar(7150, 7159)
+        Cliente(76100150, "ZZFILTRO UNO")
+        Cliente(76100151, "ZZFILTRO DOS")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut) VALUES (7150, 1, 76100150)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut) VALUES (7151, 2, 76100151)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal) VALUES (7151, 1, 1)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigDeco (idcorrelativo, bazo) VALUES (7151, 1)")
+        Dim porNombre, porDestino, porRut As List(Of Long)
+        Dim abiertas = 0, cerrada = False
+        retornointeger = 0
+        Dim pantalla As New Pantalla
+        pantalla.Respuestas.Enqueue(DialogResult.Yes)
+        pantalla.Paso(Sub() Pantalla.Menu("Movimientos")) _
+                .Paso(Sub()
+                          Dim lista = Pantalla.Ventana(Of ayuMovimientos)()
+                          C(Of TextBox)(lista, "TxtNombress").Text = "ZZFILTRO"
+                          lista.FILTRAR()
+                          porNombre = Correlativos(lista)
+                          C(Of ComboBox)(lista, "CmbDestino").SelectedIndex = 2
+                          porDestino = Correlativos(lista)
+                          C(Of ComboBox)(lista, "CmbDestino").SelectedIndex = 0
+                          C(Of TextBox)(lista, "TxtNombress").Text = ""
+                          C(Of TextBox)(lista, "TxtRut").Text = "76100150"
+                          lista.FILTRAR()
+                          porRut = Correlativos(lista)
+                          C(Of TextBox)(lista, "TxtRut").Text = ""
+                          C(Of TextBox)(lista, "TxtFicha").Text = "7151"
+                          lista.FILTRAR()
+                          Contextual(lista, "Editar")
+                      End Sub) _
+                .Paso(Sub() Contextual(Pantalla.Ventana(Of ayuMovimientos)(), "Editar")) _
+                .Paso(Sub()
+                          abiertas = Application.OpenForms.OfType(Of FrmMovimiento).Count
+                          Pantalla.Ventana(Of FrmMovimiento)().Close()
+                          Dim lista = Pantalla.Ventana(Of ayuMovimientos)()
+                          C(Of DataGridView)(lista, "dgvAyuda").CurrentCell = C(Of DataGridView)(lista, "dgvAyuda").Rows(0).Cells("correlativo")
+                          Contextual(lista, "Eliminar")
+                      End Sub) _
+                .Paso(Sub()
+                          Dim lista = Pantalla.Ventana(Of ayuMovimientos)()
+                          C(Of TextBox)(lista, "TxtFicha").Text = "7150"
+                          lista.FILTRAR()
+                          DobleClic(lista, "nomcte")
+                      End Sub) _
+                .Paso(Sub()
+                          cerrada = Pantalla.Ventana(Of ayuMovimientos)() Is Nothing
+                          Pantalla.Ventana(Of FrmMenu)().Close()
+                      End Sub)
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({7151L, 7150L}, porNombre)
+        Assert.Equal({7151L}, porDestino)
+        Assert.Equal({7150L}, porRut)
+        Assert.Equal(1, abiertas)
+        Assert.Equal({"¿Esta Seguro?", "Registros eliminados Correctamente"}, pantalla.Mensajes)
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalEnc WHERE correlativo = 7151")))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7151")))
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigDeco WHERE idcorrelativo = 7151")))
+        Assert.Equal(7150, retornointeger)
+        Assert.True(cerrada)
+    End Sub
+
+    ''' <summary>
+    ''' A farm added in "Predios" is stored after the existing one; a fair removed with "Eliminar" in
+    ''' "Ferias" leaves the other fair alone in line 1.
+    ''' </summary>
+    <Fact>
+    Public Sub UnPredioSeAgregaYUnaFeriaSeElimina()
+        BaseDatos.Ejecutar("DELETE FROM addFrigPrediosFerias")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 1, 720, 'FUNDO UNO', 10301, 'OSORNO')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (2, 1, 801, 'FERIA OSORNO', 10301, 'OSORNO')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (2, 2, 802, 'FERIA TEMUCO', 9101, 'TEMUCO')")
+        Dim pantalla As New Pantalla
+        pantalla.Paso(Sub() Pantalla.Menu("Predios")) _
+                .Paso(Sub()
+                          Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of DataGridView)(predios, "dgvAyuda").Rows.Add(721, "FUNDO DOS", 9101, 9101, "TEMUCO")
+                          C(Of Button)(predios, "BtnEliminar").PerformClick()
+                          predios.Close()
+                      End Sub) _
+                .Paso(Sub() Pantalla.Menu("Ferias")) _
+                .Paso(Sub()
+                          Dim ferias = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of DataGridView)(ferias, "dgvAyuda").CurrentCell = C(Of DataGridView)(ferias, "dgvAyuda").Rows(0).Cells(1)
+                          Contextual(ferias, "Eliminar")
+                          C(Of Button)(ferias, "BtnEliminar").PerformClick()
+                          ferias.Close()
+                      End Sub) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({"Datos Grabados Correctamente", "Datos Grabados Correctamente"}, pantalla.Mensajes)
+        Assert.Equal("FUNDO DOS", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 2 AND codigo = 721 AND comuna = 9101"))
+        Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 2")))
+        Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 1")))
+    End Sub
+
+    ''' <summary>
+    ''' Two free animals of a movement go into a new slaughter order numbered after the last one; once
+    ''' one is weighed it drops out of the order's pending animals; the order is found in the list,
+    ''' which returns its number, and can be deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaOrdenDeFaenaSeArmaSePesaYSeEncuentraEnLaLista()
+        Limpiar(7170, 7179)
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut) VALUES (7170, 1, 76100100)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, numeroFaena, kgsizquierdo, kgsderecho) VALUES (7170, 1, 5, '', 0, 0, 0)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, numeroFaena, kgsizquierdo, kgsderecho) VALUES (7170, 2, 5, '', 0, 0, 0)")
+        Dim siguiente = CInt(BaseDatos.Valor("SELECT ISNULL(MAX(numeroOrden), 0) FROM addFrigOrdenFaenamiento")) + 1
+        Dim orden As New ClsDetalleMovAnimal(StrCon)
+        Assert.Equal(siguiente, orden.ObtenerCorrelativoOrden())
+        Assert.Equal(2, orden.LeerDetalleFaenamiento(5).Select("idcorrelativo = 7170").Length)
+        orden.NumeroOrden = siguiente
+        orden.FechaOrden = "14-12-2026"
+        orden.Loging = login_id
+        Assert.True(orden.GuardarOrdenFaena(True))
+        For linea = 1 To 2
+            orden.ID = 7170
+            orden.Linea = linea
+            orden.CodigoInterno = "OF-" & linea
+            orden.NumeroFaena = siguiente
+            Assert.True(orden.ActualizarOrdenFaena())
+        Next
+        Assert.Equal(2, orden.LeerDetalleFaenamiento(5, siguiente).Rows.Count)
+        Assert.Equal(2, orden.LeerDetalleOrdenFaena().Rows.Count)
+        orden.CodigoInterno = "OF-1"
+        orden.KgsIzquierdo = "120,5"
+        orden.KgsDerecho = "118.3"
+        Assert.True(orden.GrabarPesaje())
+        Assert.Equal({"OF-2"}, orden.LeerDetalleOrdenFaena().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("codigointerno"))))
+        Assert.Equal(238.8D, CDec(BaseDatos.Valor("SELECT kgstotal FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7170 AND linea = 1")))
+
+        retornointeger = 0
+        Dim pantalla As New Pantalla
+        pantalla.Paso(Sub() Pantalla.Menu("Órdenes de Faena")) _
+                .Paso(Sub()
+                          Dim lista = Pantalla.Ventana(Of ayuOrdenFaena)()
+                          C(Of TextBox)(lista, "TxbNumeroOrden").Text = siguiente.ToString
+                          lista.FILTRAR()
+                          DobleClic(lista, "numeroOrden")
+                      End Sub) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+        Assert.Equal(siguiente, retornointeger)
+
+        Assert.True(orden.EliminarOrdenFaena())
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigOrdenFaenamiento WHERE numeroOrden = @p0", siguiente)))
     End Sub
 
 End Class
