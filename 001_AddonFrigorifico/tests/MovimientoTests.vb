@@ -59,7 +59,7 @@ Public Class MovimientoTests
                           C(Of ComboBox)(frm, "CmbComcte").SelectedValue = 10301
                           C(Of TextBox)(frm, "TxtGuiaFactura").Text = "5511"
                           Dim lineasGrilla = C(Of DataGridView)(frm, "DgvProceso")
-                          lineasGrilla.Rows.Add(Nothing, 1, "A-101", "450,5", 1000, 450500, "", 0, 0, 0, 1, 4, "C1", 0, 0, "", "", "")
+                          lineasGrilla.Rows.Add(Nothing, 1, "A-101", "450,5", 1000, 450500, "", 0, 0, 0, 1, 4, "C1", 0, 0, "", "", "15-12-2026")
                           lineasGrilla.Rows.Add(Nothing, 1, "A-102", "430", 1000, 430000, "", 0, 0, 0, 2, 4, "C2", 0, 2, "", "", "")
                           C(Of DataGridView)(frm, "DgvDeco").Rows(0).Cells("higado").Value = 3
                           frm.BeginInvoke(Sub() C(Of Button)(frm, "BtnGrabar").PerformClick())
@@ -104,6 +104,7 @@ Public Class MovimientoTests
         Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7101")))
         Assert.Equal(455D, CDec(BaseDatos.Valor("SELECT kgsinicial FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7101 AND linea = 1")))
         Assert.Equal(3L, CLng(BaseDatos.Valor("SELECT higado FROM addFrigDeco WHERE idcorrelativo = 7101")))
+        Assert.Equal(#12/15/2026#, CDate(BaseDatos.Valor("SELECT fechafaena FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7101 AND linea = 1")))
     End Sub
 
     ''' <summary>
@@ -223,29 +224,35 @@ Public Class MovimientoTests
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, numeroFaena, kgsizquierdo, kgsderecho) VALUES (7170, 2, 5, '', 0, 0, 0)")
         Dim siguiente = CInt(BaseDatos.Valor("SELECT ISNULL(MAX(numeroOrden), 0) FROM addFrigOrdenFaenamiento")) + 1
         Dim orden As New ClsDetalleMovAnimal(StrCon)
-        Assert.Equal(siguiente, orden.ObtenerCorrelativoOrden())
-        Assert.Equal(2, orden.LeerDetalleFaenamiento(5).Select("idcorrelativo = 7170").Length)
-        orden.NumeroOrden = siguiente
-        orden.FechaOrden = "14-12-2026"
-        orden.Loging = login_id
-        Assert.True(orden.GuardarOrdenFaena(True))
-        For linea = 1 To 2
-            orden.ID = 7170
-            orden.Linea = linea
-            orden.CodigoInterno = "OF-" & linea
-            orden.NumeroFaena = siguiente
-            Assert.True(orden.ActualizarOrdenFaena())
-        Next
-        Assert.Equal(2, orden.LeerDetalleFaenamiento(5, siguiente).Rows.Count)
-        Assert.Equal(2, orden.LeerDetalleOrdenFaena().Rows.Count)
-        orden.CodigoInterno = "OF-1"
-        orden.KgsIzquierdo = "120,5"
-        orden.KgsDerecho = "118.3"
-        Assert.True(orden.GrabarPesaje())
-        Assert.Equal({"OF-2"}, orden.LeerDetalleOrdenFaena().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("codigointerno"))))
-        Assert.Equal(238.8D, CDec(BaseDatos.Valor("SELECT kgstotal FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7170 AND linea = 1")))
+        ' The class shows its errors in message boxes, which the screen helper answers and notes.
+        Dim calculo As New Pantalla
+        calculo.Ejecutar(Sub()
+                          Assert.Equal(siguiente, orden.ObtenerCorrelativoOrden())
+                          Assert.Equal(2, orden.LeerDetalleFaenamiento(5).Select("idcorrelativo = 7170").Length)
+                          orden.NumeroOrden = siguiente
+                          orden.FechaOrden = "14-12-2026"
+                          orden.Loging = login_id
+                          Assert.True(orden.GuardarOrdenFaena(True))
+                          For linea = 1 To 2
+                              orden.ID = 7170
+                              orden.Linea = linea
+                              orden.CodigoInterno = "OF-" & linea
+                              orden.NumeroFaena = siguiente
+                              Assert.True(orden.ActualizarOrdenFaena())
+                          Next
+                          Assert.Equal(2, orden.LeerDetalleFaenamiento(5, siguiente).Rows.Count)
+                          Assert.Equal(2, orden.LeerDetalleOrdenFaena().Rows.Count)
+                          orden.CodigoInterno = "OF-1"
+                          orden.KgsIzquierdo = "120,5"
+                          orden.KgsDerecho = "118.3"
+                          Assert.True(orden.GrabarPesaje())
+                          Assert.Equal({"OF-2"}, orden.LeerDetalleOrdenFaena().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("codigointerno"))))
+                          Assert.Equal(238.8D, CDec(BaseDatos.Valor("SELECT kgstotal FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7170 AND linea = 1")))
+                         End Sub)
+        Assert.Empty(calculo.Mensajes)
 
         retornointeger = 0
+        Dim eliminada = False
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub() Pantalla.Menu("Órdenes de Faena")) _
                 .Paso(Sub()
@@ -254,12 +261,35 @@ Public Class MovimientoTests
                           lista.FILTRAR()
                           DobleClic(lista, "numeroOrden")
                       End Sub) _
-                .Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+                .Paso(Sub()
+                          eliminada = orden.EliminarOrdenFaena()
+                          Pantalla.Ventana(Of FrmMenu)().Close()
+                      End Sub)
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
         Assert.Equal(siguiente, retornointeger)
-
-        Assert.True(orden.EliminarOrdenFaena())
+        Assert.True(eliminada)
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigOrdenFaenamiento WHERE numeroOrden = @p0", siguiente)))
+    End Sub
+
+    ''' <summary>
+    ''' VerificarFacturas clears the left-side document of this movement's lines whose invoice does
+    ''' not exist, and touches neither the lines whose invoice exists nor other movements.
+    ''' </summary>
+    <Fact>
+    Public Sub VerificarFacturasLiberaSoloLasLineasDelMovimientoSinFactura()
+        Limpiar(7180, 7189)
+        BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE codsii = 33 AND numinv BETWEEN 7180 AND 7189")
+        BaseDatos.Ejecutar("INSERT INTO venEncabezado (grudoc, coddoc, numinv, codsii) VALUES (10, 33, 7181, 33)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipodocizquierdo, docizquierdo) VALUES (7180, 1, 33, 7181)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipodocizquierdo, docizquierdo) VALUES (7180, 2, 33, 7182)")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipodocizquierdo, docizquierdo) VALUES (7183, 1, 33, 7182)")
+        Dim movimiento As New ClsEncabezado(StrCon)
+        movimiento.correlativo = "7180"
+        Dim pantalla As New Pantalla
+        pantalla.Ejecutar(Sub() movimiento.VerificarFacturas(0, 0, 0, 0))
+        Assert.Empty(pantalla.Mensajes)
+        Dim documento = Function(id As Integer, linea As Integer) CLng(BaseDatos.Valor("SELECT docizquierdo FROM addFrigMovAnimalDetalle WHERE idcorrelativo = @p0 AND linea = @p1", id, linea))
+        Assert.Equal({7181L, 0L, 7182L}, {documento(7180, 1), documento(7180, 2), documento(7183, 1)})
     End Sub
 
 End Class
