@@ -355,21 +355,24 @@ Public Class FrmMovimiento
     End Function
 
     ''' <summary>
-    ''' Opens the warehouse entry part of this movement with its lines: type, category, article
-    ''' (the initial code), its name, the initial kilos and price.
+    ''' Opens the warehouse entry part of this movement: one row per animal with the article of its
+    ''' animal type (addFrigTipoAnimal, as the invoice takes it), quantity 1 and its entry total.
     ''' </summary>
     Private Sub BtnParteEntrada_Click(sender As Object, e As EventArgs) Handles BtnParteEntrada.Click
         Dim parte As New GeneracionParteEntrada
-        Dim unArticulo As New Articulos(StrCon)
         parte.Owner = Me
         parte.rutcte = Val(TxtRut.Text)
-        For Each fila As DataGridViewRow In DgvProceso.Rows
-            If fila.IsNewRow Then Continue For
-            codigobus = fila.Cells(ColumnCodigoProceso.Index).Value & ""
-            parte.DgvDetalle.Rows.Add(fila.Cells(ColumnLinea.Index).Value, fila.Cells(ColumnTipoAnimal.Index).Value,
-                                      fila.Cells(ColumnCategoria.Index).Value, codigobus,
-                                      If(unArticulo.LeerBus, unArticulo.nomart, ""),
-                                      Numero(fila.Cells(ColumnKgsInicial.Index).Value), Numero(fila.Cells(ColumnPrecioInicial.Index).Value))
+        With parte.ColumnTipoOrigen
+            .DataSource = Tabla("SELECT tipoanimal, descripcion FROM addFrigTipoAnimal ORDER BY tipoanimal")
+            .DisplayMember = "descripcion"
+            .ValueMember = "tipoanimal"
+        End With
+        For Each dr As DataRow In Tabla("SELECT D.linea, D.tipoanimal, D.categoria, T.codbus, A.nomart, D.totalinicial FROM addFrigMovAnimalDetalle D" &
+                " LEFT JOIN addFrigTipoAnimal T ON T.tipoanimal = D.tipoanimal LEFT JOIN InvArticulos A ON A.codbus = T.codbus" &
+                " WHERE D.idcorrelativo = @p0 ORDER BY D.linea", CLng(Val(TxtCorrelativo.Text))).Rows
+            Dim categoria As Integer = Val(dr("categoria") & "")
+            If Not parte.ColumnCategoria.Items.Contains(categoria) Then parte.ColumnCategoria.Items.Add(categoria)
+            parte.DgvDetalle.Rows.Add(dr("linea"), CInt(Val(dr("tipoanimal") & "")), categoria, dr("codbus") & "", dr("nomart") & "", 1, Numero(dr("totalinicial")))
         Next
         parte.Show()
     End Sub
