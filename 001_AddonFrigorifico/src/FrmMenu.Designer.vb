@@ -24,13 +24,13 @@ Partial Class FrmMenu
         Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVentas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuGeneracionMasiva = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuMovimientos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOrdenesFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPredios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuFerias = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MnuVentas = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MnuGeneracionMasiva = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -135,11 +135,11 @@ Partial Class FrmMenu
     Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVentas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGeneracionMasiva As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuMovimientos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOrdenesFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPredios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuFerias As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MnuVentas As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MnuGeneracionMasiva As System.Windows.Forms.ToolStripMenuItem
 End Class
