@@ -616,6 +616,7 @@ Partial Class FrmGeneracionFactura
         Me.DgvDetalle.Name = "DgvDetalle"
         Me.DgvDetalle.Size = New System.Drawing.Size(960, 200)
         Me.DgvDetalle.TabIndex = 8
+        Me.DgvDetalle.AllowUserToAddRows = False
         Me.DgvDetalle.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColumnLineaOrigen, Me.ColumnTipoOrigen, Me.ColumnCategoria, Me.Columncodbus, Me.ColumnDescripcion, Me.OrigenColumnCantidad, Me.IngresoColumnPrecio, Me.IngresoColumnPrecioTotal, Me.kgs, Me.glosa, Me.porcadicional, Me.montoadicional, Me.ColumnTipoFactura, Me.ColummImpuesto, Me.ColumncERT, Me.Columnprecioodepa, Me.ColumnNumFaena, Me.ColumnClase, Me.ColumnKgsIzq, Me.ColumnKgsDer, Me.ColumnKgsTot, Me.ColumnDocumento, Me.ColumnLinea, Me.ColumnPrecioLista, Me.ColumnFechaFaena, Me.ColumnMarca})
         '
         'Panel3
