@@ -185,7 +185,7 @@ class TdsIn
     }
 
     // One RPC parameter value (TYPE_INFO followed by the value) of the types SqlClient sends for
-    // int/long, decimal, DateTime, string and byte[]: as long/double/string/byte[]/null, its T-SQL type in T.
+    // int/long, decimal, double, DateTime, string and byte[]: as long/double/string/byte[]/null, its T-SQL type in T.
     public object ParamValue()
     {
         byte t = U8();
@@ -205,6 +205,12 @@ class TdsIn
                     var mag = new BigInteger(Bytes(n - 1), isUnsigned: true);
                     double d = (double)mag / Math.Pow(10, scale);
                     return sign == 0 ? -d : d;
+                }
+            case 0x6D: // FLTN
+                {
+                    U8(); int n = U8(); T = "decimal(38,12)";
+                    if (n == 0) return null;
+                    var b = Bytes(n); return n == 4 ? (double)BitConverter.ToSingle(b) : BitConverter.ToDouble(b);
                 }
             case 0x6F: // DATETIMN
                 {
