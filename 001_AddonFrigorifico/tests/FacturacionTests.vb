@@ -14,7 +14,7 @@ Public Class FacturacionTests
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut, fechaingreso, tipoorigen, origen, comuna, estado, marca) VALUES (@p0, @p1, @p2, GETDATE(), 1, 0, 1101, 0, 'LM')", correlativo, destino, rut)
         For i = 0 To lineas.Length - 1
             BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, categoria, clase, kgsizquierdo, kgsderecho, kgstotal, tipodocizquierdo, docizquierdo, tipodocderecho, docderecho, tipodoctotal, doctotal, certificacion, numeroFaena, decomiso)" &
-                               " VALUES (@p0, @p1, 1, 7, 1, @p2, @p3, @p4, 33, @p5, 33, @p6, 0, 0, @p7, @p1, 0)", correlativo, i + 1, lineas(i)(0), lineas(i)(1), lineas(i)(0) + lineas(i)(1), lineas(i)(2), lineas(i)(3), lineas(i)(4))
+                               " VALUES (@p0, @p1, 1, 7, 1, @p2, @p3, @p4, 33, @p5, 33, @p6, 0, 0, @p7, 0, 0)", correlativo, i + 1, lineas(i)(0), lineas(i)(1), lineas(i)(0) + lineas(i)(1), lineas(i)(2), lineas(i)(3), lineas(i)(4))
         Next
         ' List 88 prices the bovine article at 2000 a kilo and the certification at 5000 an animal;
         ' ODEPA's price for bovines of category 7 is 100 a kilo.

@@ -240,13 +240,13 @@ Public Class MovimientoTests
                               orden.NumeroFaena = siguiente
                               Assert.True(orden.ActualizarOrdenFaena())
                           Next
-                          Assert.Equal(2, orden.LeerDetalleFaenamiento(5, siguiente).Rows.Count)
-                          Assert.Equal(2, orden.LeerDetalleOrdenFaena().Rows.Count)
+                          Assert.Equal(2, orden.LeerDetalleFaenamiento(5, siguiente).Select("idcorrelativo = 7170").Length)
+                          Assert.Equal(2, orden.LeerDetalleOrdenFaena().Select("idcorrelativo = 7170").Length)
                           orden.CodigoInterno = "OF-1"
                           orden.KgsIzquierdo = "120,5"
                           orden.KgsDerecho = "118.3"
                           Assert.True(orden.GrabarPesaje())
-                          Assert.Equal({"OF-2"}, orden.LeerDetalleOrdenFaena().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("codigointerno"))))
+                          Assert.Equal({"OF-2"}, orden.LeerDetalleOrdenFaena().Select("idcorrelativo = 7170").Select(Function(r) CStr(r("codigointerno"))))
                           Assert.Equal(238.8D, CDec(BaseDatos.Valor("SELECT kgstotal FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7170 AND linea = 1")))
                          End Sub)
         Assert.Empty(calculo.Mensajes)
