@@ -116,7 +116,7 @@ Partial Class FrmMovimiento
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(430, 15)
+        Me.Label3.Location = New System.Drawing.Point(450, 15)
         Me.Label3.Name = "Label3"
         Me.Label3.Text = "Destino"
         '
@@ -211,7 +211,7 @@ Partial Class FrmMovimiento
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(290, 99)
+        Me.Label9.Location = New System.Drawing.Point(320, 99)
         Me.Label9.Name = "Label9"
         Me.Label9.Text = "Comuna"
         '
@@ -244,7 +244,7 @@ Partial Class FrmMovimiento
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(290, 127)
+        Me.Label11.Location = New System.Drawing.Point(320, 127)
         Me.Label11.Name = "Label11"
         Me.Label11.Text = "Recepción"
         '
@@ -292,7 +292,7 @@ Partial Class FrmMovimiento
         'Label14
         '
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(430, 155)
+        Me.Label14.Location = New System.Drawing.Point(470, 155)
         Me.Label14.Name = "Label14"
         Me.Label14.Text = "N° FMA"
         '
@@ -324,7 +324,7 @@ Partial Class FrmMovimiento
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.Location = New System.Drawing.Point(220, 183)
+        Me.Label16.Location = New System.Drawing.Point(260, 183)
         Me.Label16.Name = "Label16"
         Me.Label16.Text = "Corral"
         '
