@@ -379,6 +379,370 @@ GO
 -- Animal movements: farms and fairs, regions and communes, ODEPA prices.
 
 -- Master data and price lists.
+-- Cost centres.
+CREATE TABLE CentroCosto (
+    codcen int NOT NULL PRIMARY KEY,
+    nomcen varchar(50) NOT NULL DEFAULT '',
+    coment varchar(250) NOT NULL DEFAULT ''
+)
+GO
+INSERT INTO CentroCosto (codcen, nomcen, coment) VALUES (1, 'FAENA', '')
+GO
+
+-- Payment terms: candia days, tippag 0 cash / 1 credit.
+CREATE TABLE CondicionPago (
+    codpag int NOT NULL PRIMARY KEY,
+    nompag varchar(50) NULL,
+    candia int NULL DEFAULT 0,
+    tippag int NULL DEFAULT 0,
+    coment varchar(250) NULL,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL
+)
+GO
+INSERT INTO CondicionPago (codpag, nompag, candia, tippag, coment) VALUES (1, 'CONTADO', 0, 0, '')
+INSERT INTO CondicionPago (codpag, nompag, candia, tippag, coment) VALUES (2, 'CREDITO 30 DIAS', 30, 1, '')
+GO
+
+-- Currencies; mandec 'S' when amounts carry decimals.
+CREATE TABLE conMonedas (
+    codmon int NOT NULL PRIMARY KEY,
+    nommon varchar(30) NOT NULL DEFAULT '',
+    sigmon varchar(5) NOT NULL DEFAULT '',
+    mandec varchar(1) NOT NULL DEFAULT 'N'
+)
+GO
+INSERT INTO conMonedas (codmon, nommon, sigmon, mandec) VALUES (1, 'PESO', '$', 'N')
+INSERT INTO conMonedas (codmon, nommon, sigmon, mandec) VALUES (2, 'DOLAR', 'US$', 'S')
+GO
+
+-- Exchange rate of a currency on a date.
+CREATE TABLE conParidades (
+    codmon int NOT NULL,
+    fecpar date NOT NULL,
+    monpar decimal(18,4) NULL DEFAULT 0,
+    loging varchar(20) NULL,
+    fecing datetime NULL,
+    logmod varchar(20) NULL,
+    fecmod datetime NULL,
+    PRIMARY KEY (codmon, fecpar)
+)
+GO
+
+-- Business units (documents keep theirs in codcen).
+CREATE TABLE conUnidadNegocio (
+    idUniNeg int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NOT NULL DEFAULT '',
+    comentario varchar(250) NOT NULL DEFAULT '',
+    loging varchar(20) NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    logmod varchar(20) NULL
+)
+GO
+INSERT INTO conUnidadNegocio (idUniNeg, descripcion, comentario) VALUES (1, 'FRIGORIFICO', '')
+GO
+
+-- Sales taxes; valor is a percentage, kept as the text the user typed.
+CREATE TABLE VenImpuestos (
+    codigo int NOT NULL PRIMARY KEY,
+    descripcion varchar(50) NULL,
+    valor varchar(10) NULL
+)
+GO
+INSERT INTO VenImpuestos (codigo, descripcion, valor) VALUES (14, 'IVA', '19')
+INSERT INTO VenImpuestos (codigo, descripcion, valor) VALUES (18, 'IVA ANTICIPADO CARNE', '5')
+GO
+
+-- Price lists: header and one price per article.
+CREATE TABLE VenListaEncabezado (
+    codlis int NOT NULL PRIMARY KEY,
+    nomlis varchar(50) NULL,
+    fecini datetime NULL,
+    fecfin datetime NULL
+)
+GO
+
+CREATE TABLE VenListaDetalle (
+    codlis int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    prelis int NULL DEFAULT 0,
+    coment varchar(50) NULL,
+    PRIMARY KEY (codlis, codbus)
+)
+GO
+
+-- Range price lists: per article up to seven brackets, rfN the last quantity priced at valorN.
+CREATE TABLE VenListaEncabezadoRango (
+    codlis int NOT NULL PRIMARY KEY,
+    nomlis varchar(50) NULL,
+    fecini datetime NULL,
+    fecfin datetime NULL
+)
+GO
+
+CREATE TABLE VenListaDetalleRango (
+    codlis int NOT NULL,
+    codbus varchar(30) NOT NULL,
+    rf1 int NULL DEFAULT 0, valor1 decimal(18,2) NULL DEFAULT 0,
+    rf2 int NULL DEFAULT 0, valor2 decimal(18,2) NULL DEFAULT 0,
+    rf3 int NULL DEFAULT 0, valor3 decimal(18,2) NULL DEFAULT 0,
+    rf4 int NULL DEFAULT 0, valor4 decimal(18,2) NULL DEFAULT 0,
+    rf5 int NULL DEFAULT 0, valor5 decimal(18,2) NULL DEFAULT 0,
+    rf6 int NULL DEFAULT 0, valor6 decimal(18,2) NULL DEFAULT 0,
+    rf7 int NULL DEFAULT 0, valor7 decimal(18,2) NULL DEFAULT 0,
+    PRIMARY KEY (codlis, codbus)
+)
+GO
+INSERT INTO VenListaEncabezadoRango (codlis, nomlis, fecini, fecfin) VALUES (1, 'LISTA GENERAL', '01-01-2026', '31-12-2030')
+GO
+
+-- Price of an article in a range list for a quantity: the first bracket whose rf reaches it (brackets start above 0); none past the last.
+CREATE PROCEDURE sp_venPreciorango
+    @codlis int,
+    @codbus varchar(30),
+    @cantidad decimal(18,2)
+AS
+BEGIN
+    SELECT CASE WHEN @cantidad <= rf1 THEN valor1 WHEN @cantidad <= rf2 THEN valor2 WHEN @cantidad <= rf3 THEN valor3
+                WHEN @cantidad <= rf4 THEN valor4 WHEN @cantidad <= rf5 THEN valor5 WHEN @cantidad <= rf6 THEN valor6
+                ELSE valor7 END AS Precio
+    FROM VenListaDetalleRango
+    WHERE codlis = @codlis AND codbus = @codbus AND @cantidad > 0
+      AND (@cantidad <= rf1 OR @cantidad <= rf2 OR @cantidad <= rf3 OR @cantidad <= rf4 OR @cantidad <= rf5 OR @cantidad <= rf6 OR @cantidad <= rf7)
+END
+GO
+
+-- Product families; a family is in use while an article belongs to it.
+CREATE TABLE InvFamilia (
+    codfam varchar(10) NOT NULL PRIMARY KEY,
+    nomfam varchar(50) NULL,
+    facturable int NOT NULL DEFAULT 1,
+    controlstock int NOT NULL DEFAULT 1,
+    exento int NOT NULL DEFAULT 0,
+    materiaprima int NULL DEFAULT 0,
+    productoterminado int NULL DEFAULT 0
+)
+GO
+
+CREATE PROCEDURE sp_InvBusca_Familia
+    @codfam varchar(10)
+AS
+BEGIN
+    SELECT codbus, nomart FROM InvArticulos WHERE codfam = @codfam
+END
+GO
+
+-- How many sales, quote and inventory documents name a business unit.
+CREATE PROCEDURE sp_conUnidadNegocio_uso
+    @idUniNeg int
+AS
+BEGIN
+    SELECT (SELECT COUNT(*) FROM venEncabezado WHERE codcen = @idUniNeg) AS TOTVEN,
+           (SELECT COUNT(*) FROM CotNotaPedido WHERE codcen = @idUniNeg) AS TOTCOT,
+           (SELECT COUNT(*) FROM invEncabezado WHERE codcen = @idUniNeg) AS TOTINV
+END
+GO
+
+-- Sales premises and who is in charge of each.
+CREATE TABLE Locales (
+    codloc int NOT NULL PRIMARY KEY,
+    nomloc varchar(50) NOT NULL DEFAULT '',
+    emaloc varchar(50) NOT NULL DEFAULT ''
+)
+GO
+
+CREATE PROCEDURE sp_Local_Sel
+    @codloc int
+AS
+BEGIN
+    SELECT codloc, nomloc, emaloc FROM Locales WHERE codloc = @codloc
+END
+GO
+
+CREATE PROCEDURE sp_Local_Ins
+    @codloc int,
+    @nomloc varchar(50),
+    @emaloc varchar(50)
+AS
+BEGIN
+    INSERT INTO Locales (codloc, nomloc, emaloc) VALUES (@codloc, @nomloc, @emaloc)
+END
+GO
+
+CREATE PROCEDURE sp_Local_Up
+    @codloc int,
+    @nomloc varchar(50),
+    @emaloc varchar(50)
+AS
+BEGIN
+    UPDATE Locales SET nomloc = @nomloc, emaloc = @emaloc WHERE codloc = @codloc
+END
+GO
+
+-- Price list procedures (ClsListaPrecio, Cls_ListaPrecio).
+CREATE PROCEDURE Sp_VenListaEncabezado_Sel
+    @codlis int
+AS
+BEGIN
+    SELECT codlis, nomlis, fecini, fecfin FROM VenListaEncabezado WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaEncabezadoRango_Sel
+    @codlis int
+AS
+BEGIN
+    SELECT codlis, nomlis, fecini, fecfin FROM VenListaEncabezadoRango WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalle_Sel
+    @codlis int,
+    @codbus varchar(30)
+AS
+BEGIN
+    SELECT d.codlis, d.codbus, a.nomart, d.prelis
+    FROM VenListaDetalle d LEFT JOIN InvArticulos a ON a.codbus = d.codbus
+    WHERE d.codlis = @codlis AND d.codbus = @codbus
+END
+GO
+
+CREATE PROCEDURE Sp_VenActualiza_Precio
+    @codlis int,
+    @codbus varchar(30),
+    @prelis int
+AS
+BEGIN
+    UPDATE VenListaDetalle SET prelis = @prelis WHERE codlis = @codlis AND codbus = @codbus
+END
+GO
+
+CREATE PROCEDURE Sp_venListaEncabezado_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaEncabezado WHERE codlis = @codlis)
+        UPDATE VenListaEncabezado SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+    ELSE
+        INSERT INTO VenListaEncabezado (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_venListaEncabezadoRango_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaEncabezadoRango WHERE codlis = @codlis)
+        UPDATE VenListaEncabezadoRango SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+    ELSE
+        INSERT INTO VenListaEncabezadoRango (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalle_Ins
+    @codlis int,
+    @codbus varchar(30),
+    @prelis int,
+    @coment varchar(50)
+AS
+BEGIN
+    IF EXISTS (SELECT codlis FROM VenListaDetalle WHERE codlis = @codlis AND codbus = @codbus)
+        UPDATE VenListaDetalle SET prelis = @prelis, coment = @coment WHERE codlis = @codlis AND codbus = @codbus
+    ELSE
+        INSERT INTO VenListaDetalle (codlis, codbus, prelis, coment) VALUES (@codlis, @codbus, @prelis, @coment)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaDetalleRango_Ins
+    @codlis int,
+    @codbus varchar(30),
+    @rf1 int, @valor1 decimal(18,2),
+    @rf2 int, @valor2 decimal(18,2),
+    @rf3 int, @valor3 decimal(18,2),
+    @rf4 int, @valor4 decimal(18,2),
+    @rf5 int, @valor5 decimal(18,2),
+    @rf6 int, @valor6 decimal(18,2),
+    @rf7 int, @valor7 decimal(18,2)
+AS
+BEGIN
+    DELETE VenListaDetalleRango WHERE codlis = @codlis AND codbus = @codbus
+    INSERT INTO VenListaDetalleRango (codlis, codbus, rf1, valor1, rf2, valor2, rf3, valor3, rf4, valor4, rf5, valor5, rf6, valor6, rf7, valor7)
+    VALUES (@codlis, @codbus, @rf1, @valor1, @rf2, @valor2, @rf3, @valor3, @rf4, @valor4, @rf5, @valor5, @rf6, @valor6, @rf7, @valor7)
+END
+GO
+
+CREATE PROCEDURE Sp_VenListaEncabezado_Del
+    @codlis int
+AS
+BEGIN
+    DELETE VenListaDetalle WHERE codlis = @codlis
+    DELETE VenListaEncabezado WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_ListaEncabezado_Ins
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    INSERT INTO VenListaEncabezado (codlis, nomlis, fecini, fecfin) VALUES (@codlis, @nomlis, @fecini, @fecfin)
+END
+GO
+
+CREATE PROCEDURE Sp_ListaEncabezado_Up
+    @codlis int,
+    @nomlis varchar(50),
+    @fecini datetime,
+    @fecfin datetime
+AS
+BEGIN
+    UPDATE VenListaEncabezado SET nomlis = @nomlis, fecini = @fecini, fecfin = @fecfin WHERE codlis = @codlis
+END
+GO
+
+CREATE PROCEDURE Sp_ListaDetalle_Del
+    @codlis int,
+    @codbus varchar(30)
+AS
+BEGIN
+    DELETE VenListaDetalle WHERE codlis = @codlis AND codbus = @codbus
+END
+GO
+
+-- Users live in the shared catalog.
+CREATE SYNONYM Usuarios FOR Peldarex.dbo.Usuarios
+GO
+
+-- Systems each user is authorized for in each company (sistema & login, company, login).
+CREATE TABLE AutSistemas (
+    sistema varchar(50) NOT NULL,
+    rutempresa varchar(20) NOT NULL,
+    login varchar(20) NOT NULL,
+    fecing datetime NULL DEFAULT GETDATE(),
+    PRIMARY KEY (sistema, rutempresa)
+)
+GO
+
+CREATE PROCEDURE sp_AutSistemas
+    @sistema varchar(50),
+    @rutempresa varchar(20),
+    @login varchar(20)
+AS
+BEGIN
+    IF NOT EXISTS (SELECT sistema FROM AutSistemas WHERE sistema = @sistema AND rutempresa = @rutempresa)
+        INSERT INTO AutSistemas (sistema, rutempresa, login) VALUES (@sistema, @rutempresa, @login)
+END
+GO
 
 -- Inventory documents, stock and periods.
 
