@@ -49,6 +49,23 @@ namespace Reports
             ((StiSimpleText)this.Text80).SetText(new StiGetValue(this.Text80_GetValue_End));
         }
         /// <summary>
+        /// The lots' band is over: its column totals Text91 to Text88 and the grand total Text89
+        /// are complete.
+        /// </summary>
+        public void Datasp_addFrigInformeFaenaSag__EndRender(object sender, EventArgs e)
+        {
+            ((StiSimpleText)this.Text91).SetText(new StiGetValue(this.Text91_GetValue_End));
+            ((StiSimpleText)this.Text81).SetText(new StiGetValue(this.Text81_GetValue_End));
+            ((StiSimpleText)this.Text82).SetText(new StiGetValue(this.Text82_GetValue_End));
+            ((StiSimpleText)this.Text83).SetText(new StiGetValue(this.Text83_GetValue_End));
+            ((StiSimpleText)this.Text84).SetText(new StiGetValue(this.Text84_GetValue_End));
+            ((StiSimpleText)this.Text85).SetText(new StiGetValue(this.Text85_GetValue_End));
+            ((StiSimpleText)this.Text86).SetText(new StiGetValue(this.Text86_GetValue_End));
+            ((StiSimpleText)this.Text87).SetText(new StiGetValue(this.Text87_GetValue_End));
+            ((StiSimpleText)this.Text88).SetText(new StiGetValue(this.Text88_GetValue_End));
+            ((StiSimpleText)this.Text89).SetText(new StiGetValue(this.Text89_GetValue_End));
+        }
+        /// <summary>
         /// Fed once per row of sp_addFrigInformeFaenaSag. Each category (Nov, Vac, Bue, Tor, Vaq,
         /// Ter, Ovi, Equ, Por) goes into its own sum, Text91_Sum through Text88_Sum, and again into
         /// Text89_Sum1 to Text89_Sum9 in the same order. With rows Nov=3 and Nov=5, Text91_Sum

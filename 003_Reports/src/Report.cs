@@ -750,6 +750,327 @@ namespace Reports {
         public void Text33__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
             e.Value = Text33.TextFormat.Format(this.CheckExcelValue(sender, Time));
         }
+
+        /// <summary>
+        /// Same deferred page numbering as Text26, for the summary page footer.
+        /// </summary>
+        public void Text34__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{PageNofM}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text34_GetValue_End(StiComponent sender) {
+            return this.ToString(sender, PageNofM, true);
+        }
+
+        /// <summary>
+        /// Column captions of the summary: lots from fairs, from farms, and all of them, each split
+        /// into cattle, horses, pigs and sheep.
+        /// </summary>
+        public void Text45__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "ORIGEN";
+        }
+
+        public void Text65__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "FERIA";
+        }
+
+        public void Text27__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "BOV";
+        }
+
+        public void Text29__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "EQU";
+        }
+
+        public void Text30__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "POR";
+        }
+
+        public void Text37__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "COR";
+        }
+
+        public void Text40__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "PREDIO";
+        }
+
+        public void Text42__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "BOV";
+        }
+
+        public void Text43__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "EQU";
+        }
+
+        public void Text44__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "POR";
+        }
+
+        public void Text46__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "COR";
+        }
+
+        public void Text47__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "TOTAL";
+        }
+
+        public void Text50__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "BOV";
+        }
+
+        public void Text51__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "EQU";
+        }
+
+        public void Text52__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "POR";
+        }
+
+        public void Text53__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "COR";
+        }
+
+        public void Text62__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "TOTAL";
+        }
+
+        public void Text48__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "TOTAL PERIODO";
+        }
+
+        /// <summary>
+        /// The group totals are deferred like the page totals: GroupHeaderBand1__Rendering feeds
+        /// them row by row and GroupHeaderBand1__EndRender fills them in.
+        /// </summary>
+        public void Text25__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text25_GetValue_End(StiComponent sender) {
+            return Text25.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text25_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text35__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Equ)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text35_GetValue_End(StiComponent sender) {
+            return Text35.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text35_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text38__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text38_GetValue_End(StiComponent sender) {
+            return Text38.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text38_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text39__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text39_GetValue_End(StiComponent sender) {
+            return Text39.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text39_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text54__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text54_GetValue_End(StiComponent sender) {
+            return Text54.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text54_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text55__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Equ)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text55_GetValue_End(StiComponent sender) {
+            return Text55.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text55_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text57__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text57_GetValue_End(StiComponent sender) {
+            return Text57.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text57_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text60__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text60_GetValue_End(StiComponent sender) {
+            return Text60.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text60_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text61__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text61_GetValue_End(StiComponent sender) {
+            return Text61.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text61_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text63__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Equ)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text63_GetValue_End(StiComponent sender) {
+            return Text63.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text63_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text64__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text64_GetValue_End(StiComponent sender) {
+            return Text64.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text64_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text67__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text67_GetValue_End(StiComponent sender) {
+            return Text67.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text67_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        /// <summary>
+        /// All animals of the group: the cattle, horse, pig and sheep totals added together.
+        /// </summary>
+        public void Text66__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotBov)+Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotEqu)+Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotPor)+Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotCor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text66_GetValue_End(StiComponent sender) {
+            return Text66.TextFormat.Format(this.CheckExcelValue(sender, (decimal)(ChangeType(Text66_Sum1.GetValue(), typeof(decimal), true)) + (decimal)(ChangeType(Text66_Sum2.GetValue(), typeof(decimal), true)) + (decimal)(ChangeType(Text66_Sum3.GetValue(), typeof(decimal), true)) + (decimal)(ChangeType(Text66_Sum4.GetValue(), typeof(decimal), true))));
+        }
+
+        public void Text68__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "FERIA BOV";
+        }
+
+        public void Text69__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "FERIA POR";
+        }
+
+        public void Text70__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "FERIA EQU";
+        }
+
+        public void Text71__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "PREDIO BOV";
+        }
+
+        public void Text72__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "PREDIO POR";
+        }
+
+        public void Text73__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "PREDIO EQU";
+        }
+
+        public void Text92__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "TOTAL BOV / POR / EQU";
+        }
+
+        public void Text74__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text74_GetValue_End(StiComponent sender) {
+            return Text74.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text74_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text80__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text80_GetValue_End(StiComponent sender) {
+            return Text80.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text80_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text76__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotEqu)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text76_GetValue_End(StiComponent sender) {
+            return Text76.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text76_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text75__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text75_GetValue_End(StiComponent sender) {
+            return Text75.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text75_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text77__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text77_GetValue_End(StiComponent sender) {
+            return Text77.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text77_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text78__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotEqu)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text78_GetValue_End(StiComponent sender) {
+            return Text78.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text78_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text93__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotBov)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text93_GetValue_End(StiComponent sender) {
+            return Text93.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text93_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text94__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotPor)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text94_GetValue_End(StiComponent sender) {
+            return Text94.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text94_Sum.GetValue(), typeof(decimal), true)))));
+        }
+
+        public void Text96__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
+            e.Value = "#%#{Sum(DataBand1,sp_addFrigInformeFaenaSag.TotEqu)}";
+            e.StoreToPrinted = true;
+        }
+
+        public string Text96_GetValue_End(StiComponent sender) {
+            return Text96.TextFormat.Format(this.CheckExcelValue(sender, ((decimal)(ChangeType(Text96_Sum.GetValue(), typeof(decimal), true)))));
+        }
     }
 }
 
