@@ -19,10 +19,38 @@ class Translator
 
     public string Run()
     {
+        NestJoins();
         FindRefs();
         MapInsert();
         Coerce();
         return Emit(0, t.Count);
+    }
+
+    // T-SQL nests a join by giving its ON after the inner join's (A JOIN B JOIN C ON x ON y);
+    // SQLite wants that inner join in parentheses: A JOIN (B JOIN C ON x) ON y.
+    void NestJoins()
+    {
+        var open = new List<List<(int At, bool Nested)>> { new() };
+        var wraps = new List<(int At, Tok Tok)>();
+        for (int i = 0; i < t.Count; i++)
+        {
+            if (t[i].Op("(")) open.Add(new());
+            else if (t[i].Op(")")) { if (open.Count > 1) open.RemoveAt(open.Count - 1); }
+            else if (t[i].Is("JOIN"))
+            {
+                var s = open[^1];
+                if (s.Count > 0) s[^1] = (s[^1].At, true);
+                s.Add((i + 1, false));
+            }
+            else if (t[i].Is("ON") && open[^1].Count > 0)
+            {
+                var s = open[^1];
+                var (at, nested) = s[^1];
+                s.RemoveAt(s.Count - 1);
+                if (nested) { wraps.Add((i, new Tok(K.Op, ")"))); wraps.Add((at, new Tok(K.Op, "("))); }
+            }
+        }
+        foreach (var (at, tok) in wraps.OrderByDescending(w => w.At)) t.Insert(at, tok);
     }
 
     static bool Dbo(Tok k) => k.Name && k.V.Equals("dbo", StringComparison.OrdinalIgnoreCase);
