@@ -751,4 +751,90 @@ GO
 -- Invoicing movements: sales parameters, salespeople, customers' branches and addresses.
 
 -- Reports.
+-- Company data of the report headers, from the companies registered in Peldarex.
+CREATE PROCEDURE sp_Registro_Sel
+    @rutempresa varchar(20)
+AS
+BEGIN
+    SELECT 0 AS idcomuna, empresa, rutemp, digemp, diremp, 0 AS regemp, ciudad, fonemp1, '' AS faxemp1, emaemp, giremp, comuna AS Comuna
+    FROM Peldarex..Empresas
+    WHERE rutemp = @rutempresa
+END
+GO
+
+-- Sales book: the sales documents dated from @fechai to @fechaf, of the business units
+-- (codcen) @codunidesde to @codunihasta, or of every unit when @codunidesde is 0.
+CREATE PROCEDURE sp_conLibro_Venta
+    @fechai datetime,
+    @fechaf datetime,
+    @codunidesde int,
+    @codunihasta int
+AS
+BEGIN
+    SELECT E.codsii AS tipo_documento, D.nomdoc AS alias_doc, D.nomdoc, 'VENTAS' AS libro, E.numinv AS num_documento, E.fecdoc AS fecha_ing,
+           E.rutcte, C.digcte, C.nomcte, E.neto AS Neto, E.exento AS Exento, E.subtotal AS Subtotal, E.iva AS Iva, E.total AS Total
+    FROM venEncabezado E
+    INNER JOIN venDocumentos D ON D.coddoc = E.coddoc
+    LEFT JOIN conCtacte C ON C.rutcte = E.rutcte
+    WHERE E.grudoc = 10 AND CONVERT(date, E.fecdoc) BETWEEN @fechai AND @fechaf
+      AND (@codunidesde = 0 OR E.codcen BETWEEN @codunidesde AND @codunihasta)
+    ORDER BY E.fecdoc, E.coddoc, E.numinv
+END
+GO
+
+-- Slaughter report: every animal slaughtered from @fechai to @fechaf with its movement, owner,
+-- origin and documents, ordered by animal type for the report's summary per type.
+CREATE PROCEDURE sp_addFrigInformeFaena
+    @fechai datetime,
+    @fechaf datetime
+AS
+BEGIN
+    SELECT D.idcorrelativo AS correlativo, D.linea, D.tipoanimal, D.codigoinicial, D.codigointerno, D.kgsizquierdo AS kgsIzquierdo, D.kgsderecho,
+           D.kgstotal, D.categoria, D.clase, D.certificacion, D.fechafaena, D.tipodocizquierdo, D.docizquierdo, D.tipodocderecho, D.docderecho,
+           D.tipodoctotal, D.doctotal, D.obsproceso, E.tipoorigen, E.destino, E.guiafactura, E.guialibretrans, E.irecepcion, C.nomcte,
+           CONVERT(varchar, E.rut) + '-' + ISNULL(C.digcte, '') AS rut_completo, P.descripcion AS desorigen
+    FROM addFrigMovAnimalDetalle D
+    INNER JOIN addFrigMovAnimalEnc E ON E.correlativo = D.idcorrelativo
+    LEFT JOIN conCtacte C ON C.rutcte = E.rut
+    LEFT JOIN addFrigPrediosFerias P ON P.tipo = E.tipoorigen AND P.codigo = E.origen
+    WHERE CONVERT(date, D.fechafaena) BETWEEN @fechai AND @fechaf
+    ORDER BY D.tipoanimal, D.fechafaena, D.idcorrelativo, D.linea
+END
+GO
+
+-- Intake report by origin (SAG): one row per movement received from @fechai to @fechaf with its
+-- head count per class (cattle by clase; sheep, lambs, horses and pigs by tipoanimal) and the
+-- totals per species.
+CREATE PROCEDURE sp_addFrigInformeFaenaSag
+    @fechai datetime,
+    @fechaf datetime
+AS
+BEGIN
+    SELECT E.correlativo, E.tipoorigen, P.descripcion AS Predio_lugar, E.guialibretrans AS GuiaL_transito, M.descripcion AS Comuna,
+           C.rutcte, C.digcte, E.guiafactura, E.irecepcion,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase IN (2, 4, 8) THEN 1 ELSE 0 END) AS Nov,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase IN (3, 7, 9, 10) THEN 1 ELSE 0 END) AS Vac,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase = 11 THEN 1 ELSE 0 END) AS Bue,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase IN (5, 6, 12, 13) THEN 1 ELSE 0 END) AS Tor,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase = 1 THEN 1 ELSE 0 END) AS Vaq,
+           SUM(CASE WHEN D.tipoanimal = 1 AND D.clase IN (14, 15) THEN 1 ELSE 0 END) AS Ter,
+           SUM(CASE WHEN D.tipoanimal = 4 THEN 1 ELSE 0 END) AS Ovi,
+           SUM(CASE WHEN D.tipoanimal IN (5, 6) THEN 1 ELSE 0 END) AS Equ,
+           SUM(CASE WHEN D.tipoanimal = 2 THEN 1 ELSE 0 END) AS Por,
+           0 AS Cap,
+           SUM(CASE WHEN D.tipoanimal = 3 THEN 1 ELSE 0 END) AS Cor,
+           SUM(CASE WHEN D.tipoanimal = 1 THEN 1 ELSE 0 END) AS TotBov,
+           SUM(CASE WHEN D.tipoanimal IN (5, 6) THEN 1 ELSE 0 END) AS TotEqu,
+           SUM(CASE WHEN D.tipoanimal = 2 THEN 1 ELSE 0 END) AS TotPor,
+           SUM(CASE WHEN D.tipoanimal IN (3, 4) THEN 1 ELSE 0 END) AS TotCor
+    FROM addFrigMovAnimalEnc E
+    INNER JOIN addFrigMovAnimalDetalle D ON D.idcorrelativo = E.correlativo
+    LEFT JOIN conCtacte C ON C.rutcte = E.rut
+    LEFT JOIN addFrigPrediosFerias P ON P.tipo = E.tipoorigen AND P.codigo = E.origen
+    LEFT JOIN priComuna M ON M.idComuna = E.comuna
+    WHERE CONVERT(date, E.fechaingreso) BETWEEN @fechai AND @fechaf
+    GROUP BY E.correlativo, E.tipoorigen, P.descripcion, E.guialibretrans, M.descripcion, C.rutcte, C.digcte, E.guiafactura, E.irecepcion
+    ORDER BY E.correlativo
+END
+GO
 

@@ -23,13 +23,17 @@ Partial Class FrmMenu
         Me.MnuFormatos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformes = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformeFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformeFaenaSag = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuRegistroFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInventario, Me.MnuFormatos, Me.MnuInformes, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -62,6 +66,27 @@ Partial Class FrmMenu
         Me.MnuDisenoOrdenFaena.Name = "MnuDisenoOrdenFaena"
         Me.MnuDisenoOrdenFaena.Text = "Diseñador de Orden Faena"
         '
+        'MnuInformes
+        '
+        Me.MnuInformes.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInformeFaena, Me.MnuInformeFaenaSag, Me.MnuRegistroFaena})
+        Me.MnuInformes.Name = "MnuInformes"
+        Me.MnuInformes.Text = "Informes"
+        '
+        'MnuInformeFaena
+        '
+        Me.MnuInformeFaena.Name = "MnuInformeFaena"
+        Me.MnuInformeFaena.Text = "Informe Faena"
+        '
+        'MnuInformeFaenaSag
+        '
+        Me.MnuInformeFaenaSag.Name = "MnuInformeFaenaSag"
+        Me.MnuInformeFaenaSag.Text = "Ingreso por Origen y Destino"
+        '
+        'MnuRegistroFaena
+        '
+        Me.MnuRegistroFaena.Name = "MnuRegistroFaena"
+        Me.MnuRegistroFaena.Text = "Registro Faena"
+        '
         'MnuSalir
         '
         Me.MnuSalir.Name = "MnuSalir"
@@ -90,5 +115,9 @@ Partial Class FrmMenu
     Friend WithEvents MnuFormatos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformeFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformeFaenaSag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRegistroFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -50,6 +50,64 @@ Public Class FrmMenu
         End If
     End Sub
 
+    Private Sub MnuInformeFaena_Click(sender As Object, e As EventArgs) Handles MnuInformeFaena.Click
+        AbrirInformePeriodo("Reports002")
+    End Sub
+
+    Private Sub MnuInformeFaenaSag_Click(sender As Object, e As EventArgs) Handles MnuInformeFaenaSag.Click
+        AbrirInformePeriodo("Reports003")
+    End Sub
+
+    ''' <summary>
+    ''' The slaughter record of the movement picked in ayuMovimientos, whose double click leaves
+    ''' its number in retornointeger.
+    ''' </summary>
+    Private Sub MnuRegistroFaena_Click(sender As Object, e As EventArgs) Handles MnuRegistroFaena.Click
+        retornointeger = 0
+        Using ayuda As New ayuMovimientos
+            ayuda.ShowDialog()
+        End Using
+        If retornointeger = 0 Then Exit Sub
+        Dim informe As Object = CargarInforme("Reports004")
+        informe.idcorrelativo = retornointeger
+        MostrarInforme(informe)
+    End Sub
+
+    ''' <summary>
+    ''' Asks for the period and shows the report of that assembly for it.
+    ''' </summary>
+    Private Sub AbrirInformePeriodo(ensamblado As String)
+        Dim rango As New FrmRangoFechas
+        If rango.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim informe As Object = CargarInforme(ensamblado)
+        informe.FECINI = rango.DtpDesde.Value.Date
+        informe.FECFIN = rango.DtpHasta.Value.Date
+        MostrarInforme(informe)
+    End Sub
+
+    ''' <summary>
+    ''' The report class of that assembly (the three reports all name theirs Reports.Report) with
+    ''' the company's RUT, and every connection it names, CONECCIONPELVINEX too, on StrCon.
+    ''' </summary>
+    Private Function CargarInforme(ensamblado As String) As Stimulsoft.Report.StiReport
+        Dim informe As Object = Reflection.Assembly.Load(ensamblado).CreateInstance("Reports.Report")
+        Dim bases As Stimulsoft.Report.Dictionary.StiDatabaseCollection = informe.Dictionary.Databases
+        For Each bd As Stimulsoft.Report.Dictionary.StiSqlDatabase In bases
+            bd.ConnectionString = StrCon
+        Next
+        If bases("CONECCIONPELVINEX") Is Nothing Then
+            bases.Add(New Stimulsoft.Report.Dictionary.StiSqlDatabase("CONECCIONPELVINEX", "CONECCIONPELVINEX", StrCon, False))
+        End If
+        informe.RutEmpresa = rutempresa
+        Return informe
+    End Function
+
+    Private Sub MostrarInforme(informe As Stimulsoft.Report.StiReport)
+        Dim visor As New FrmVisorStimulsoft
+        visor.Show()
+        visor.StiViewerControl1.Report = informe
+    End Sub
+
     Private Sub MnuSalir_Click(sender As Object, e As EventArgs) Handles MnuSalir.Click
         Me.Close()
     End Sub

@@ -16,6 +16,8 @@ namespace Reports
         private void InitializeComponent()
         {
             this.ReportName = "Informe Faena";
+            this.FECINI = System.DateTime.Today;
+            this.FECFIN = System.DateTime.Today;
             this.Principal = new StiPage { Name = "Principal" };
             this.Principal_Watermark = new StiWatermark();
             this.Principal.Watermark = this.Principal_Watermark;

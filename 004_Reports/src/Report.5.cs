@@ -15,6 +15,9 @@ namespace Reports
         private void InitializeComponent()
         {
             this.ReportName = "Registro Faena";
+            this.FECINI = System.DateTime.Today;
+            this.FECFIN = System.DateTime.Today;
+            this.fechafaena = "(TODO)";
             this.Principal = new StiPage { Name = "Principal" };
             this.PageHeaderBand1 = new StiPageHeaderBand { Name = "PageHeaderBand1" };
             this.Text5 = NuevoTexto("Text5", this.Text5__GetValue);
