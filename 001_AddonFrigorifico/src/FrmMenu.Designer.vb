@@ -28,6 +28,8 @@ Partial Class FrmMenu
         Me.MnuInformeFaenaSag = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuRegistroFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVentas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuGeneracionMasiva = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuMovimientos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOrdenesFaena = New System.Windows.Forms.ToolStripMenuItem()
@@ -38,7 +40,7 @@ Partial Class FrmMenu
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuFaena, Me.MnuInventario, Me.MnuFormatos, Me.MnuInformes, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuFaena, Me.MnuInventario, Me.MnuFormatos, Me.MnuVentas, Me.MnuInformes, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -118,6 +120,17 @@ Partial Class FrmMenu
         Me.MnuRegistroFaena.Name = "MnuRegistroFaena"
         Me.MnuRegistroFaena.Text = "Registro Faena"
         '
+        'MnuVentas
+        '
+        Me.MnuVentas.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuGeneracionMasiva})
+        Me.MnuVentas.Name = "MnuVentas"
+        Me.MnuVentas.Text = "Ventas"
+        '
+        'MnuGeneracionMasiva
+        '
+        Me.MnuGeneracionMasiva.Name = "MnuGeneracionMasiva"
+        Me.MnuGeneracionMasiva.Text = "Facturación Masiva"
+        '
         'MnuSalir
         '
         Me.MnuSalir.Name = "MnuSalir"
@@ -151,6 +164,8 @@ Partial Class FrmMenu
     Friend WithEvents MnuInformeFaenaSag As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuRegistroFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVentas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGeneracionMasiva As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuMovimientos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOrdenesFaena As System.Windows.Forms.ToolStripMenuItem

@@ -17,6 +17,7 @@ Public Class FrmMovimiento
     ''' ODEPA reference price per animal type and category, read by FrmGeneracionFactura.
     ''' </summary>
     Public tablaodepa As New DataTable
+    Private factura As FrmGeneracionFactura
 
     Public Sub New()
         InitializeComponent()
@@ -77,6 +78,26 @@ Public Class FrmMovimiento
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens the invoice of this movement's lines not yet invoiced, for its customer.
+    ''' </summary>
+    Private Sub BtnFacturar_Click(sender As Object, e As EventArgs) Handles BtnFacturar.Click
+        codigocte = TxtRut.Text
+        factura = New FrmGeneracionFactura
+        factura.Owner = Me
+        factura.Tag = New String() {"0"}
+        factura.CargaMovimientos({CLng(Val(TxtCorrelativo.Text))})
+        factura.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Called by the invoice once saved as document codsii N° numinv: marks the invoiced lines and
+    ''' the movement's state.
+    ''' </summary>
+    Public Sub ActualizaDocumentos(codsii As String, numinv As String)
+        factura.MarcaMovimientos(codsii, numinv)
+    End Sub
+
     Private Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
         Dim dt As New DataTable
         Using cn As New SqlConnection(StrCon)
@@ -120,6 +141,7 @@ Public Class FrmMovimiento
             TxtMarca.Text = .MarcaCliente
             TxtCorral.Text = .Corral
             TxtObservaciones.Text = .glosa
+            TxtParteEntrada.Text = .parteentrada & ""
         End With
         unDetalle.ID = correlativo
         DgvProceso.Rows.Clear()
@@ -329,4 +351,35 @@ Public Class FrmMovimiento
         If IsNumeric(valor) Then Return CDec(valor)
         Return 0
     End Function
+
+    ''' <summary>
+    ''' Opens the warehouse entry part of this movement: one row per animal with the article of its
+    ''' animal type (addFrigTipoAnimal, as the invoice takes it), quantity 1 and its entry total.
+    ''' </summary>
+    Private Sub BtnParteEntrada_Click(sender As Object, e As EventArgs) Handles BtnParteEntrada.Click
+        Dim parte As New GeneracionParteEntrada
+        parte.Owner = Me
+        parte.rutcte = Val(TxtRut.Text)
+        With parte.ColumnTipoOrigen
+            .DataSource = Tabla("SELECT tipoanimal, descripcion FROM addFrigTipoAnimal ORDER BY tipoanimal")
+            .DisplayMember = "descripcion"
+            .ValueMember = "tipoanimal"
+        End With
+        For Each dr As DataRow In Tabla("SELECT D.linea, D.tipoanimal, D.categoria, T.codbus, A.nomart, D.totalinicial FROM addFrigMovAnimalDetalle D" &
+                " LEFT JOIN addFrigTipoAnimal T ON T.tipoanimal = D.tipoanimal LEFT JOIN InvArticulos A ON A.codbus = T.codbus" &
+                " WHERE D.idcorrelativo = @p0 ORDER BY D.linea", CLng(Val(TxtCorrelativo.Text))).Rows
+            Dim categoria As Integer = Val(dr("categoria") & "")
+            If Not parte.ColumnCategoria.Items.Contains(categoria) Then parte.ColumnCategoria.Items.Add(categoria)
+            parte.DgvDetalle.Rows.Add(dr("linea"), CInt(Val(dr("tipoanimal") & "")), categoria, dr("codbus") & "", dr("nomart") & "", 1, Numero(dr("totalinicial")))
+        Next
+        parte.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Called by GeneracionParteEntrada once its document is saved: stores its number on the movement.
+    ''' </summary>
+    Public Sub GrabarParteEntrada(folio As String)
+        unEncabezado.GrabarParteEntrada(CLng(folio))
+        TxtParteEntrada.Text = folio
+    End Sub
 End Class
