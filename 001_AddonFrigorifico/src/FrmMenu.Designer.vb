@@ -23,6 +23,10 @@ Partial Class FrmMenu
         Me.MnuFormatos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoPesaje = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuDisenoOrdenFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformes = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformeFaena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInformeFaenaSag = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuRegistroFaena = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVentas = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuGeneracionMasiva = New System.Windows.Forms.ToolStripMenuItem()
@@ -36,7 +40,7 @@ Partial Class FrmMenu
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuFaena, Me.MnuInventario, Me.MnuFormatos, Me.MnuVentas, Me.MnuSalir})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuFaena, Me.MnuInventario, Me.MnuFormatos, Me.MnuVentas, Me.MnuInformes, Me.MnuSalir})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(800, 24)
@@ -95,6 +99,27 @@ Partial Class FrmMenu
         Me.MnuDisenoOrdenFaena.Name = "MnuDisenoOrdenFaena"
         Me.MnuDisenoOrdenFaena.Text = "Diseñador de Orden Faena"
         '
+        'MnuInformes
+        '
+        Me.MnuInformes.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInformeFaena, Me.MnuInformeFaenaSag, Me.MnuRegistroFaena})
+        Me.MnuInformes.Name = "MnuInformes"
+        Me.MnuInformes.Text = "Informes"
+        '
+        'MnuInformeFaena
+        '
+        Me.MnuInformeFaena.Name = "MnuInformeFaena"
+        Me.MnuInformeFaena.Text = "Informe Faena"
+        '
+        'MnuInformeFaenaSag
+        '
+        Me.MnuInformeFaenaSag.Name = "MnuInformeFaenaSag"
+        Me.MnuInformeFaenaSag.Text = "Ingreso por Origen y Destino"
+        '
+        'MnuRegistroFaena
+        '
+        Me.MnuRegistroFaena.Name = "MnuRegistroFaena"
+        Me.MnuRegistroFaena.Text = "Registro Faena"
+        '
         'MnuVentas
         '
         Me.MnuVentas.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuGeneracionMasiva})
@@ -134,6 +159,10 @@ Partial Class FrmMenu
     Friend WithEvents MnuFormatos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoPesaje As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuDisenoOrdenFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformeFaena As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInformeFaenaSag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRegistroFaena As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVentas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuGeneracionMasiva As System.Windows.Forms.ToolStripMenuItem
