@@ -10,19 +10,6 @@ Partial Public Class FrmGeneracionFactura
     Private Const LineaPendiente As String = " ISNULL(D.doctotal,0) = 0 AND ((ISNULL(D.docizquierdo,0) = 0 AND ISNULL(D.docderecho,0) = 0 AND D.kgstotal > 0)" &
         " OR (ISNULL(D.docizquierdo,0) = 0 AND D.kgsizquierdo > 0) OR (ISNULL(D.docderecho,0) = 0 AND D.kgsderecho > 0))"
 
-    Friend Shared Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New SqlConnection(StrCon)
-            Using da As New SqlDataAdapter(sql, cn)
-                For i As Integer = 0 To valores.Length - 1
-                    da.SelectCommand.Parameters.AddWithValue("@p" & i, valores(i))
-                Next
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
     ''' <summary>
     ''' Fills DgvDetalle with the lines of these movements still to invoice, one row per line: the
     ''' left half (invoice type 1), the right half (2) or the whole animal (3), with the article of

@@ -17,7 +17,7 @@ Public Class FrmGeneracionMasiva
     Private Sub Buscar()
         DgvMovimientos.Rows.Clear()
         If Not IsNumeric(TxtRut.Text) Then Exit Sub
-        For Each dr As DataRow In FrmGeneracionFactura.Tabla("SELECT correlativo, fechaingreso, destino FROM addFrigMovAnimalEnc WHERE rut = @p0 AND ISNULL(estado,0) < 2 ORDER BY correlativo", CLng(TxtRut.Text)).Rows
+        For Each dr As DataRow In Tabla("SELECT correlativo, fechaingreso, destino FROM addFrigMovAnimalEnc WHERE rut = @p0 AND ISNULL(estado,0) < 2 ORDER BY correlativo", CLng(TxtRut.Text)).Rows
             DgvMovimientos.Rows.Add(False, dr("correlativo"), If(IsDBNull(dr("fechaingreso")), "", CDate(dr("fechaingreso")).ToShortDateString), IIf(Val(dr("destino") & "") = 2, "CLIENTE", "INTERNO"))
         Next
     End Sub
@@ -34,7 +34,7 @@ Public Class FrmGeneracionMasiva
             Alerta_Msgbox("Seleccione los Movimientos a Facturar", "Alerta")
             Exit Sub
         End If
-        tablaodepa = FrmGeneracionFactura.Tabla("SELECT tipoanimal, categoria, precio FROM addFrigOdepa")
+        tablaodepa = Tabla("SELECT tipoanimal, categoria, precio FROM addFrigOdepa")
         codigocte = TxtRut.Text
         factura = New FrmGeneracionFactura
         factura.Owner = Me

@@ -98,20 +98,6 @@ Public Class FrmMovimiento
         factura.MarcaMovimientos(codsii, numinv)
     End Sub
 
-    Private Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New SqlConnection(StrCon)
-            cn.Open()
-            Using da As New SqlDataAdapter(sql, cn)
-                For i As Integer = 0 To valores.Length - 1
-                    da.SelectCommand.Parameters.AddWithValue("@p" & i, valores(i))
-                Next
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
     ''' <summary>
     ''' Loads the header, the lines and the condemnation counts of movement correlativo.
     ''' </summary>

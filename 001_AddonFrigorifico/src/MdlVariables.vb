@@ -105,6 +105,20 @@ Public Module MdlVariables
         globo.Show(texto, formulario, formulario.Width \ 2, formulario.Height \ 2, segundos * 1000)
     End Sub
 
+    ''' <summary>The rows of sql, whose parameters @p0, @p1, … take valores in order.</summary>
+    Public Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New SqlClient.SqlConnection(StrCon)
+            Using da As New SqlClient.SqlDataAdapter(sql, cn)
+                For i As Integer = 0 To valores.Length - 1
+                    da.SelectCommand.Parameters.AddWithValue("@p" & i, valores(i))
+                Next
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
     ''' <summary>Shows the sales document of that type, group and number.</summary>
     Public Sub abrir(coddoc As String, grudoc As String, numinv As String)
         FrmMenu.AbriDocumento(coddoc, grudoc, numinv)
