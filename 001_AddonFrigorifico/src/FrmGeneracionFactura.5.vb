@@ -29,7 +29,6 @@ Partial Public Class FrmGeneracionFactura
          unEncabezado.poriva = ParametrosVentas.moniva
 
          unEncabezado.utm = 0
-         unEncabezado.poriva = 0
          unEncabezado.IndicadorServicio = 0
 
          unEncabezado.FormaPagoExportacion = "0"

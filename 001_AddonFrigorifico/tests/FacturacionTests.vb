@@ -9,6 +9,8 @@ Public Class FacturacionTests
     Private Shared Sub Movimiento(correlativo As Long, rut As Long, destino As Integer, ParamArray lineas As Object()())
         BaseDatos.Ejecutar("DELETE FROM conCtacte WHERE rutcte = @p0", rut)
         BaseDatos.Ejecutar("INSERT INTO conCtacte (rutcte, digcte, nomcte, retenedor) VALUES (@p0, 'K', 'CARNES DEL SUR', 0)", rut)
+        BaseDatos.Ejecutar("DELETE FROM conCtacteSucursal WHERE rutcte = @p0", rut)
+        BaseDatos.Ejecutar("INSERT INTO conCtacteSucursal (rutcte, codsuc, nomsuc, dirdes) VALUES (@p0, 1, 'PLANTA OSORNO', 'RUTA 5 KM 10')", rut)
         BaseDatos.Ejecutar("DELETE FROM addFrigMovAnimalDetalle WHERE idcorrelativo = @p0", correlativo)
         BaseDatos.Ejecutar("DELETE FROM addFrigMovAnimalEnc WHERE correlativo = @p0", correlativo)
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut, fechaingreso, tipoorigen, origen, comuna, estado, marca) VALUES (@p0, @p1, @p2, GETDATE(), 1, 0, 1101, 0, 'LM')", correlativo, destino, rut)
@@ -58,16 +60,19 @@ Public Class FacturacionTests
     ''' <summary>
     ''' A movement to a customer: a left half (its right one already invoiced), a right half and a
     ''' certified whole animal, at 2000 a kilo, each with the ODEPA levy of 5% of its kilos at 100,
-    ''' plus the certification line at 5000. Saved as invoice 880001 and opened after saving.
+    ''' plus the certification line at 5000. The invoice shows the movement's customer and branch at
+    ''' once; saved as invoice 880001 with the VAT rate of the parameters, and opened after saving.
     ''' </summary>
     <Fact>
     Public Sub UnMovimientoSeFacturaConSusMitadesYLaCertificacion()
         Movimiento(8801, 88010001, 2, {100, 110, 0, 500, ""}, {120, 130, 501, 0, ""}, {90, 95, 0, 0, "C-1"})
         BaseDatos.Ejecutar("DELETE FROM venDetalle WHERE numinv = 880001")
         BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 880001")
+        Dim cliente As String() = {}
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub() AbrirMovimiento(8801)) _
-                .Paso(Sub() Pantalla.Control(Of Button)(Pantalla.Ventana(Of FrmMovimiento)(), "BtnFacturar").PerformClick())
+                .Paso(Sub() Pantalla.Control(Of Button)(Pantalla.Ventana(Of FrmMovimiento)(), "BtnFacturar").PerformClick()) _
+                .Paso(Sub() cliente = {Pantalla.Control(Of TextBox)(Factura, "txtNomcte").Text, Pantalla.Control(Of ComboBox)(Factura, "CmbCodSucCliente").Text})
         Grabar(pantalla, "880001", True)
         pantalla.Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
@@ -75,7 +80,8 @@ Public Class FacturacionTests
         ' 200000 + 260000 + 370000 + 5000 = 835000 net; VAT 158650; levies 500 + 650 + 925.
         Assert.Contains(pantalla.Mensajes, Function(m) m.StartsWith("Documento 1 N° 880001") AndAlso m.Contains("Total: 995725"))
         Dim encabezado = Function(columna As String) CDec(BaseDatos.Valor("SELECT " & columna & " FROM venEncabezado WHERE grudoc = 10 AND coddoc = 1 AND numinv = 880001"))
-        Assert.Equal({88010001D, 835000D, 158650D, 2075D, 995725D, 33D}, {encabezado("rutcte"), encabezado("neto"), encabezado("iva"), encabezado("totimpadi"), encabezado("total"), encabezado("codsii")})
+        Assert.Equal({"CARNES DEL SUR", "PLANTA OSORNO"}, cliente)
+        Assert.Equal({88010001D, 835000D, 158650D, 19D, 2075D, 995725D, 33D}, {encabezado("rutcte"), encabezado("neto"), encabezado("iva"), encabezado("poriva"), encabezado("totimpadi"), encabezado("total"), encabezado("codsii")})
         Assert.Equal(4, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE numinv = 880001")))
         Assert.Equal(370000D, CDec(BaseDatos.Valor("SELECT pretot FROM venDetalle WHERE numinv = 880001 AND numlin = 3")))
         Assert.Equal("CERT", BaseDatos.Valor("SELECT codbus FROM venDetalle WHERE numinv = 880001 AND numlin = 4"))

@@ -209,7 +209,18 @@ namespace DevComponents.Editors
         public DotNetBar.Controls.InputButtonSettings ButtonCustom { get; }
         public event EventHandler ButtonCustomClick;
         public void PerformButtonCustomClick() { ButtonCustomClick?.Invoke(this, EventArgs.Empty); }
-        public new int Value { get { return (int)base.Value; } set { base.Value = Math.Max(MinValue, Math.Min(MaxValue, value)); } }
+        /// <summary>Follows the text at once, typed or set by code, as the real control does.</summary>
+        public new int Value
+        {
+            get
+            {
+                decimal typed;
+                if (decimal.TryParse(Text, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.CurrentCulture, out typed) && typed != base.Value)
+                    base.Value = Math.Max(Minimum, Math.Min(Maximum, decimal.Truncate(typed)));
+                return (int)base.Value;
+            }
+            set { base.Value = Math.Max(MinValue, Math.Min(MaxValue, value)); }
+        }
         public int MinValue { get { return (int)Minimum; } set { Minimum = value; } }
         public int MaxValue { get { return (int)Maximum; } set { Maximum = value; } }
     }
