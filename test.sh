@@ -2,10 +2,12 @@
 # Installs what is missing, builds everything and runs the tests (see README.md).
 set -uo pipefail
 cd "$(dirname "$0")"
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xauth >/dev/null; then
-  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth >/dev/null
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xauth >/dev/null || [ -z "$(fc-list 'Liberation Sans' 2>/dev/null)" ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth fonts-liberation >/dev/null
 fi
 export MONO_IOMAP=all
+# Microsoft Sans Serif, the forms' font, as Liberation Sans, which measures as it does.
+export FONTCONFIG_FILE="$PWD/fonts.conf"
 dotnet build AddonFrigorifico.sln -v q -nologo || { echo "0 passed, 1 failed"; exit 1; }
 # The tests' own SQL Server stand-in, with catalogs made from the scripts for this run.
 data=$(mktemp -d)

@@ -137,6 +137,7 @@ Public Class Cls_ListaPrecio
             Dim sql As String
             sql = "Sp_ListaDetalle_Del '" & Replace(Trim(Me._Codlis), "'", "''") & "', '" & Replace(Trim(Me._CodBus), "'", "''") & "'"
             Me._bd.EjecutarSQL(sql, False, True)
+            retorno = True
         End If
         Me._isondatabase = False
         Return retorno

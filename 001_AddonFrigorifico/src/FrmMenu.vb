@@ -109,6 +109,7 @@ Public Class FrmMenu
         Dim informe As Object = CargarInforme(ensamblado)
         informe.FECINI = rango.DtpDesde.Value.Date
         informe.FECFIN = rango.DtpHasta.Value.Date
+        If ensamblado = "Reports002" Then informe.subtitulo = String.Format("Desde {0:dd-MM-yyyy} Hasta {1:dd-MM-yyyy}", rango.DtpDesde.Value, rango.DtpHasta.Value)
         MostrarInforme(informe)
     End Sub
 

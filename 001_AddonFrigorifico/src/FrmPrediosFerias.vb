@@ -287,8 +287,8 @@ Public Class FrmPrediosFerias
                 qwe.Parameters.AddWithValue("@linea", row.Index + 1)
                 qwe.Parameters.AddWithValue("@codigo", row.Cells(0).Value)
                 qwe.Parameters.AddWithValue("@descripcion", row.Cells(1).Value)
-                ' CInt turns an empty cell into 0, which is the "(NO DEFINIDA)" commune.
-                qwe.Parameters.AddWithValue("@comuna", CInt(row.Cells(Me.ColumnComuna.Index).Value))
+                ' An empty cell gives 0, which is the "(NO DEFINIDA)" commune.
+                qwe.Parameters.AddWithValue("@comuna", CInt(Val(row.Cells(Me.ColumnComuna.Index).Value & "")))
                 qwe.Parameters.AddWithValue("@ciudad", row.Cells(Me.ColumnCiudad.Index).Value)
                 ' On insert the same login fills both loging and logmod.
                 qwe.Parameters.AddWithValue("@login", login_id)

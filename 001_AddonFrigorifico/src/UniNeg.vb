@@ -124,7 +124,7 @@ Public Class UniNeg
             retorno = True
         End If
 
-        Me._isondatabase = True
+        Me._isondatabase = False
 
         Return retorno
     End Function

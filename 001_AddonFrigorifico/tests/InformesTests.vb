@@ -99,6 +99,7 @@ Public Class InformesTests
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
 
         Assert.Contains("Text1: FRIGORIFICO DE PRUEBA", impreso)
+        Assert.Contains("Text47: Desde 01-02-2031 Hasta 28-02-2031", impreso)
         Assert.Equal({"NOVILLO", "VAQUILLA", "BUEY", "", ""}, impreso.Where(Function(l) l.StartsWith("Text27: ")).Select(Function(l) l.Substring(8)))
         Assert.Contains("Text46:       77100200-K", impreso)
         Assert.Equal({"VACUNO", "3", "740,0", "CERDO", "1", "90,5", "CABALLO Y YEGUAS", "1", "250,0", "TOTAL", "5", "1.080,5"},

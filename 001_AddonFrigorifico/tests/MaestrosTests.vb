@@ -98,7 +98,10 @@ Public Class MaestrosTests
         Assert.Equal(login_id, BaseDatos.Valor("SELECT logmod FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/1/2026#))
     End Sub
 
-    ''' <summary>A business unit's use counts the sales, quote and inventory documents that name it.</summary>
+    ''' <summary>
+    ''' A business unit's use counts the sales, quote and inventory documents that name it; once
+    ''' deleted, saving it again stores it anew.
+    ''' </summary>
     <Fact>
     Public Sub UnidadDeNegocioSeGrabaLeeCuentaSuUsoYSeBorra()
         BaseDatos.Ejecutar("DELETE FROM conUnidadNegocio WHERE idUniNeg = 91")
@@ -123,6 +126,8 @@ Public Class MaestrosTests
                    Assert.Equal("* Sistema de Ventas" & vbCrLf & "* Cotizaciones" & vbCrLf & "* Sistema de Inventario" & vbCrLf, unidad.Uso())
                    Assert.True(unidad.Borrar())
                    Assert.False(New UniNeg(StrCon) With {.codcen = "91"}.Leer())
+                   unidad.Grabar()
+                   Assert.True(New UniNeg(StrCon) With {.codcen = "91"}.Leer())
                End Sub)
         BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 9101")
         BaseDatos.Ejecutar("DELETE FROM invEncabezado WHERE numinv = 9101")
@@ -270,7 +275,7 @@ Public Class MaestrosTests
                    lista.Nomlis = "Minorista marzo"
                    Assert.True(lista.Grabar())
                    lista.CodBus = "MAE94"
-                   lista.Borrar_Detalle()
+                   Assert.True(lista.Borrar_Detalle())
                End Sub)
         Assert.Equal("Minorista marzo", BaseDatos.Valor("SELECT nomlis FROM VenListaEncabezado WHERE codlis = 9103"))
         Assert.Equal(#3/31/2026#, CDate(BaseDatos.Valor("SELECT fecfin FROM VenListaEncabezado WHERE codlis = 9103")))

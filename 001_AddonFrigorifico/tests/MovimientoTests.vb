@@ -177,7 +177,8 @@ Public Class MovimientoTests
     End Sub
 
     ''' <summary>
-    ''' A farm added in "Predios" is stored after the existing one; a fair removed with "Eliminar" in
+    ''' A farm added in "Predios" is stored after the existing one, and one with no commune under
+    ''' commune 0 (NO DEFINIDA); a fair removed with "Eliminar" in
     ''' "Ferias" leaves the other fair alone in line 1.
     ''' </summary>
     <Fact>
@@ -191,6 +192,7 @@ Public Class MovimientoTests
                 .Paso(Sub()
                           Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
                           C(Of DataGridView)(predios, "dgvAyuda").Rows.Add(721, "FUNDO DOS", 9101, 9101, "TEMUCO")
+                          C(Of DataGridView)(predios, "dgvAyuda").Rows.Add(722, "FUNDO TRES", "", "", "")
                           C(Of Button)(predios, "BtnEliminar").PerformClick()
                           predios.Close()
                       End Sub) _
@@ -207,6 +209,7 @@ Public Class MovimientoTests
 
         Assert.Equal({"Datos Grabados Correctamente", "Datos Grabados Correctamente"}, pantalla.Mensajes)
         Assert.Equal("FUNDO DOS", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 2 AND codigo = 721 AND comuna = 9101"))
+        Assert.Equal("FUNDO TRES", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 3 AND codigo = 722 AND comuna = 0"))
         Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 2")))
         Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 1")))
     End Sub
