@@ -261,13 +261,13 @@ Public Class ayuOrdenFaena
     End Sub
 
     ''' <summary>
-    ''' Opens the movement form for the current row, or brings forward one already open for the same
-    ''' correlativo.
+    ''' Opens the order editor for the current row, or brings forward one already open for the same
+    ''' order.
     ''' </summary>
     Private Sub Editar()
         Try
             'obtebnemos la informacion de la columna seleciconada
-            If IsNothing(dgvAyuda.CurrentRow) OrElse IsNothing(dgvAyuda.CurrentRow.Cells("ficha").Value) Then
+            If IsNothing(dgvAyuda.CurrentRow) OrElse IsNothing(dgvAyuda.CurrentRow.Cells("numeroOrden").Value) Then
                 Exit Sub
             End If
             Dim row As DataGridViewRow = dgvAyuda.CurrentRow
@@ -276,13 +276,13 @@ Public Class ayuOrdenFaena
 
             'verificamos si la flag es verdadera
             Dim flag As Boolean = True
-            If Application.OpenForms.OfType(Of FrmMovimiento).Any Then
-                For Each k As FrmMovimiento In Application.OpenForms.OfType(Of FrmMovimiento)()
-                    ' Each open FrmMovimiento must carry a Dictionary(Of String, String) with an
+            If Application.OpenForms.OfType(Of FrmOrdenFaena).Any Then
+                For Each k As FrmOrdenFaena In Application.OpenForms.OfType(Of FrmOrdenFaena)()
+                    ' Each open FrmOrdenFaena must carry a Dictionary(Of String, String) with an
                     ' "Id" key in its Tag.
                     datos = k.Tag
 
-                    If datos.Item("Id") = row.Cells("correlativo").Value.ToString Then
+                    If datos.Item("Id") = row.Cells("numeroOrden").Value.ToString Then
 
                         If k.WindowState = FormWindowState.Minimized Then
                             k.WindowState = FormWindowState.Normal
@@ -303,15 +303,16 @@ Public Class ayuOrdenFaena
                 ' The dictionary holds strings, so these flags are stored as "False" and "True".
                 datos.Item("Nuevo") = False
                 datos.Item("Edicion") = True
-                datos.Item("Id") = row.Cells("correlativo").Value.ToString
+                datos.Item("Id") = row.Cells("numeroOrden").Value.ToString
                 datos.Item("Descripcion") = ""
 
-                Dim frm As New FrmMovimiento
+                Dim frm As New FrmOrdenFaena
 
                 frm.Tag = datos
-                ' With no owner, the movement form does not close or minimize together with this
+                ' With no owner, the order editor does not close or minimize together with this
                 ' lookup.
                 frm.Owner = Nothing
+                AddHandler frm.FormClosed, AddressOf Editor_FormClosed
                 frm.Show()
 
 
@@ -323,6 +324,45 @@ Public Class ayuOrdenFaena
 
     End Sub
 
+
+    ''' <summary>Opens the order editor for a new order.</summary>
+    Private Sub Nuevo()
+        datos = New Dictionary(Of String, String)
+        datos.Item("Nuevo") = True
+        datos.Item("Edicion") = False
+        datos.Item("Id") = ""
+        Dim frm As New FrmOrdenFaena
+        frm.Tag = datos
+        AddHandler frm.FormClosed, AddressOf Editor_FormClosed
+        frm.Show()
+    End Sub
+
+    ''' <summary>Deletes the current row's order once the user confirms.</summary>
+    Private Sub Eliminar()
+        If IsNothing(dgvAyuda.CurrentRow) Then Exit Sub
+        If Pregunta_Msgbox("¿Esta Seguro?", "Confirmación") = vbYes Then
+            undetalle.NumeroOrden = dgvAyuda.CurrentRow.Cells("numeroOrden").Value
+            undetalle.EliminarOrdenFaena()
+            FILTRAR()
+        End If
+    End Sub
+
+    ''' <summary>An order editor closed: the list shows what it saved.</summary>
+    Private Sub Editor_FormClosed(sender As Object, e As FormClosedEventArgs)
+        If Not IsDisposed Then FILTRAR()
+    End Sub
+
+    Private Sub NuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoToolStripMenuItem.Click
+        Nuevo()
+    End Sub
+
+    Private Sub EditarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditarToolStripMenuItem.Click
+        Editar()
+    End Sub
+
+    Private Sub EliminarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EliminarToolStripMenuItem.Click
+        Eliminar()
+    End Sub
 
     Private Sub TxtbusId_ButtonCustomClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxbNumeroOrden.ButtonCustomClick
 

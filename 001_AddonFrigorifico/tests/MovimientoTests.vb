@@ -275,6 +275,70 @@ Public Class MovimientoTests
     End Sub
 
     ''' <summary>
+    ''' From the order list, "Nuevo" makes an order of two of a movement's three free sheep, each with
+    ''' its code; "Editar" reopens it and the animal unticked leaves it; "Eliminar" deletes the order.
+    ''' The list shows each change.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaOrdenDeFaenaSeCreaSeEditaYSeEliminaDesdeLaLista()
+        Limpiar(7190, 7199)
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, destino, rut) VALUES (7190, 1, 76100100)")
+        For linea = 1 To 3
+            BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, numeroFaena) VALUES (7190, @p0, 4, '', 0)", linea)
+        Next
+        Dim pantalla As New Pantalla
+        Dim animales = Function() Enumerable.Range(1, 3).Select(Function(l) CStr(BaseDatos.Valor("SELECT CONVERT(varchar, numeroFaena) + ' ' + codigointerno FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7190 AND linea = @p0", l))).ToArray()
+        Dim marcar = Sub(linea As Integer, marcado As Boolean, codigo As String)
+                         For Each fila As DataGridViewRow In C(Of DataGridView)(Pantalla.Ventana(Of FrmOrdenFaena)(), "DgvAnimales").Rows
+                             If CLng(fila.Cells("ColumnCorrelativo").Value) = 7190 AndAlso CInt(fila.Cells("ColumnLinea").Value) = linea Then
+                                 fila.Cells("ColumnCheck").Value = marcado
+                                 fila.Cells("ColumnCodigoInterno").Value = codigo
+                             End If
+                         Next
+                     End Sub
+        Dim numero = "", creada As String() = {}, editada As String() = {}, enLista As New List(Of Integer)
+        pantalla.Respuestas.Enqueue(DialogResult.OK)
+        pantalla.Respuestas.Enqueue(DialogResult.OK)
+        pantalla.Respuestas.Enqueue(DialogResult.Yes)
+        pantalla.Paso(Sub() Pantalla.Menu("Órdenes de Faena")) _
+                .Paso(Sub() Contextual(Pantalla.Ventana(Of ayuOrdenFaena)(), "Nuevo")) _
+                .Paso(Sub()
+                          Dim editor = Pantalla.Ventana(Of FrmOrdenFaena)()
+                          numero = C(Of TextBox)(editor, "TxtNumeroOrden").Text
+                          C(Of ComboBox)(editor, "CmbTipoAnimal").SelectedValue = 4
+                          marcar(1, True, "OV-1")
+                          marcar(2, True, "OV-2")
+                          C(Of Button)(editor, "BtnGrabar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          creada = animales()
+                          Dim lista = Pantalla.Ventana(Of ayuOrdenFaena)()
+                          C(Of TextBox)(lista, "TxbNumeroOrden").Text = numero
+                          lista.FILTRAR()
+                          enLista.Add(C(Of DataGridView)(lista, "dgvAyuda").RowCount)
+                          C(Of DataGridView)(lista, "dgvAyuda").CurrentCell = C(Of DataGridView)(lista, "dgvAyuda").Rows(0).Cells("numeroOrden")
+                          Contextual(lista, "Editar")
+                      End Sub) _
+                .Paso(Sub()
+                          marcar(2, False, "OV-2")
+                          C(Of Button)(Pantalla.Ventana(Of FrmOrdenFaena)(), "BtnGrabar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          editada = animales()
+                          Contextual(Pantalla.Ventana(Of ayuOrdenFaena)(), "Eliminar")
+                          enLista.Add(C(Of DataGridView)(Pantalla.Ventana(Of ayuOrdenFaena)(), "dgvAyuda").RowCount)
+                          Pantalla.Ventana(Of FrmMenu)().Close()
+                      End Sub)
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({numero & " OV-1", numero & " OV-2", "0 "}, creada)
+        Assert.Equal({numero & " OV-1", "0 ", "0 "}, editada)
+        Assert.Equal({1, 0}, enLista)
+        Assert.Equal({"Orden N° " & numero & " Grabada Correctamente", "Orden N° " & numero & " Grabada Correctamente", "¿Esta Seguro?"}, pantalla.Mensajes)
+        Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigOrdenFaenamiento WHERE numeroOrden = @p0", CInt(numero))))
+    End Sub
+
+    ''' <summary>
     ''' VerificarFacturas clears the left-side document of this movement's lines whose invoice does
     ''' not exist, and touches neither the lines whose invoice exists nor other movements.
     ''' </summary>
