@@ -202,8 +202,10 @@ Partial Public Class FrmGeneracionFactura
     End Sub
 
     Private Sub CmbDirdes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbDirdes.SelectedIndexChanged
-        TxtComuna.Text = CmbComdes.Text
-        TxtCiudad.Text = CmbCiudes.Text
+        ' The commune and city of the address picked, which the other two combos follow only later.
+        Dim direccion As DataRowView = TryCast(CmbDirdes.SelectedItem, DataRowView)
+        TxtComuna.Text = If(direccion Is Nothing, "", direccion("comdes") & "")
+        TxtCiudad.Text = If(direccion Is Nothing, "", direccion("ciudes") & "")
     End Sub
 
     Private Sub Cmb_TipoDocto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cmb_TipoDocto.KeyPress, dtpFecdoc.KeyPress, txtRutcte.KeyPress

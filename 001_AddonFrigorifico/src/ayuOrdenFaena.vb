@@ -337,11 +337,19 @@ Public Class ayuOrdenFaena
         frm.Show()
     End Sub
 
-    ''' <summary>Deletes the current row's order once the user confirms.</summary>
+    ''' <summary>Frees the current row's order's animals and deletes the order once the user confirms.</summary>
     Private Sub Eliminar()
         If IsNothing(dgvAyuda.CurrentRow) Then Exit Sub
         If Pregunta_Msgbox("¿Esta Seguro?", "Confirmación") = vbYes Then
             undetalle.NumeroOrden = dgvAyuda.CurrentRow.Cells("numeroOrden").Value
+            ' The order's animals go back to order 0 with no code before the order row is deleted.
+            For Each fila As DataRow In Tabla("SELECT idcorrelativo, linea FROM addFrigMovAnimalDetalle WHERE numeroFaena = @p0", undetalle.NumeroOrden).Rows
+                undetalle.ID = fila("idcorrelativo")
+                undetalle.Linea = fila("linea")
+                undetalle.NumeroFaena = 0
+                undetalle.CodigoInterno = ""
+                If Not undetalle.ActualizarOrdenFaena Then Exit Sub
+            Next
             undetalle.EliminarOrdenFaena()
             FILTRAR()
         End If

@@ -276,8 +276,8 @@ Public Class MovimientoTests
 
     ''' <summary>
     ''' From the order list, "Nuevo" makes an order of two of a movement's three free sheep, each with
-    ''' its code; "Editar" reopens it and the animal unticked leaves it; "Eliminar" deletes the order.
-    ''' The list shows each change.
+    ''' its code; "Editar" reopens it and the animal unticked leaves it; "Eliminar" frees its animals
+    ''' and deletes the order. The list shows each change.
     ''' </summary>
     <Fact>
     Public Sub UnaOrdenDeFaenaSeCreaSeEditaYSeEliminaDesdeLaLista()
@@ -336,6 +336,7 @@ Public Class MovimientoTests
         Assert.Equal({1, 0}, enLista)
         Assert.Equal({"Orden N° " & numero & " Grabada Correctamente", "Orden N° " & numero & " Grabada Correctamente", "¿Esta Seguro?"}, pantalla.Mensajes)
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigOrdenFaenamiento WHERE numeroOrden = @p0", CInt(numero))))
+        Assert.Equal({"0 ", "0 ", "0 "}, animales())
     End Sub
 
     ''' <summary>
