@@ -721,10 +721,9 @@ Public Class ClsEncabezado
             strSqlSt += "   WHERE correlativo=" & SqlNumero(_correlativo)
         End If
         result = _bd.EjecutarSQL(strSqlSt, False, True)
-        ' After any save the object counts as stored, so a second Grabar on the same object runs
-        ' an UPDATE.
-        _isondatabase = True
-        result = True
+        ' After a successful save the object counts as stored, so a second Grabar on the same
+        ' object runs an UPDATE.
+        If result Then _isondatabase = True
         Return result
     End Function
     ''' <summary>
@@ -739,7 +738,6 @@ Public Class ClsEncabezado
         strSqlSt += "   WHERE correlativo=" & SqlNumero(_correlativo)
         result = _bd.EjecutarSQL(strSqlSt, False, True)
         _isondatabase = True
-        result = True
         Return result
     End Function
     ''' <summary>
@@ -786,7 +784,6 @@ Public Class ClsEncabezado
         strSqlSt += "   WHERE correlativo=" & SqlNumero(_correlativo)
         result = _bd.EjecutarSQL(strSqlSt, False, True)
         _isondatabase = True
-        result = True
         _bd.CerrarBD()
         Return result
     End Function
@@ -805,7 +802,7 @@ Public Class ClsEncabezado
         strSqlSt += "  WHERE NOT EXISTS (SELECT codsii,numinv FROM venEncabezado WHERE codsii=tipodocizquierdo AND numinv=docizquierdo)"
         ' Only this movement's detail lines, keyed by idcorrelativo as in Borrar.
         strSqlSt += "  AND idcorrelativo=" & SqlNumero(_correlativo)
-        _bd.EjecutarSQL(strSqlSt, False, True)
+        result = _bd.EjecutarSQL(strSqlSt, False, True)
         _isondatabase = True
         _bd.CerrarBD()
         Return result

@@ -360,4 +360,23 @@ Public Class MovimientoTests
         Assert.Equal({7181L, 0L, 7182L}, {documento(7180, 1), documento(7180, 2), documento(7183, 1)})
     End Sub
 
+    ''' <summary>
+    ''' A new header saved under a number another user took meanwhile reports the failed insert
+    ''' each time, and saving it again leaves that user's movement as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub GrabarUnMovimientoConNumeroEnUsoFallaSinTocarElOtro()
+        Limpiar(7190, 7190)
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalEnc (correlativo, rut) VALUES (7190, 11111111)")
+        Dim movimiento As New ClsEncabezado(StrCon) With {.correlativo = "7190", .rutcte = "22222222", .fecdoc = "14-12-2026"}
+        Dim grabados As New List(Of Boolean)
+        Dim pantalla As New Pantalla
+        pantalla.Ejecutar(Sub()
+                              grabados.Add(movimiento.Grabar())
+                              grabados.Add(movimiento.Grabar())
+                          End Sub)
+        Assert.Equal({False, False}, grabados)
+        Assert.Equal(11111111L, CLng(BaseDatos.Valor("SELECT rut FROM addFrigMovAnimalEnc WHERE correlativo = 7190")))
+    End Sub
+
 End Class
