@@ -1313,6 +1313,7 @@ Public Class ClsPedido
         Else
             _isondatabase = False
             LeerCotizacion = False
+            registro.Close()
         End If
 
     End Function
@@ -1396,7 +1397,7 @@ Public Class ClsPedido
         strsql = strsql & ", '" & SqlTexto(Trim(_fechatermino)) & "'"
         strsql = strsql & ", '" & SqlTexto(Trim(_dirdes)) & "'"
         strsql = strsql & ", '" & SqlTexto(Trim(_nomart)) & "'"
-        _bd.EjecutarSQL(strsql, False, True)
+        If Not _bd.EjecutarSQL(strsql, False, True) Then Return False
         _isondatabase = True
         Return True
     End Function
@@ -1407,10 +1408,9 @@ Public Class ClsPedido
         Dim strsql As String
         If _isondatabase Then
             strsql = "sp_CotNotaPedido_Del " & Trim(_coddoc) & "," & Trim(_numdoc) & ", '" & SqlTexto(login_id) & "', " & _tipo_eliminacion
-            _bd.EjecutarSQL(strsql, False, True)
-            Resultado = True
+            Resultado = _bd.EjecutarSQL(strsql, False, True)
         End If
-        _isondatabase = True
+        _isondatabase = _isondatabase And Not Resultado
         Return Resultado
     End Function
 
@@ -1624,6 +1624,7 @@ Public Class ClsPedido
                 Lista = Lista & vbNewLine & registro.Item("numdoc").ToString
             End If
         Loop
+        registro.Close()
 
         Return Lista
 
