@@ -277,6 +277,15 @@ Public Class ClsDetDoc
         Return value
     End Function
 
+    ''' <summary>
+    ''' Numero for an argument that may be empty: Nothing and "" are sent as 0, any other value as
+    ''' Numero returns it, so a signed value stays a single literal.
+    ''' </summary>
+    Private Shared Function NumeroCero(ByVal value As String) As String
+        If String.IsNullOrEmpty(value) Then Return "0"
+        Return Numero(value)
+    End Function
+
     Public Function Busca_Articulo_Bodega() As Boolean
         Busca_Articulo_Bodega = False
         Dim strsql As String
@@ -327,14 +336,14 @@ Public Class ClsDetDoc
                 If Not IsDBNull(mrs.Item("codbus")) Then _codbus = mrs.Item("codbus")
                 If Not IsDBNull(mrs.Item("fecent")) Then _fecent = mrs.Item("fecent")
                 If Not IsDBNull(mrs.Item("coduni")) Then _coduni = mrs.Item("coduni")
-                If Not IsDBNull(mrs.Item("cantidad")) Then _cantidad = mrs.Item("cantidad")
-                If Not IsDBNull(mrs.Item("salcan")) Then _salcan = mrs.Item("salcan")
+                If Not IsDBNull(mrs.Item("cantidad")) Then _cantidad = Replace(mrs.Item("cantidad"), ",", ".")
+                If Not IsDBNull(mrs.Item("salcan")) Then _salcan = Replace(mrs.Item("salcan"), ",", ".")
                 If Not IsDBNull(mrs.Item("unialt")) Then _unialt = mrs.Item("unialt")
-                If Not IsDBNull(mrs.Item("canalt")) Then _canalt = mrs.Item("canalt")
-                If Not IsDBNull(mrs.Item("preuni")) Then _preuni = mrs.Item("preuni")
-                If Not IsDBNull(mrs.Item("pretot")) Then _pretot = mrs.Item("pretot")
-                If Not IsDBNull(mrs.Item("preuniadi")) Then _preuniadi = mrs.Item("preuniadi")
-                If Not IsDBNull(mrs.Item("pretotadi")) Then _pretotadi = mrs.Item("pretotadi")
+                If Not IsDBNull(mrs.Item("canalt")) Then _canalt = Replace(mrs.Item("canalt"), ",", ".")
+                If Not IsDBNull(mrs.Item("preuni")) Then _preuni = Replace(mrs.Item("preuni"), ",", ".")
+                If Not IsDBNull(mrs.Item("pretot")) Then _pretot = Replace(mrs.Item("pretot"), ",", ".")
+                If Not IsDBNull(mrs.Item("preuniadi")) Then _preuniadi = Replace(mrs.Item("preuniadi"), ",", ".")
+                If Not IsDBNull(mrs.Item("pretotadi")) Then _pretotadi = Replace(mrs.Item("pretotadi"), ",", ".")
                 If Not IsDBNull(mrs.Item("codbod")) Then _codbod = mrs.Item("codbod")
                 If Not IsDBNull(mrs.Item("boddes")) Then _boddes = mrs.Item("boddes")
                 If Not IsDBNull(mrs.Item("glolin")) Then _glolin = mrs.Item("glolin")
@@ -358,7 +367,7 @@ Public Class ClsDetDoc
                 strSql = "sp_Grabar_Detalle_R "
         End Select
         ' The call is positional, so this argument order must match the procedure's parameter
-        ' list. Grudoc, numinv, codbod and costo get no "0" prefix, so they must be non-empty or
+        ' list. Grudoc, numinv, codbod and costo go in as they are, so they must be non-empty or
         ' the call is malformed.
         strSql = strSql & Numero(_Grudoc)
         strSql = strSql & " ," & codigodoc
@@ -370,35 +379,34 @@ Public Class ClsDetDoc
         strSql = strSql & " ,'" & Replace(login_id, "'", "''") & "'"
         strSql = strSql & " ,'" & Date.Today().ToShortDateString().ToString().Trim() & "'"
         strSql = strSql & " ," & Numero(_codbod)
-        ' The "0" prefix turns an empty value into 0. For example, "" gives ",0" and "12.5" gives
-        ' ",012.5", which SQL reads as 12.5.
-        strSql = strSql & " ,0" & Numero(_boddes)
-        strSql = strSql & " ,0" & Numero(_numlin)
+        ' NumeroCero turns an empty value into 0. For example, "" gives ",0" and "-2.5" gives
+        ' ",-2.5".
+        strSql = strSql & " ," & NumeroCero(_boddes)
+        strSql = strSql & " ," & NumeroCero(_numlin)
         strSql = strSql & " ,'" & Replace(_codfam, "'", "''") & "'"
         strSql = strSql & " ,'" & Replace(_codsub, "'", "''") & "'"
         strSql = strSql & " ,'" & Replace(_codart, "'", "''") & "'"
         strSql = strSql & " ,'" & Replace(_nomart, "'", "''") & "'"
         strSql = strSql & " ,'" & Replace(_codbus, "'", "''") & "'"
-        strSql = strSql & " ,0" & Numero(_coduni)
-        strSql = strSql & " ,0" & Numero(_cantidad)
-        strSql = strSql & " ,0" & Numero(_salcan)
-        strSql = strSql & " ,0" & Numero(_unialt)
-        strSql = strSql & " ,0" & Numero(_canalt)
-        strSql = strSql & " ,0" & Numero(_preuni)
-        strSql = strSql & " ,0" & Numero(_pretot)
+        strSql = strSql & " ," & NumeroCero(_coduni)
+        strSql = strSql & " ," & NumeroCero(_cantidad)
+        strSql = strSql & " ," & NumeroCero(_salcan)
+        strSql = strSql & " ," & NumeroCero(_unialt)
+        strSql = strSql & " ," & NumeroCero(_canalt)
+        strSql = strSql & " ," & NumeroCero(_preuni)
+        strSql = strSql & " ," & NumeroCero(_pretot)
         ' codbod and boddes are sent a second time here. The positions must stay as they are.
-        strSql = strSql & " ,0" & Numero(_codbod)
-        strSql = strSql & " ,0" & Numero(_boddes)
-        ' Trim is called on _glolin directly, so _glolin must not be Nothing. Other text fields
-        ' concatenate Nothing as an empty string.
-        strSql = strSql & " ,'" & Replace(_glolin.Trim(), "'", "''") & "'"
+        strSql = strSql & " ," & NumeroCero(_codbod)
+        strSql = strSql & " ," & NumeroCero(_boddes)
+        ' Trim gives "" for a Nothing _glolin, as the other text fields concatenate Nothing.
+        strSql = strSql & " ,'" & Replace(Trim(_glolin), "'", "''") & "'"
         strSql = strSql & " ," & Numero(_costo)
         strSql = strSql & " ,'" & Replace(_fecent, "'", "''") & "'"
         strSql = strSql & " ,'" & Replace(_fecdoc, "'", "''") & "'"
-        strSql = strSql & " ,0" & Numero(_numlinorden)
+        strSql = strSql & " ," & NumeroCero(_numlinorden)
         ' Numero validates every numeric field before this point, so a bad number throws here and
         ' nothing is sent.
-        _bd.EjecutarSQL(strSql, False, True)
+        If Not _bd.EjecutarSQL(strSql, False, True) Then Return False
         _isondatabase = True
         Grabar_Detalle = True
 
@@ -424,7 +432,7 @@ Public Class ClsDetDoc
         strsql = strsql & ",0" & Numero(_codbod)
         strsql = strsql & ",0" & Numero(_boddes)
         strsql = strsql & ",'" & Replace(_tipo_anu, "'", "''") & "'"
-        _bd.EjecutarSQL(strsql, False, True)
+        If Not _bd.EjecutarSQL(strsql, False, True) Then Return False
         Borrar_Detalle = True
         _isondatabase = False
     End Function

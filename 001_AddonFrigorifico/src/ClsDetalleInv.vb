@@ -327,14 +327,14 @@ Public Class ClsDetalleInv
             If Not IsDBNull(reg.Item("codbus")) Then _codbus = reg.Item("codbus")
             If Not IsDBNull(reg.Item("fecent")) Then _fecent = reg.Item("fecent")
             If Not IsDBNull(reg.Item("coduni")) Then _coduni = reg.Item("coduni")
-            If Not IsDBNull(reg.Item("cantidad")) Then _cantidad = reg.Item("cantidad")
-            If Not IsDBNull(reg.Item("salcan")) Then _salcan = reg.Item("salcan")
+            If Not IsDBNull(reg.Item("cantidad")) Then _cantidad = Replace(reg.Item("cantidad"), ",", ".")
+            If Not IsDBNull(reg.Item("salcan")) Then _salcan = Replace(reg.Item("salcan"), ",", ".")
             If Not IsDBNull(reg.Item("unialt")) Then _unialt = reg.Item("unialt")
-            If Not IsDBNull(reg.Item("canalt")) Then _canalt = reg.Item("canalt")
-            If Not IsDBNull(reg.Item("preuni")) Then _preuni = reg.Item("preuni")
-            If Not IsDBNull(reg.Item("pretot")) Then _pretot = reg.Item("pretot")
-            If Not IsDBNull(reg.Item("preuniadi")) Then _preuniadi = reg.Item("preuniadi")
-            If Not IsDBNull(reg.Item("pretotadi")) Then _pretotadi = reg.Item("pretotadi")
+            If Not IsDBNull(reg.Item("canalt")) Then _canalt = Replace(reg.Item("canalt"), ",", ".")
+            If Not IsDBNull(reg.Item("preuni")) Then _preuni = Replace(reg.Item("preuni"), ",", ".")
+            If Not IsDBNull(reg.Item("pretot")) Then _pretot = Replace(reg.Item("pretot"), ",", ".")
+            If Not IsDBNull(reg.Item("preuniadi")) Then _preuniadi = Replace(reg.Item("preuniadi"), ",", ".")
+            If Not IsDBNull(reg.Item("pretotadi")) Then _pretotadi = Replace(reg.Item("pretotadi"), ",", ".")
             If Not IsDBNull(reg.Item("codbod")) Then _codbod = reg.Item("codbod")
             If Not IsDBNull(reg.Item("boddes")) Then _boddes = reg.Item("boddes")
             If Not IsDBNull(reg.Item("numlinorden")) Then _numlinorden = reg.Item("numlinorden")
@@ -371,14 +371,14 @@ Public Class ClsDetalleInv
             If Not IsDBNull(reg.Item("fecdoc")) Then _fecdoc = reg.Item("fecdoc")
             If Not IsDBNull(reg.Item("fecent")) Then _fecent = reg.Item("fecent")
             If Not IsDBNull(reg.Item("coduni")) Then _coduni = reg.Item("coduni")
-            If Not IsDBNull(reg.Item("cantidad")) Then _cantidad = reg.Item("cantidad")
-            If Not IsDBNull(reg.Item("salcan")) Then _salcan = reg.Item("salcan")
+            If Not IsDBNull(reg.Item("cantidad")) Then _cantidad = Replace(reg.Item("cantidad"), ",", ".")
+            If Not IsDBNull(reg.Item("salcan")) Then _salcan = Replace(reg.Item("salcan"), ",", ".")
             If Not IsDBNull(reg.Item("unialt")) Then _unialt = reg.Item("unialt")
-            If Not IsDBNull(reg.Item("canalt")) Then _canalt = reg.Item("canalt")
-            If Not IsDBNull(reg.Item("preuni")) Then _preuni = reg.Item("preuni")
-            If Not IsDBNull(reg.Item("pretot")) Then _pretot = reg.Item("pretot")
-            If Not IsDBNull(reg.Item("preuniadi")) Then _preuniadi = reg.Item("preuniadi")
-            If Not IsDBNull(reg.Item("pretotadi")) Then _pretotadi = reg.Item("pretotadi")
+            If Not IsDBNull(reg.Item("canalt")) Then _canalt = Replace(reg.Item("canalt"), ",", ".")
+            If Not IsDBNull(reg.Item("preuni")) Then _preuni = Replace(reg.Item("preuni"), ",", ".")
+            If Not IsDBNull(reg.Item("pretot")) Then _pretot = Replace(reg.Item("pretot"), ",", ".")
+            If Not IsDBNull(reg.Item("preuniadi")) Then _preuniadi = Replace(reg.Item("preuniadi"), ",", ".")
+            If Not IsDBNull(reg.Item("pretotadi")) Then _pretotadi = Replace(reg.Item("pretotadi"), ",", ".")
             If Not IsDBNull(reg.Item("codbod")) Then _codbod = reg.Item("codbod")
             If Not IsDBNull(reg.Item("boddes")) Then _boddes = reg.Item("boddes")
             If Not IsDBNull(reg.Item("glolin")) Then _glolin = reg.Item("glolin")
@@ -443,14 +443,14 @@ Public Class ClsDetalleInv
         strSql = strSql & "," & Numero("0" & _codbod)
         strSql = strSql & "," & Numero("0" & _boddes)
         ' glolin is trimmed before saving, so surrounding spaces are not stored.
-        strSql = strSql & ",'" & Replace(_glolin.Trim, "'", "''") & "'"
+        strSql = strSql & ",'" & Replace(Trim(_glolin), "'", "''") & "'"
         strSql = strSql & "," & Numero(_costo)
         strSql = strSql & ",'" & Replace(_fecent, "'", "''") & "'"
         strSql = strSql & ",'" & Replace(_fecdoc, "'", "''") & "'"
 
         strSql = strSql & "," & Numero("0" & _numlinorden)
 
-        _bd.EjecutarSQL(strSql, False, True)
+        If Not _bd.EjecutarSQL(strSql, False, True) Then Return False
         _isondatabase = True
         Return True
 
@@ -477,7 +477,7 @@ Public Class ClsDetalleInv
         strSql = strSql & "," & Numero("0" & _boddes)
         ' An empty _tipo_anu is sent as 0.
         strSql = strSql & "," & Numero("0" & _tipo_anu)
-        _bd.EjecutarSQL(strSql, False, True)
+        If Not _bd.EjecutarSQL(strSql, False, True) Then Return False
         blnret = True
         _isondatabase = False
         Return blnret

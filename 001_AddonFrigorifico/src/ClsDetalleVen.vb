@@ -432,6 +432,15 @@ Public Class ClsDetalleVen
     End Function
 
     ''' <summary>
+    ''' ValorNumerico for an argument that may be empty: Nothing and "" are sent as 0, any other
+    ''' value as ValorNumerico returns it, so a negative value stays a single literal.
+    ''' </summary>
+    Private Shared Function ValorNumericoCero(ByVal valor As String) As String
+        If String.IsNullOrEmpty(valor) Then Return "0"
+        Return ValorNumerico(valor)
+    End Function
+
+    ''' <summary>
     ''' Doubling single quotes keeps the value inside its T-SQL string literal. For example, O'Neil
     ''' becomes O''Neil.
     ''' </summary>
@@ -502,14 +511,14 @@ Public Class ClsDetalleVen
             If Not IsDBNull(_drDatos.Item("codbus")) Then _codbus = _drDatos.Item("codbus")
             If Not IsDBNull(_drDatos.Item("fecent")) Then _fecent = _drDatos.Item("fecent")
             If Not IsDBNull(_drDatos.Item("coduni")) Then _coduni = _drDatos.Item("coduni")
-            If Not IsDBNull(_drDatos.Item("cantidad")) Then _cantidad = _drDatos.Item("cantidad")
-            If Not IsDBNull(_drDatos.Item("salcan")) Then _salcan = _drDatos.Item("salcan")
+            If Not IsDBNull(_drDatos.Item("cantidad")) Then _cantidad = Replace(_drDatos.Item("cantidad"), ",", ".")
+            If Not IsDBNull(_drDatos.Item("salcan")) Then _salcan = Replace(_drDatos.Item("salcan"), ",", ".")
             If Not IsDBNull(_drDatos.Item("unialt")) Then _unialt = _drDatos.Item("unialt")
-            If Not IsDBNull(_drDatos.Item("canalt")) Then _canalt = _drDatos.Item("canalt")
-            If Not IsDBNull(_drDatos.Item("preuni")) Then _preuni = _drDatos.Item("preuni")
-            If Not IsDBNull(_drDatos.Item("pretot")) Then _pretot = _drDatos.Item("pretot")
-            If Not IsDBNull(_drDatos.Item("preuniadi")) Then _preuniadi = _drDatos.Item("preuniadi")
-            If Not IsDBNull(_drDatos.Item("pretotadi")) Then _pretotadi = _drDatos.Item("pretotadi")
+            If Not IsDBNull(_drDatos.Item("canalt")) Then _canalt = Replace(_drDatos.Item("canalt"), ",", ".")
+            If Not IsDBNull(_drDatos.Item("preuni")) Then _preuni = Replace(_drDatos.Item("preuni"), ",", ".")
+            If Not IsDBNull(_drDatos.Item("pretot")) Then _pretot = Replace(_drDatos.Item("pretot"), ",", ".")
+            If Not IsDBNull(_drDatos.Item("preuniadi")) Then _preuniadi = Replace(_drDatos.Item("preuniadi"), ",", ".")
+            If Not IsDBNull(_drDatos.Item("pretotadi")) Then _pretotadi = Replace(_drDatos.Item("pretotadi"), ",", ".")
             If Not IsDBNull(_drDatos.Item("codbod")) Then _codbod = _drDatos.Item("codbod")
             If Not IsDBNull(_drDatos.Item("boddes")) Then _boddes = _drDatos.Item("boddes")
             If Not IsDBNull(_drDatos.Item("numlinorden")) Then _numlinorden = _drDatos.Item("numlinorden")
@@ -548,14 +557,14 @@ Public Class ClsDetalleVen
                 If Not IsDBNull(_drDatos.Item("codbus")) Then _codbus = _drDatos.Item("codbus")
                 If Not IsDBNull(_drDatos.Item("fecent")) Then _fecent = _drDatos.Item("fecent")
                 If Not IsDBNull(_drDatos.Item("coduni")) Then _coduni = _drDatos.Item("coduni")
-                If Not IsDBNull(_drDatos.Item("cantidad")) Then _cantidad = _drDatos.Item("cantidad")
-                If Not IsDBNull(_drDatos.Item("salcan")) Then _salcan = _drDatos.Item("salcan")
+                If Not IsDBNull(_drDatos.Item("cantidad")) Then _cantidad = Replace(_drDatos.Item("cantidad"), ",", ".")
+                If Not IsDBNull(_drDatos.Item("salcan")) Then _salcan = Replace(_drDatos.Item("salcan"), ",", ".")
                 If Not IsDBNull(_drDatos.Item("unialt")) Then _unialt = _drDatos.Item("unialt")
-                If Not IsDBNull(_drDatos.Item("canalt")) Then _canalt = _drDatos.Item("canalt")
-                If Not IsDBNull(_drDatos.Item("preuni")) Then _preuni = _drDatos.Item("preuni")
-                If Not IsDBNull(_drDatos.Item("pretot")) Then _pretot = _drDatos.Item("pretot")
-                If Not IsDBNull(_drDatos.Item("preuniadi")) Then _preuniadi = _drDatos.Item("preuniadi")
-                If Not IsDBNull(_drDatos.Item("pretotadi")) Then _pretotadi = _drDatos.Item("pretotadi")
+                If Not IsDBNull(_drDatos.Item("canalt")) Then _canalt = Replace(_drDatos.Item("canalt"), ",", ".")
+                If Not IsDBNull(_drDatos.Item("preuni")) Then _preuni = Replace(_drDatos.Item("preuni"), ",", ".")
+                If Not IsDBNull(_drDatos.Item("pretot")) Then _pretot = Replace(_drDatos.Item("pretot"), ",", ".")
+                If Not IsDBNull(_drDatos.Item("preuniadi")) Then _preuniadi = Replace(_drDatos.Item("preuniadi"), ",", ".")
+                If Not IsDBNull(_drDatos.Item("pretotadi")) Then _pretotadi = Replace(_drDatos.Item("pretotadi"), ",", ".")
                 If Not IsDBNull(_drDatos.Item("codbod")) Then _codbod = _drDatos.Item("codbod")
                 If Not IsDBNull(_drDatos.Item("boddes")) Then _boddes = _drDatos.Item("boddes")
                 If Not IsDBNull(_drDatos.Item("glolin")) Then _glolin = _drDatos.Item("glolin")
@@ -597,11 +606,11 @@ Public Class ClsDetalleVen
         SQL = SQL & " ,'" & ValorTexto(Date.Today.ToShortDateString.ToString.Trim) & "'"
         ' CInt throws on an empty or non-numeric codbod, so a warehouse code must be set before
         ' saving.
-        SQL = SQL & " ,0" & CInt(_codbod).ToString
-        ' The "0" prefix turns an empty value into 0 and leaves a number unchanged. For example,
-        ' "" gives 0 and "12.5" gives 012.5.
-        SQL = SQL & " ,0" & ValorNumerico(_boddes.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_numlin.Trim)
+        SQL = SQL & " ," & CInt(_codbod).ToString
+        ' ValorNumericoCero turns an empty value into 0 and leaves a number unchanged. For example,
+        ' "" gives 0 and "-12.5" gives -12.5.
+        SQL = SQL & " ," & ValorNumericoCero(_boddes.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_numlin.Trim)
         SQL = SQL & " ,'" & Replace(_codfam, "'", "''") & "'"
         SQL = SQL & " ,'" & Replace(_codsub, "'", "''") & "'"
         SQL = SQL & " ,'" & Replace(_codart, "'", "''") & "'"
@@ -609,39 +618,39 @@ Public Class ClsDetalleVen
         ' so the stored name differs from the input.
         SQL = SQL & " ,'" & _nomart.Replace("'", Chr(34)) & "'"
         SQL = SQL & " ,'" & Replace(_codbus, "'", "''") & "'"
-        SQL = SQL & " ,0" & ValorNumerico(_coduni.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_cantidad.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_coduni.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_cantidad.Trim)
 
-        SQL = SQL & " ,0" & ValorNumerico(_salcan.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_unialt.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_canalt.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_preuni.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_pretot.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_salcan.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_unialt.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_canalt.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_preuni.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_pretot.Trim)
         ' codbod and boddes are sent a second time here, and the procedure expects both positions.
-        SQL = SQL & " ,0" & ValorNumerico(_codbod.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_boddes.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_codbod.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_boddes.Trim)
         SQL = SQL & " ,'" & Replace(_glolin, "'", "''") & "'"
-        ' These arguments have no "0" prefix, so costo must hold a number.
+        ' These arguments go through ValorNumerico alone, so costo must hold a number.
         SQL = SQL & " ," & ValorNumerico(_costo)
         SQL = SQL & " ,'" & ValorTexto(_fecent) & "'"
         SQL = SQL & " ,'" & ValorTexto(_fecdoc) & "'"
-        SQL = SQL & " ,0" & CInt(_numlinorden).ToString
-        SQL = SQL & " ,0" & ValorNumerico(_porcdescuento.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_descuento.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_porcadicional.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_adicional.Trim)
+        SQL = SQL & " ," & CInt(_numlinorden).ToString
+        SQL = SQL & " ," & ValorNumericoCero(_porcdescuento.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_descuento.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_porcadicional.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_adicional.Trim)
 
-        SQL = SQL & " ,0" & ValorNumerico(_codcen.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_codana.Trim)
-        SQL = SQL & " ,0" & ValorNumerico(_tip_adicional.Trim)
-        SQL = SQL & " ,0" & CStr(saltarstock)
-        SQL = SQL & " ,0" & CInt(_codloc).ToString
+        SQL = SQL & " ," & ValorNumericoCero(_codcen.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_codana.Trim)
+        SQL = SQL & " ," & ValorNumericoCero(_tip_adicional.Trim)
+        SQL = SQL & " ," & CStr(saltarstock)
+        SQL = SQL & " ," & CInt(_codloc).ToString
         ' A non-numeric preunibruto, including Nothing, is sent as 0.
         SQL += " ," & ValorNumerico(CStr(IIf(IsNumeric(_preunibruto), _preunibruto, 0)))
         ' CLng requires np to be numeric.
-        SQL = SQL & " ,0" & CLng(np)
-        ' saldoGral, stockGral, costoBodega, stockBodega, imp_base and imp_variable are also sent
-        ' without a "0" prefix.
+        SQL = SQL & " ," & CLng(np)
+        ' saldoGral, stockGral, costoBodega, stockBodega, imp_base and imp_variable also go
+        ' through ValorNumerico alone.
         SQL = SQL & " ," & ValorNumerico(_saldoGral)
         SQL = SQL & " ," & ValorNumerico(_stockGral)
         ' The cost date is sent in day-month-year order with milliseconds. If fechacosto was never
@@ -678,8 +687,7 @@ Public Class ClsDetalleVen
         SQL = SQL & ",0" & ValorNumerico(_boddes)
         SQL = SQL & "," & ValorNumerico(_tipo_anu)
         SQL = SQL & "," & CStr(saltarstock)
-        ' The result of EjecutarSQL is not used. True is returned once the call returns.
-        _bd.EjecutarSQL(SQL, False, True)
+        If Not _bd.EjecutarSQL(SQL, False, True) Then Return False
         Borrar_Detalle = True
         _isondatabase = False
     End Function
@@ -702,7 +710,7 @@ Public Class ClsDetalleVen
         ' used here.
         SQL = SQL & ", 1"
         SQL = SQL & ", 0"
-        _bd.EjecutarSQL(SQL, False, True)
+        If Not _bd.EjecutarSQL(SQL, False, True) Then Return False
         Anular_Detalle = True
         _isondatabase = False
     End Function

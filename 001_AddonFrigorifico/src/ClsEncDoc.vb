@@ -735,7 +735,7 @@ Public Class ClsEncDoc
         comando += ", 0" + _tipref3
         comando += ", 0" + _docref3
         comando += ", 0" + _codmon
-        comando += ", 0" + _monpar.Replace(",", ".")
+        comando += ", 0" + Replace(_monpar, ",", ".")
         comando += ", 0" + _codbod
         comando += ", 0" + _boddes
         comando += ", 0" + _codcen
@@ -764,7 +764,7 @@ Public Class ClsEncDoc
         comando += ", '" + Replace(_ciudes, "'", "''") + "'"
         comando += ", '" + Replace(_comdes, "'", "''") + "'"
         comando += ", '" + Replace(_coment, "'", "''") + "'"
-        comando += ", " + _motivo
+        comando += ", 0" + _motivo
         comando += ", 0" + _codana
         comando += ", 'ADMIN'"
         comando += ", '" + Date.Today.ToShortDateString.ToString.Trim + "'"
@@ -774,7 +774,7 @@ Public Class ClsEncDoc
         comando += ", '" + _fecref2 + "'"
         comando += ", '" + _fecref3 + "'"
         comando += "," + CStr(bodori)
-        _bd.EjecutarSQL(comando, False, True)
+        If Not _bd.EjecutarSQL(comando, False, True) Then Return False
         _isondatabase = True
         Grabar = True
     End Function

@@ -21,7 +21,7 @@ Public Class DocumentosTests
     Private Shared Function LineaInv(numinv As String, numlin As Integer, codbus As String, cantidad As String) As ClsDetalleInv
         Return New ClsDetalleInv(StrCon) With {.numinv = numinv, .numlin = CStr(numlin), .codbod = "1", .boddes = "2", .codfam = "F",
             .codsub = "S", .codart = codbus, .nomart = "ARTICULO " & codbus, .codbus = codbus, .coduni = "1", .cantidad = cantidad,
-            .salcan = cantidad, .unialt = "0", .canalt = "0", .preuni = "100", .pretot = "1000", .costo = "0", .glolin = " ",
+            .salcan = cantidad, .unialt = "0", .canalt = "0", .preuni = "100", .pretot = "1000", .costo = "0",
             .fecent = "14-12-2026", .fecdoc = "14-12-2026", .numlinorden = "0"}
     End Function
 
@@ -133,8 +133,8 @@ Public Class DocumentosTests
         Correr(Sub()
                    MdlVariables.codigodoc = "1"
                    Dim enc As New ClsEncDoc(StrCon) With {.grudoc = "10", .codsii = "33", .numinv = "912002", .fecdoc = "14-12-2026",
-                       .fecven = "14-12-2026", .rutcte = "76543210", .monpar = "0", .codbod = "1", .flgimp = "N", .glosa = "VENTA DOC",
-                       .total = "14875", .motivo = "9999", .Operatoria = "-"}
+                       .fecven = "14-12-2026", .rutcte = "76543210", .codbod = "1", .flgimp = "N", .glosa = "VENTA DOC",
+                       .total = "14875", .Operatoria = "-"}
                    Assert.True(enc.Grabar(1))
                    Assert.True(LineaVen("912002", 1, "DOC-3", "5").Grabar_Detalle())
                    Assert.True(LineaVen("912002", 2, "DOC-4", "2.5").Grabar_Detalle())
@@ -172,8 +172,8 @@ Public Class DocumentosTests
     End Sub
 
     ''' <summary>
-    ''' A "+" document saved through ClsDetDoc puts its quantity into the warehouse; deleted, it
-    ''' takes it out again.
+    ''' A "+" document saved through ClsDetDoc puts its quantity into the warehouse; its line read
+    ''' back and saved again keeps it there; deleted, it takes it out again.
     ''' </summary>
     <Fact>
     Public Sub UnDocumentoQueSumaGuardaYBorraSuStock()
@@ -183,15 +183,19 @@ Public Class DocumentosTests
         Correr(Sub()
                    MdlVariables.codigodoc = "5"
                    Dim det As New ClsDetDoc(StrCon) With {.Grudoc = "10", .numinv = "912003", .codbod = "2", .boddes = "0", .numlin = "1",
-                       .codfam = "F", .codsub = "S", .codart = "A5", .nomart = "ARTICULO", .codbus = "DOC-5", .coduni = "1", .cantidad = "4",
-                       .salcan = "0", .unialt = "0", .canalt = "0", .preuni = "10", .pretot = "40", .glolin = " ", .costo = "0",
+                       .codfam = "F", .codsub = "S", .codart = "A5", .nomart = "ARTICULO", .codbus = "DOC-5", .coduni = "1", .cantidad = "4.5",
+                       .salcan = "0", .unialt = "0", .canalt = "0", .preuni = "10", .pretot = "45", .costo = "0",
                        .fecent = "14-12-2026", .fecdoc = "14-12-2026", .numlinorden = "0", .tipo_anu = "0", .Operatoria = "+"}
                    det.Grabar_Detalle()
-                   saldo.Busca_Articulo_Bodega()
                    leido.Leer_Detalle()
+                   leido.Operatoria = "+"
+                   leido.costo = "0"
+                   leido.fecdoc = "14-12-2026"
+                   Assert.True(leido.Grabar_Detalle())
+                   saldo.Busca_Articulo_Bodega()
                    det.Borrar_Detalle()
                End Sub)
-        Assert.Equal(4D, CDec(saldo.saltot))
+        Assert.Equal(4.5D, CDec(saldo.saltot))
         Assert.Equal("DOC-5", leido.codbus)
         Assert.Equal(0D, Stock(2, "DOC-5"))
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE grudoc = 10 AND coddoc = 5 AND numinv = 912003")))
