@@ -491,13 +491,13 @@ Public Class ClsDetalle
 
         _SQL = _SQL & "," & "0" & Numero(_codbod)
         _SQL = _SQL & "," & "0" & Numero(_boddes)
-        ' _glolin must be set before saving, since Trim on Nothing throws.
-        _SQL = _SQL & "," & "'" & Replace(_glolin.Trim, "'", "''") & "'"
+        ' glolin is trimmed before saving; a Nothing _glolin is saved as empty text.
+        _SQL = _SQL & "," & "'" & Replace(Trim(_glolin), "'", "''") & "'"
         _SQL = _SQL & "," & Numero(_costo)
         _SQL = _SQL & "," & "'" & Replace(_fecent, "'", "''") & "'"
         _SQL = _SQL & "," & "'" & Replace(_fecdoc, "'", "''") & "'"
         _SQL = _SQL & "," & "0" & Numero(_numlinorden)
-        _bd.EjecutarSQL(_SQL, False, True)
+        If Not _bd.EjecutarSQL(_SQL, False, True) Then Return False
 
         ' Runs only after the line is saved: codes 1 and 2 also update salcan on the referenced
         ' line of document 6 or 8. An empty _docref is not "0", so the update still runs and sends
@@ -509,10 +509,10 @@ Public Class ClsDetalle
             _SQL = _SQL & ", '" & Replace(_codbus, "'", "''") & "'"
             _SQL = _SQL & ", 0" & Numero(_cantidad)
             _SQL = _SQL & ", 0" & Numero(_numlinorden)
-            _bd.EjecutarSQL(_SQL, False, True)
+            If Not _bd.EjecutarSQL(_SQL, False, True) Then Return False
         End If
 
-        ' Returns True whenever no exception escapes; the procedures' results are not checked.
+        ' Returns True only when both procedures succeed; a failed one returns False.
         _isondatabase = True
 
         Grabar_Detalle = True
@@ -546,7 +546,7 @@ Public Class ClsDetalle
         _SQL = _SQL & "," & "0" & Numero(_boddes)
         _SQL = _SQL & "," & "0" & Numero(_tipo_anu)
 
-        _bd.EjecutarSQL(_SQL, False, True)
+        If Not _bd.EjecutarSQL(_SQL, False, True) Then Return False
         Borrar_Detalle = True
         _isondatabase = False
 
@@ -564,8 +564,7 @@ Public Class ClsDetalle
             _sql = _sql & Numero(_numinv)
             _sql = _sql & ", " & Numero(_numlin)
             _sql = _sql & ", " & Numero(_preuni)
-            _bd.EjecutarSQL(_sql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(_sql, False, True)
         Catch ex As Exception
             Return False
         End Try
@@ -584,8 +583,7 @@ Public Class ClsDetalle
             _sql = _sql & Numero(_numinv)
             _sql = _sql & ", " & Numero(_numlin)
             _sql = _sql & ", " & Numero(_preuni)
-            _bd.EjecutarSQL(_sql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(_sql, False, True)
         Catch ex As Exception
             Return False
         End Try
@@ -601,8 +599,7 @@ Public Class ClsDetalle
         _sql = "exec Peldarex_91953000..sp_invActualiza_Encabezados "
 
         Try
-            _bd.EjecutarSQL(_sql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(_sql, False, True)
         Catch ex As Exception
             Return False
         End Try

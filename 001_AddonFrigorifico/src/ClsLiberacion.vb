@@ -477,8 +477,7 @@ Public Class ClsLiberacion
     End Function
 
     ''' <summary>
-    ''' Returns True whenever EjecutarSQL returns without throwing. The result carries no
-    ''' information from the procedure.
+    ''' Returns True when the procedure call succeeds, False when it fails.
     ''' </summary>
     Public Function Grabar_Enc() As Boolean
         Dim Sql As String
@@ -500,7 +499,7 @@ Public Class ClsLiberacion
         ' The current login_id is passed as the last argument alongside the header values.
         Sql = Sql & ", '" & Replace(Trim(MdlVariables.login_id), "'", "''") & "'"
 
-        _bd.EjecutarSQL(Sql, False, True)
+        If Not _bd.EjecutarSQL(Sql, False, True) Then Return False
         _isondatabase = True
         Return True
     End Function
@@ -521,7 +520,7 @@ Public Class ClsLiberacion
         Sql = Sql & ", " & ValorSql(_cantidad_adi)
         Sql = Sql & ", " & ValorSql(_costo)
 
-        _bd.EjecutarSQL(Sql, False, True)
+        If Not _bd.EjecutarSQL(Sql, False, True) Then Return False
         _isondatabase = True
         Return True
     End Function
@@ -538,7 +537,7 @@ Public Class ClsLiberacion
         Sql = Sql & ", " & ValorSql("0" & Trim(_entrada))
         Sql = Sql & ", '" & Replace(Trim(_fecha_recepcion), "'", "''") & "'"
 
-        _bd.EjecutarSQL(Sql, False, True)
+        If Not _bd.EjecutarSQL(Sql, False, True) Then Return False
 
         _isondatabase = True
         Return True
@@ -557,8 +556,7 @@ Public Class ClsLiberacion
             ' Calls the same procedure as Borrar_Doc. Only the second argument (1 here, 2 there)
             ' and the third (0 here, tipo_eliminacion there) differ.
             Sql = "exec DalraLio..sp_Liberacion_Del " & ValorSql(_numdoc) & ", " & 1 & ", " & 0
-            _bd.EjecutarSQL(Sql, False, True)
-            Validacion = True
+            Validacion = _bd.EjecutarSQL(Sql, False, True)
         End If
 
         ' Cleared even when nothing was deleted, so a second call returns False until Leer or a
@@ -577,8 +575,7 @@ Public Class ClsLiberacion
         Validacion = False
         If _isondatabase Then
             Sql = "exec DalraLio..sp_Liberacion_Del " & ValorSql(_numdoc) & ", " & 2 & ", " & ValorSql(_tipo_eliminacion)
-            _bd.EjecutarSQL(Sql, False, True)
-            Validacion = True
+            Validacion = _bd.EjecutarSQL(Sql, False, True)
         End If
 
         ' Cleared unconditionally, as in Borrar_Det. Any later delete needs a fresh Leer or
