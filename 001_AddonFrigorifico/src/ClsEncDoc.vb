@@ -623,8 +623,7 @@ Public Class ClsEncDoc
         comando = comando + ", " + _numinv
         comando = comando + ", 'S'"
         If codigodoc <> "" And _grudoc <> "" And _numinv <> "" Then
-            _bd.EjecutarSQL(comando, False, True)
-            MarcaImpreso = True
+            MarcaImpreso = _bd.EjecutarSQL(comando, False, True)
         Else
             MarcaImpreso = False
         End If
@@ -637,8 +636,7 @@ Public Class ClsEncDoc
         comando = comando + ", " + _numinv
         comando = comando + ", ''"
         If codigodoc <> "" And _grudoc <> "" And _numinv <> "" Then
-            _bd.EjecutarSQL(comando, False, True)
-            DesMarcaImpreso = True
+            DesMarcaImpreso = _bd.EjecutarSQL(comando, False, True)
         Else
             DesMarcaImpreso = False
         End If

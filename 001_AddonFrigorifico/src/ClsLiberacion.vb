@@ -598,8 +598,7 @@ Public Class ClsLiberacion
         ' In Visual Basic, Nothing compares equal to "". So both a Nothing and an empty numdoc
         ' skip the call and return False.
         If _numdoc <> "" Then
-            _bd.EjecutarSQL(Sql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(Sql, False, True)
         Else
             Return False
         End If
@@ -615,8 +614,7 @@ Public Class ClsLiberacion
         Sql = Sql & ", '" & "" & "'"
 
         If _numdoc <> "" Then
-            _bd.EjecutarSQL(Sql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(Sql, False, True)
         Else
             Return False
         End If

@@ -1424,8 +1424,7 @@ Public Class ClsPedido
         Strsql = Strsql & ", 'S'"
 
         If Me._numdoc <> "" Then
-            _bd.EjecutarSQL(Strsql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(Strsql, False, True)
         End If
 
         Return False
@@ -1439,8 +1438,7 @@ Public Class ClsPedido
         Strsql = Strsql & ", " & Me._numdoc
         Strsql = Strsql & ", ''"
         If Me._numdoc <> "" Then
-            _bd.EjecutarSQL(Strsql, False, True)
-            Return True
+            Return _bd.EjecutarSQL(Strsql, False, True)
         End If
         Return False
 
@@ -1517,8 +1515,7 @@ Public Class ClsPedido
         Strsql = Strsql & "0" & _coddoc
         Strsql = Strsql & ", 0" & _numdoc
         Strsql = Strsql & ", 0" & _estado
-        _bd.EjecutarSQL(Strsql, False, True)
-        Resultado = True
+        Resultado = _bd.EjecutarSQL(Strsql, False, True)
         Return Resultado
     End Function
 
