@@ -111,11 +111,13 @@ Public Class InformesTests
 
     ''' <summary>
     ''' The intake report gives one row per movement with its heads per class, and sums them by
-    ''' origin: the farm's two cattle and the fair's ox.
+    ''' origin: the farm's two cattle and the fair's ox. A lamb of the fair, with no column on the
+    ''' rows, is left out of the row total as it is out of the footer's.
     ''' </summary>
     <Fact>
     Public Sub ElIngresoPorOrigenCuentaPorClaseYOrigen()
         Movimientos()
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, fechafaena) VALUES (910002, 3, 3, '603', '12-02-2031')")
         Dim impreso As New List(Of String)
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub() InformeDeFebrero("Ingreso por Origen y Destino")) _
@@ -130,7 +132,7 @@ Public Class InformesTests
         Assert.Contains("Text89: 5 ", impreso)
         Assert.Contains("Text25: 1", impreso)
         Assert.Contains("Text54: 2", impreso)
-        Assert.Contains("Text66: 5", impreso)
+        Assert.Contains("Text66: 6", impreso)
         Assert.Contains("Text93: 3", impreso)
     End Sub
 

@@ -588,12 +588,12 @@ namespace Reports {
         }
         
         /// <summary>
-        /// The row total adds every class field of the record, including Cap and Cor, which have no
-        /// column of their own here. The sum is taken on the field values before conversion to
-        /// text, and a line break is appended after it.
+        /// The row total adds the nine class columns of the row, as the footer's grand total Text89
+        /// does; Cap and Cor have no column here. The sum is taken on the field values before
+        /// conversion to text, and a line break is appended after it.
         /// </summary>
         public void Text23__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
-            e.Value = (this.ToString(sender, sp_addFrigInformeFaenaSag.Nov + sp_addFrigInformeFaenaSag.Vac + sp_addFrigInformeFaenaSag.Bue + sp_addFrigInformeFaenaSag.Tor + sp_addFrigInformeFaenaSag.Vaq + sp_addFrigInformeFaenaSag.Ter + sp_addFrigInformeFaenaSag.Ovi + sp_addFrigInformeFaenaSag.Equ + sp_addFrigInformeFaenaSag.Por + sp_addFrigInformeFaenaSag.Cap + sp_addFrigInformeFaenaSag.Cor, true) + "\r\n");
+            e.Value = (this.ToString(sender, sp_addFrigInformeFaenaSag.Nov + sp_addFrigInformeFaenaSag.Vac + sp_addFrigInformeFaenaSag.Bue + sp_addFrigInformeFaenaSag.Tor + sp_addFrigInformeFaenaSag.Vaq + sp_addFrigInformeFaenaSag.Ter + sp_addFrigInformeFaenaSag.Ovi + sp_addFrigInformeFaenaSag.Equ + sp_addFrigInformeFaenaSag.Por, true) + "\r\n");
         }
         
         public void Text98__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
