@@ -12,11 +12,17 @@ Public Class FrmDiseñadorPesaje
 
         InitializeComponent()
         ' These are global Stimulsoft events, so the handlers run for any designer opened in the
-        ' process, not only this form's.
+        ' process, not only this form's, until FormClosed removes them.
         AddHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.SavingReportInDesigner, AddressOf GlobalEvents_SavingReportInDesigner
         AddHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.LoadingReportInDesigner, AddressOf GlobalEvents_LoadingReportInDesigner
         AddHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.ClosingDesigner, AddressOf GlobalEvents_ClosingReportInDesigner
 
+    End Sub
+
+    Private Sub FrmDiseñadorPesaje_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.SavingReportInDesigner, AddressOf GlobalEvents_SavingReportInDesigner
+        RemoveHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.LoadingReportInDesigner, AddressOf GlobalEvents_LoadingReportInDesigner
+        RemoveHandler Stimulsoft.Report.StiOptions.Engine.GlobalEvents.ClosingDesigner, AddressOf GlobalEvents_ClosingReportInDesigner
     End Sub
 
     Private Sub FrmDiseñadorPesaje_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -133,9 +139,11 @@ Public Class FrmDiseñadorPesaje
             End Select
             cmd.Parameters.Add(New SqlParameter("@login_id", login_id))
             cmd.Parameters.Add(New SqlParameter("@FileData", datosReporte))
-            conexion.Open()
-            cmd.ExecuteNonQuery()
-            conexion.Close()
+            Using conexion
+                conexion.Open()
+                cmd.ExecuteNonQuery()
+                conexion.Close()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -160,11 +168,10 @@ Public Class FrmDiseñadorPesaje
                 Case vbYes
                     ' A blank template is stored first and then reloaded through the same path, so
                     ' the designer always edits the copy from the database. If the save fails, the
-                    ' lookup finds nothing again and the question repeats.
+                    ' designer closes.
                     report = New StiReport
                     StiDesignerControl1.Report = report
-                    Guardar_reporte(True)
-                    cargar_reporte()
+                    If Guardar_reporte(True) Then cargar_reporte() Else Me.Close()
                 Case Else
                     Me.Close()
             End Select

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports Addon_Frigorifico
 Imports Stimulsoft.Report
 Imports Stimulsoft.Report.Design
@@ -13,17 +14,24 @@ Public Class DiseñadorTests
         Return reporte.Pages.SelectMany(Function(p) p.Components.OfType(Of Components.StiText)()).Select(Function(t) t.Text).ToList()
     End Function
 
+    ''' <summary>Handlers hooked on the designer's global events.</summary>
+    Private Shared Function Manejadores() As Integer
+        Return {"SavingReportInDesigner", "LoadingReportInDesigner", "ClosingDesigner"}.Sum(Function(n) If(CType(GetType(StiOptions.Engine.GlobalEvents).GetField(n, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), [Delegate])?.GetInvocationList().Length, 0))
+    End Function
+
     Private Shared Function Plantillas(nombre As String) As Integer
         Return CInt(BaseDatos.Valor("SELECT COUNT(*) FROM AddFrigFormatos WHERE nombre_archivo = @p0", nombre))
     End Function
 
     ''' <summary>
     ''' No weighing template yet: "Yes" stores a blank one and opens it with the Ds_Plantilla fields;
-    ''' a text added and saved comes back when the designer is opened again.
+    ''' a text added and saved comes back when the designer is opened again. Each closed designer
+    ''' unhooks its handlers from the global events.
     ''' </summary>
     <Fact>
     Public Sub UnaPlantillaNuevaSeGuardaYVuelveConLosCamposDelDataSet()
         BaseDatos.Ejecutar("DELETE FROM AddFrigFormatos")
+        Dim manejadoresAntes = Manejadores()
         Dim fuentes As New List(Of String)
         Dim textosAlVolver As New List(Of String)
         Dim pantalla As New Pantalla
@@ -48,6 +56,7 @@ Public Class DiseñadorTests
         Assert.Contains(fuentes, Function(f) f.StartsWith("Empresa:") AndAlso f.Contains("rutemp"))
         Assert.Contains(fuentes, Function(f) f.StartsWith("Pesaje:") AndAlso f.Contains("kgstotal"))
         Assert.Equal({"Peso vivo"}, textosAlVolver)
+        Assert.Equal(manejadoresAntes, Manejadores())
         Assert.Equal(1, Plantillas("plantillaPesaje"))
         Assert.Equal(0, Plantillas("plantillaOrdenFaena"))
     End Sub
@@ -56,6 +65,7 @@ Public Class DiseñadorTests
     <Fact>
     Public Sub SinPlantillaYRespondiendoNoNoSeGuardaNada()
         BaseDatos.Ejecutar("DELETE FROM AddFrigFormatos")
+        Dim manejadoresAntes = Manejadores()
         Dim abierto As Boolean = True
         Dim pantalla As New Pantalla
         pantalla.Respuestas.Enqueue(DialogResult.No)
@@ -68,6 +78,7 @@ Public Class DiseñadorTests
 
         Assert.Equal({"No existe Formato ¿Desea Crear uno en Blanco?"}, pantalla.Mensajes)
         Assert.False(abierto)
+        Assert.Equal(manejadoresAntes, Manejadores())
         Assert.Equal(0, Plantillas("plantillaOrdenFaena"))
     End Sub
 
