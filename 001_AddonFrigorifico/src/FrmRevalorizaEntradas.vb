@@ -25,6 +25,7 @@ Public Class FrmRevalorizaEntradas
             Cons.Open()
 
             oConexion.BDD_("Peldarex_" & empresa_id)
+            Cons.Close()
             Cons = New SqlConnection(StrCon)
             Cons.Open()
 
@@ -49,14 +50,15 @@ Public Class FrmRevalorizaEntradas
             ProgressBar1.Maximum = ds.Tables(0).Rows.Count
 
             '+++Calcula
+            Dim fallas As Integer = 0
             For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 ProgressBar1.Value = i
                 Dim can_liberada As Double = ds.Tables(0).Rows(i).Item("cantidad_adi")
                 Dim costo As Double = ds.Tables(0).Rows(i).Item("costo_kg")
                 Dim can_salida As Double = ds.Tables(0).Rows(i).Item("cantidad_kilos")
                 ' A cost of exactly 1 is kept as is; otherwise the cost is spread over the
-                ' released quantity, e.g. 2.5 × 100 / 50 = 5. A released quantity of zero gives
-                ' Infinity or NaN, not an error.
+                ' released quantity, e.g. 2.5 × 100 / 50 = 5. A released quantity of zero cannot
+                ' be spread, so that entry line keeps its price.
                 Dim metro_cuadrado As Double = IIf(costo = 1, 1, (costo * can_salida) / can_liberada)
 
 
@@ -69,8 +71,8 @@ Public Class FrmRevalorizaEntradas
                 ' ToString follows the current culture, so the comma is swapped to keep a period
                 ' as decimal separator.
                 Calculo.preuni = metro_cuadrado.ToString.Replace(",", ".")  'Nuevo Precio Unitario
-                If Calculo.ActualizaEntrada Then
-
+                If (costo = 1 OrElse can_liberada <> 0) AndAlso Not Calculo.ActualizaEntrada Then
+                    fallas += 1
                 End If
 
                 ' The same Calculo fields are overwritten here, so the entry update must run
@@ -78,23 +80,25 @@ Public Class FrmRevalorizaEntradas
                 Calculo.numinv = ds.Tables(0).Rows(i).Item("numdoc")  'Numero Unico de la Recepcion de animales
                 Calculo.numlin = ds.Tables(0).Rows(i).Item("numlin")
                 Calculo.preuni = costo.ToString.Replace(",", ".")  'Nuevo Precio Unitario
-                If Calculo.ActualizaLiberaciones Then
-
+                If Not Calculo.ActualizaLiberaciones Then
+                    fallas += 1
                 End If
 
 
             Next
 
-            If Calculo.ActualizaEncabezados Then
-
+            If Not Calculo.ActualizaEncabezados Then
+                fallas += 1
             End If
 
 
             Cons.Close()
-            MsgBox("Actualización Finalizada", MsgBoxStyle.Exclamation, "Atención")
+            MsgBox(IIf(fallas = 0, "Actualización Finalizada", "Actualización Finalizada con " & fallas & " errores"), MsgBoxStyle.Exclamation, "Atención")
             ProgressBar1.Value = 0
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            Cons.Close()
         End Try
     End Sub
 End Class
