@@ -112,12 +112,14 @@ Public Class InformesTests
     ''' <summary>
     ''' The intake report gives one row per movement with its heads per class, and sums them by
     ''' origin: the farm's two cattle and the fair's ox. A lamb of the fair, with no column on the
-    ''' rows, is left out of the row total as it is out of the footer's.
+    ''' rows, is left out of the row total as it is out of the footer's; the fair's lamb and sheep
+    ''' make its sheep column of the summary.
     ''' </summary>
     <Fact>
     Public Sub ElIngresoPorOrigenCuentaPorClaseYOrigen()
         Movimientos()
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, fechafaena) VALUES (910002, 3, 3, '603', '12-02-2031')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal, codigointerno, fechafaena) VALUES (910002, 4, 4, '604', '12-02-2031')")
         Dim impreso As New List(Of String)
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub() InformeDeFebrero("Ingreso por Origen y Destino")) _
@@ -128,11 +130,12 @@ Public Class InformesTests
         Assert.Contains("Text79: Desde: 01.02.2031 Hasta: 28.02.2031", impreso)
         Assert.Equal({"910001", "910002"}, impreso.Where(Function(l) l.StartsWith("Text98: ")).Select(Function(l) l.Substring(8)))
         Assert.Equal({"1", "0"}, impreso.Where(Function(l) l.StartsWith("Text10: ")).Select(Function(l) l.Substring(8)))
-        Assert.Equal({"3 ", "2 "}, impreso.Where(Function(l) l.StartsWith("Text23: ")).Select(Function(l) l.Substring(8)))
-        Assert.Contains("Text89: 5 ", impreso)
+        Assert.Equal({"3 ", "3 "}, impreso.Where(Function(l) l.StartsWith("Text23: ")).Select(Function(l) l.Substring(8)))
+        Assert.Contains("Text89: 6 ", impreso)
         Assert.Contains("Text25: 1", impreso)
         Assert.Contains("Text54: 2", impreso)
-        Assert.Contains("Text66: 6", impreso)
+        Assert.Contains("Text39: 2", impreso)
+        Assert.Contains("Text66: 7", impreso)
         Assert.Contains("Text93: 3", impreso)
     End Sub
 

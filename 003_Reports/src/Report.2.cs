@@ -116,10 +116,10 @@ namespace Reports
             {
                 ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text38_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotPor);
             }
-            // Origin 2, "other" column: this takes Cor, while Text66_Sum4 takes TotCor.
+            // Origin 2, sheep column: TotCor, as Text66_Sum4 takes.
             if (this.sp_addFrigInformeFaenaSag.tipoorigen == 2)
             {
-                ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text39_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.Cor);
+                ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text39_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotCor);
             }
             // Origin 1 counterparts of the four sums above. They use the same fields, so one row
             // never lands in both origin columns.
@@ -137,12 +137,12 @@ namespace Reports
             {
                 ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text57_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotPor);
             }
-            // Origin 1 "other" column, fed from Cor. After this, Text66_Sum1 to Text66_Sum4 take
+            // Origin 1 sheep column, fed from TotCor. After this, Text66_Sum1 to Text66_Sum4 take
             // the Tot* fields for every row, and Text61/63/64/67 repeat the per-column fields for
             // every row without any origin test.
             if (this.sp_addFrigInformeFaenaSag.tipoorigen == 1)
             {
-                ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text60_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.Cor);
+                ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text60_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotCor);
             }
             ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text66_Sum1).CalcItem(this.sp_addFrigInformeFaenaSag.TotBov);
             ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text66_Sum2).CalcItem(this.sp_addFrigInformeFaenaSag.TotEqu);
@@ -151,7 +151,7 @@ namespace Reports
             ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text61_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotBov);
             ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text63_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.Equ);
             ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text64_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotPor);
-            ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text67_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.Cor);
+            ((Stimulsoft.Report.Dictionary.StiAggregateFunctionService)this.Text67_Sum).CalcItem(this.sp_addFrigInformeFaenaSag.TotCor);
         }
         /// <summary>
         /// Per-row sums for the data band, with the same split by origin: 2 goes to Text74/80/76

@@ -871,7 +871,7 @@ namespace Reports {
         }
 
         public void Text39__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
-            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotCor)}";
             e.StoreToPrinted = true;
         }
 
@@ -907,7 +907,7 @@ namespace Reports {
         }
 
         public void Text60__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
-            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotCor)}";
             e.StoreToPrinted = true;
         }
 
@@ -943,7 +943,7 @@ namespace Reports {
         }
 
         public void Text67__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e) {
-            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.Cor)}";
+            e.Value = "#%#{Sum(GroupHeaderBand1,sp_addFrigInformeFaenaSag.TotCor)}";
             e.StoreToPrinted = true;
         }
 
