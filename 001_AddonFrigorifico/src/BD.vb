@@ -39,7 +39,6 @@ Public Class BD
             unComando.CommandTimeout = 90
             unComando.ExecuteNonQuery()
             EjecutarSQL = True
-            CerrarBD()
         Catch ex As SqlException
             If Nuevo Then
                 ' 2601 and 2627 are SQL Server's duplicate-key errors, for a unique index and a
@@ -56,17 +55,24 @@ Public Class BD
 
             Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", ex.Number.ToString.Trim & " " & ex.Message.Trim), Sql, True, Exclamation, "Error Conexión ")
             EjecutarSQL = False
+        Catch ex As InvalidOperationException
+            ' The connection did not open (AbrirBD has shown why), so the statement did not run.
+            Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", ex.Message.Trim), Sql, True, Exclamation, "Error Conexión ")
+            EjecutarSQL = False
+        Finally
+            CerrarBD()
         End Try
     End Function
 
     ''' <summary>
-    ''' Returns an open reader, or Nothing on failure. The caller must Close it.
+    ''' Returns an open reader, or Nothing on failure. The caller must Close it, which also closes
+    ''' its connection.
     ''' </summary>
     Function obtenerDatos(sql) As SqlDataReader
         Try
             AbrirBD()
             unComando = New SqlCommand(sql, conBD)
-            obtenerDatos = unComando.ExecuteReader
+            obtenerDatos = unComando.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As SqlException
 
             ' 10053 and 10054 are socket abort and reset errors. The query is retried once on a
@@ -75,7 +81,7 @@ Public Class BD
                 Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", "Error al Obtener Datos " & ex.Message.Trim), sql, True, Exclamation, "Error al Obtener Datos")
                 AbrirBD()
                 Dim unComando = New SqlCommand(sql, conBD)
-                obtenerDatos = unComando.ExecuteReader
+                obtenerDatos = unComando.ExecuteReader(CommandBehavior.CloseConnection)
                 Log(DirDelLog, String.Format("INFO ADDON - ‘{0}’", "Recuperación Conexión Exitosa" & ex.Message.Trim), sql, True, Exclamation, "Error al Obtener Datos")
             Else
                 Try
@@ -86,12 +92,14 @@ Public Class BD
                     obtenerDatos = Nothing
                 End Try
                 obtenerDatos = Nothing
+                CerrarBD()
             End If
 
         Catch ex As Exception
 
             Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", "Error al Obtener Datos " & ex.Message.Trim), sql, True, Exclamation, "Error al Obtener Datos")
             obtenerDatos = Nothing
+            CerrarBD()
         End Try
     End Function
 

@@ -14,7 +14,7 @@ Public Class Bodega
     '/* Declaro las variables de la clase */
     Private _bd As BD
     ''' <summary>
-    ''' Set by a successful Leer or by any Grabar; it picks UPDATE over INSERT.
+    ''' Set by a successful Leer or Grabar; it picks UPDATE over INSERT.
     ''' </summary>
     Private _isondatabase As Boolean
 
@@ -58,6 +58,7 @@ Public Class Bodega
         Sql = Sql & "WHERE codbod = " & _codbod
         If _codbod <> "" AndAlso IsNumeric(_codbod) Then
             unDR = _bd.obtenerDatos(Sql)
+            If IsNothing(unDR) Then Return False
             If unDR.Read = True Then
                 _nombod = unDR("nombod")
                 _isondatabase = True
@@ -84,11 +85,10 @@ Public Class Bodega
             Sql += "         ,'" & Replace(_nombod, "'", "''") & "'"
             Sql += " )"
         End If
-        ' A non-numeric codbod runs nothing. The record still counts as stored afterwards, so the
-        ' next Grabar issues an UPDATE.
-        If IsNumeric(_codbod) Then _bd.EjecutarSQL(Sql)
-        _isondatabase = True
-        Return True
+        ' A non-numeric codbod runs nothing and is not stored.
+        If IsNumeric(_codbod) Then Grabar = _bd.EjecutarSQL(Sql)
+        If Grabar Then _isondatabase = True
+        Return Grabar
 
     End Function
 

@@ -16,7 +16,7 @@ Public Class CenCosto
     '/* Declaro las variables de la clase */
     Private _bd As BD
     ''' <summary>
-    ''' Set by a successful Leer or by any Grabar; True makes Grabar UPDATE instead of INSERT.
+    ''' Set by a successful Leer or Grabar; True makes Grabar UPDATE instead of INSERT.
     ''' </summary>
     Private _isondatabase As Boolean
 
@@ -70,6 +70,7 @@ Public Class CenCosto
         Sql = Sql & "WHERE codcen = " & _codcen
         If _codcen <> "" AndAlso IsNumeric(_codcen) Then
             unDR = _bd.obtenerDatos(Sql)
+            If IsNothing(unDR) Then Return False
             If unDR.Read = True Then
                 _nomcen = unDR("nomcen")
                 ' Both columns need non-NULL values here, since DBNull does not convert to
@@ -103,11 +104,10 @@ Public Class CenCosto
             Sql += "        ,'" & Replace(_coment, "'", "''") & "'"
             Sql += " )"
         End If
-        ' A non-numeric codcen runs nothing. The result of EjecutarSQL is not used, and True
-        ' is returned either way.
-        If IsNumeric(_codcen) Then _bd.EjecutarSQL(Sql)
-        _isondatabase = True
-        Return True
+        ' A non-numeric codcen runs nothing and is not stored.
+        If IsNumeric(_codcen) Then Grabar = _bd.EjecutarSQL(Sql)
+        If Grabar Then _isondatabase = True
+        Return Grabar
 
     End Function
 
