@@ -342,9 +342,8 @@ Public Class ClsListaPrecio
         ' PreLis is sent as quoted text, without the "0" prefix used by Grabar_Detalle.
         sql = "Sp_VenActualiza_Precio " & Literal(Me._Codigo) & ", " & Literal(Me._CodBus) & ", " & Literal(Me._PreLis)
 
-        ' Returns True whenever EjecutarSQL returns without throwing.
-        Me._bd.EjecutarSQL(sql, False, True)
-        Return True
+        ' Returns True only when the statement ran.
+        Return Me._bd.EjecutarSQL(sql, False, True)
 
     End Function
 
@@ -355,18 +354,16 @@ Public Class ClsListaPrecio
         ' text.
         Me.sql = "Sp_venListaEncabezado_Ins " + Literal(_Codigo) + ", " + Literal(_Nombre) + ", " + Literal(CStr(_F_Inicio)) + ", " + Literal(CStr(F_Termino))
 
-        Me._bd.EjecutarSQL(Me.sql, False, True)
-        Me._isondatabase = True
-        Grabar = True
+        Grabar = Me._bd.EjecutarSQL(Me.sql, False, True)
+        If Grabar Then Me._isondatabase = True
 
     End Function
 
     Public Function Grabar_Rango() As Boolean
         Me.sql = "Sp_venListaEncabezadoRango_Ins " + Literal(_Codigo) + ", " + Literal(_Nombre) + ", " + Literal(CStr(_F_Inicio)) + ", " + Literal(CStr(F_Termino))
 
-        Me._bd.EjecutarSQL(Me.sql, False, True)
-        Me._isondatabase = True
-        Grabar_Rango = True
+        Grabar_Rango = Me._bd.EjecutarSQL(Me.sql, False, True)
+        If Grabar_Rango Then Me._isondatabase = True
 
 
     End Function
@@ -374,9 +371,8 @@ Public Class ClsListaPrecio
         ' The "0" prefix turns an empty or Nothing price into "0"; "150" becomes "0150". The final
         ' '' fills the procedure's last argument.
         Me.sql = "Sp_VenListaDetalle_Ins " + Literal(_Codigo) + ", " + Literal(_CodBus) + ", " + Literal("0" + _PreLis) + ", ''"
-        Me._bd.EjecutarSQL(Me.sql, False, True)
-        Me._isondatabase = True
-        Grabar_Detalle = True
+        Grabar_Detalle = Me._bd.EjecutarSQL(Me.sql, False, True)
+        If Grabar_Detalle Then Me._isondatabase = True
     End Function
 
     Public Function Grabar_Detalle_Rango() As Boolean
@@ -399,16 +395,14 @@ Public Class ClsListaPrecio
         sql += ", " & _valor6.ToString.Replace(",", ".")
         sql += ", " & Me._rf7
         sql += ", " & _valor7.ToString.Replace(",", ".")
-        Me._bd.EjecutarSQL(Me.sql, False, True)
-        Me._isondatabase = True
-        Grabar_Detalle_Rango = True
+        Grabar_Detalle_Rango = Me._bd.EjecutarSQL(Me.sql, False, True)
+        If Grabar_Detalle_Rango Then Me._isondatabase = True
     End Function
 
     Public Function Borrar_Encabezado() As Boolean
         Me.sql = "Sp_VenListaEncabezado_Del " + Literal(Me._Codigo)
 
-        Me._bd.EjecutarSQL(Me.sql, False, True)
-        Borrar_Encabezado = True
+        Borrar_Encabezado = Me._bd.EjecutarSQL(Me.sql, False, True)
 
 
     End Function
@@ -426,6 +420,7 @@ Public Class ClsListaPrecio
                 dr.Close()
             Else
                 TraerPrecio = False
+                dr.Close()
             End If
         Else
             TraerPrecio = False

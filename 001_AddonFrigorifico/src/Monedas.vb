@@ -2,7 +2,8 @@ Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Holds one currency row of conMonedas and, through GrabarParidad, its exchange rate for one date
-''' in conParidades. Leer sets the flag that picks UPDATE or INSERT in both save methods.
+''' in conParidades. Leer sets the flag that picks UPDATE or INSERT in Grabar; GrabarParidad looks
+''' for the rate's own row.
 ''' </summary>
 Public Class Monedas
 
@@ -101,6 +102,7 @@ Public Class Monedas
         If _codmon <> "" Then
             sql = sql & "WHERE codmon = " & Numero(_codmon)
             Dim rdr As SqlDataReader = _bd.ObtenerDatos(sql)
+            If IsNothing(rdr) Then Return False
 
             ' When no row matches, the earlier names stay in the fields and the next Grabar uses
             ' INSERT.
@@ -141,20 +143,20 @@ Public Class Monedas
             sql = sql & " )"
         End If
 
-        _bd.EjecutarSQL(sql, False, True)
+        Grabar = _bd.EjecutarSQL(sql, False, True)
         ' Later calls update the row just written.
-        _isondatabase = True
-
-        Return True
+        If Grabar Then _isondatabase = True
     End Function
 
     Public Function GrabarParidad() As Boolean
         Dim sql As String
 
-        ' This flag records whether the conMonedas row exists, not the conParidades row. After a
-        ' successful Leer, this updates the rate for codmon and fecpar, and adds nothing if that
-        ' date has no row.
-        If _isondatabase Then
+        ' The rate is updated when conParidades already holds a row for codmon and fecpar, and
+        ' added otherwise.
+        Dim rdr As SqlDataReader = _bd.ObtenerDatos("SELECT monpar FROM conParidades WHERE codmon = " & Numero(_codmon) & " AND fecpar = '" & Replace(_fecpar, "'", "''") & "'")
+        Dim existe As Boolean = Not IsNothing(rdr) AndAlso rdr.Read
+        If Not IsNothing(rdr) Then rdr.Close()
+        If existe Then
             sql = " UPDATE conParidades "
             ' The leading "0" turns an empty rate into "0" and ".5" into "0.5". A signed value
             ' such as "-1" becomes "0-1" and throws.
@@ -182,10 +184,7 @@ Public Class Monedas
             sql = sql & " )"
         End If
 
-        _bd.EjecutarSQL(sql, False, True)
-        _isondatabase = True
-
-        Return True
+        Return _bd.EjecutarSQL(sql, False, True)
     End Function
 
 End Class

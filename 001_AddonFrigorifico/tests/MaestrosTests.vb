@@ -27,6 +27,10 @@ Public Class MaestrosTests
                    Dim otro As New CenCosto(StrCon) With {.codcen = "9101"}
                    Assert.True(otro.Leer())
                    Assert.Equal("Cámara", otro.nomcen)
+                   ' Each read gives its connection back, so reads keep working past the pool's size.
+                   For i = 1 To 400
+                       Assert.True(New CenCosto(StrCon) With {.codcen = "9101"}.Leer())
+                   Next
                End Sub)
     End Sub
 
@@ -92,7 +96,10 @@ Public Class MaestrosTests
                    Dim leida As New Monedas(StrCon) With {.codmon = "91", .fecpar = "01-12-2026", .monpar = "1015"}
                    Assert.True(leida.Leer())
                    Assert.True(leida.GrabarParidad())
+                   leida.fecpar = "03-12-2026"
+                   Assert.True(leida.GrabarParidad())
                End Sub)
+        Assert.Equal(1015D, CDec(BaseDatos.Valor("SELECT monpar FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/3/2026#)))
         Assert.Equal(1015D, CDec(BaseDatos.Valor("SELECT monpar FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/1/2026#)))
         Assert.Equal(1020D, CDec(BaseDatos.Valor("SELECT monpar FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/2/2026#)))
         Assert.Equal(login_id, BaseDatos.Valor("SELECT logmod FROM conParidades WHERE codmon = 91 AND fecpar = @p0", #12/1/2026#))
@@ -232,7 +239,10 @@ Public Class MaestrosTests
 
                    Assert.True(leida.Borrar_Encabezado())
                    Assert.False(leida.Leer_Encabezado())
-                   Assert.False(New ClsListaPrecio(StrCon) With {.codigo = lista.codigo, .CodBus = "MAE92"}.TraerPrecio())
+                   ' A price looked up with no row gives its connection back each time.
+                   For i = 1 To 400
+                       Assert.False(New ClsListaPrecio(StrCon) With {.codigo = lista.codigo, .CodBus = "MAE92"}.TraerPrecio())
+                   Next
                End Sub)
     End Sub
 
