@@ -124,9 +124,9 @@ Public Class Cls_ListaPrecio
         sql = sql & ", '" & Replace(Trim(Me._Nomlis), "'", "''") & "'"
         sql = sql & ", '" & Me._FecIni & "'"
         sql = sql & ", '" & Me._Fecfin & "'"
-        Me._bd.EjecutarSQL(sql, False, True)
-        Me._isondatabase = True
-        Return True
+        Dim retorno As Boolean = Me._bd.EjecutarSQL(sql, False, True)
+        If retorno Then Me._isondatabase = True
+        Return retorno
 
     End Function
     Public Function Borrar_Detalle() As Boolean
@@ -136,10 +136,8 @@ Public Class Cls_ListaPrecio
         If Me._isondatabase = True Then
             Dim sql As String
             sql = "Sp_ListaDetalle_Del '" & Replace(Trim(Me._Codlis), "'", "''") & "', '" & Replace(Trim(Me._CodBus), "'", "''") & "'"
-            Me._bd.EjecutarSQL(sql, False, True)
-            retorno = True
+            retorno = Me._bd.EjecutarSQL(sql, False, True)
         End If
-        Me._isondatabase = False
         Return retorno
     End Function
 End Class

@@ -217,13 +217,12 @@ Public Class FormaPago
             sqlstring = sqlstring & " )"
         End If
 
-        ' Always returns True once the statement has been handed to EjecutarSQL.
-        _bd.EjecutarSQL(sqlstring, False, True)
+        Dim resultado As Boolean = _bd.EjecutarSQL(sqlstring, False, True)
 
         ' After the first save, further Grabar calls on this instance become updates.
-        _isondatabase = True
+        If resultado Then _isondatabase = True
 
-        Return True
+        Return resultado
 
     End Function
 
@@ -242,9 +241,7 @@ Public Class FormaPago
             sqlstring = " DELETE CondicionPago "
             sqlstring = sqlstring & " WHERE  codpag = '" & SqlTexto(_codpag) & "'"
 
-            _bd.EjecutarSQL(sqlstring, False, True)
-
-            resultado = True
+            resultado = _bd.EjecutarSQL(sqlstring, False, True)
 
         End If
 

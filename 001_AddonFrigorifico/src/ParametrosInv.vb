@@ -413,7 +413,10 @@ Public Class ParametrosInv
             _isondatabase = False
             Return False
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            _isondatabase = False
+        Finally
+            _bd.CerrarBD()
         End Try
     End Function
     Public Function Leer_Periodo() As Boolean

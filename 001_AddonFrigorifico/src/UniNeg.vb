@@ -54,6 +54,7 @@ Public Class UniNeg
         Else
             Dim lector As SqlDataReader
             lector = Me._bd.obtenerDatos(sql)
+            If IsNothing(lector) Then Return False
 
             If lector.Read = True Then
                 Me._nomcen = lector("descripcion")
@@ -100,11 +101,11 @@ Public Class UniNeg
             sql = sql & " )"
         End If
 
-        Me._bd.EjecutarSQL(sql, False, True)
+        Dim retorno As Boolean = Me._bd.EjecutarSQL(sql, False, True)
 
-        Me._isondatabase = True
+        If retorno Then Me._isondatabase = True
 
-        Return True
+        Return retorno
 
     End Function
 
@@ -119,9 +120,7 @@ Public Class UniNeg
             sql = " DELETE conUnidadNegocio "
             sql = sql & " WHERE  idunineg = '" & Replace(Me._codcen, "'", "''") & "'"
 
-            Me._bd.EjecutarSQL(sql, False, True)
-
-            retorno = True
+            retorno = Me._bd.EjecutarSQL(sql, False, True)
         End If
 
         Me._isondatabase = False

@@ -135,6 +135,7 @@ Public Class Usuario
 
         Dim Leer As SqlDataReader
         Leer = Me._bd.obtenerDatos(sql)
+        If IsNothing(Leer) Then Return retorno
 
         If Leer.Read = True Then
             If IsDBNull(Leer("cuantos")) = False Then retorno = Leer("cuantos")
@@ -158,6 +159,7 @@ Public Class Usuario
         Else
             Dim lector As SqlDataReader
             lector = Me._bd.obtenerDatos(sql)
+            If IsNothing(lector) Then Return False
 
             If lector.Read = True Then
                 If IsDBNull(lector("login")) = False Then Me._login = lector("login")
@@ -214,11 +216,11 @@ Public Class Usuario
             sql = sql & " )"
         End If
 
-        Me._bd.EjecutarSQL(sql, False, True)
+        Dim retorno As Boolean = Me._bd.EjecutarSQL(sql, False, True)
 
-        Me._isondatabase = True
+        If retorno Then Me._isondatabase = True
 
-        Return True
+        Return retorno
 
     End Function
 
