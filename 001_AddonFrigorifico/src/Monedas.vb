@@ -153,10 +153,7 @@ Public Class Monedas
 
         ' The rate is updated when conParidades already holds a row for codmon and fecpar, and
         ' added otherwise.
-        Dim rdr As SqlDataReader = _bd.ObtenerDatos("SELECT monpar FROM conParidades WHERE codmon = " & Numero(_codmon) & " AND fecpar = '" & Replace(_fecpar, "'", "''") & "'")
-        Dim existe As Boolean = Not IsNothing(rdr) AndAlso rdr.Read
-        If Not IsNothing(rdr) Then rdr.Close()
-        If existe Then
+        If Tabla("SELECT monpar FROM conParidades WHERE codmon = @p0 AND fecpar = @p1", CInt(Numero(_codmon)), CDate(_fecpar)).Rows.Count > 0 Then
             sql = " UPDATE conParidades "
             ' The leading "0" turns an empty rate into "0" and ".5" into "0.5". A signed value
             ' such as "-1" becomes "0-1" and throws.
