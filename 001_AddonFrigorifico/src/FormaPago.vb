@@ -204,7 +204,8 @@ Public Class FormaPago
             sqlstring = sqlstring & "                   ,fecmod "
             sqlstring = sqlstring & ")"
             ' On insert, candia and tippag are written with a leading "0", so an empty value is
-            ' stored as "0" and "30" as "030". The UPDATE branch writes them unchanged.
+            ' stored as 0; "030" is stored as 30, as the UPDATE branch stores "30", since both
+            ' columns are numbers.
             sqlstring = sqlstring & " VALUES ( '" & SqlTexto(_codpag) & "'"
             sqlstring = sqlstring & "        ,'" & SqlTexto(_nompag) & "'"
             sqlstring = sqlstring & "        ,'0" & SqlTexto(_candia) & "'"
