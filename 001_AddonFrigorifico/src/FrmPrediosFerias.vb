@@ -6,6 +6,8 @@ Public Class FrmPrediosFerias
     Public tipoconcepto As String
     Private cambios As Boolean
     Private gridok As Boolean
+    ' Stored lines of the rows removed from the grid, deleted on the next save.
+    Private borradas As String = "0"
     ''' <summary>
     ''' Tag selects the list: 1 loads Predios and any other non-zero value loads Ferias. With 0 the
     ''' grid is neither configured nor loaded.
@@ -233,17 +235,16 @@ Public Class FrmPrediosFerias
 
 
     ''' <summary>
-    ''' Rows are stored by grid position, not by code. linea is row.Index + 1, so the table mirrors
-    ''' the grid's current rows in their current order, including when the grid was loaded with a
-    ''' filter.
+    ''' Each row loaded keeps its stored line in its Tag; a new row takes the line after the last
+    ''' stored one, so a filtered or sorted grid leaves the other lines alone.
     ''' </summary>
     Private Function GuardarGrilla() As Boolean
 
         Try
-            ' A duplicate mark from ExisteCodigo on any row blocks the whole save before anything
-            ' is written.
+            ' ExisteCodigo runs again on every row, and a duplicate blocks the whole save before
+            ' anything is written.
             For Each row As DataGridViewRow In Me.dgvAyuda.Rows
-                If row.Cells(1).ErrorText <> "" Then
+                If Not row.IsNewRow AndAlso ExisteCodigo(row) Then
                     Alerta_Msgbox("Compruebe Errores", "Alerta")
                     Return False
                 End If
@@ -254,12 +255,17 @@ Public Class FrmPrediosFerias
 
             Dim qwe As SqlClient.SqlCommand = sqlConn.CreateCommand
             qwe.Connection = sqlConn
-            Dim linea As Long = 0
+            qwe.CommandText = "SELECT ISNULL(MAX(linea), 0) FROM addFrigPrediosFerias WHERE tipo=@tipo"
+            qwe.Parameters.AddWithValue("@tipo", tipo)
+            Dim linea As Long = qwe.ExecuteScalar
             For Each row As DataGridViewRow In Me.dgvAyuda.Rows
 
                 ' This skips the blank row the grid keeps for new entries.
                 If row.IsNewRow = True Then Continue For
-                linea = row.Index + 1
+                If IsNothing(row.Tag) Then
+                    linea += 1
+                    row.Tag = linea
+                End If
 
                 ssql = "   IF NOT EXISTS (SELECT codigo FROM addFrigPrediosFerias WHERE tipo=@tipo AND linea=@linea)"
                 ssql += "  BEGIN "
@@ -284,12 +290,12 @@ Public Class FrmPrediosFerias
                 qwe.Parameters.Clear()
 
                 qwe.Parameters.AddWithValue("@tipo", tipo)
-                qwe.Parameters.AddWithValue("@linea", row.Index + 1)
-                qwe.Parameters.AddWithValue("@codigo", row.Cells(0).Value)
-                qwe.Parameters.AddWithValue("@descripcion", row.Cells(1).Value)
+                qwe.Parameters.AddWithValue("@linea", row.Tag)
+                qwe.Parameters.AddWithValue("@codigo", If(row.Cells(0).Value, DBNull.Value))
+                qwe.Parameters.AddWithValue("@descripcion", If(row.Cells(1).Value, DBNull.Value))
                 ' An empty cell gives 0, which is the "(NO DEFINIDA)" commune.
                 qwe.Parameters.AddWithValue("@comuna", CInt(Val(row.Cells(Me.ColumnComuna.Index).Value & "")))
-                qwe.Parameters.AddWithValue("@ciudad", row.Cells(Me.ColumnCiudad.Index).Value)
+                qwe.Parameters.AddWithValue("@ciudad", If(row.Cells(Me.ColumnCiudad.Index).Value, DBNull.Value))
                 ' On insert the same login fills both loging and logmod.
                 qwe.Parameters.AddWithValue("@login", login_id)
                 qwe.CommandText = ssql
@@ -297,17 +303,18 @@ Public Class FrmPrediosFerias
                 ' the earlier lines written and skips the trailing delete.
                 qwe.ExecuteScalar()
             Next
-            ' This runs after the upserts and removes lines numbered above the last row saved, so a
-            ' list that shrank does not keep old lines.
+            ' This runs after the upserts and removes the lines of the rows removed from the grid.
             If tipo = 1 Then
-                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=1 AND linea > " & linea
+                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=1 AND linea IN (" & borradas & ")"
 
             Else
-                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=2 AND linea > " & linea
+                ssql = "   DELETE addFrigPrediosFerias WHERE tipo=2 AND linea IN (" & borradas & ")"
             End If
             qwe.Parameters.Clear()
             qwe.CommandText = ssql
             qwe.ExecuteNonQuery()
+            sqlConn.Close()
+            borradas = "0"
             Info_Msgbox("Datos Grabados Correctamente", "Información")
             ' Unsaved changes are cleared only after every write has succeeded.
             cambios = False
@@ -344,11 +351,11 @@ Public Class FrmPrediosFerias
         Dim cod As Object = row.Cells(0).Value
         If tipo = 1 Then
             ssql += " SELECT [linea],[codigo] ,[descripcion] FROM [addFrigPrediosFerias] WHERE tipo=1 AND codigo =@codigo"
-            ' The row's own saved line is excluded, since linea equals its grid position.
-            ssql = ssql & " AND linea <> " & row.Index + 1
+            ' The row's own saved line, kept in its Tag, is excluded.
+            ssql = ssql & " AND linea <> " & CInt(row.Tag)
         Else
             ssql += " SELECT [linea],[codigo] ,[descripcion] FROM [addFrigPrediosFerias] WHERE tipo=2 AND codigo =@codigo"
-            ssql = ssql & " AND linea <> " & row.Index + 1
+            ssql = ssql & " AND linea <> " & CInt(row.Tag)
         End If
         da.SelectCommand.CommandText = ssql
         da.SelectCommand.Parameters.AddWithValue("@codigo", If(cod Is Nothing, "", cod))
@@ -356,9 +363,11 @@ Public Class FrmPrediosFerias
         ' ExecuteScalar returns the linea of the first match, which is at least 1, or nothing when
         ' there is no match.
         If da.SelectCommand.ExecuteScalar > 0 Then
+            sqlConn1.Close()
             row.Cells(1).ErrorText = "Codigo se encuentra ingresado en Base de Datos"
             Return True
         End If
+        sqlConn1.Close()
         For Each row2 As DataGridViewRow In dgvAyuda.Rows
             If row2.IsNewRow = True Then Continue For
             ' Marks on other rows are cleared as the loop passes them, so only the edited row is
@@ -391,7 +400,7 @@ Public Class FrmPrediosFerias
             Dim y As New DataGridViewRow
             sqlConn1.Open()
             ssql = ""
-            ssql += " SELECT codigo ,descripcion,comuna,ciudad FROM addFrigPrediosFerias"
+            ssql += " SELECT linea,codigo ,descripcion,comuna,ciudad FROM addFrigPrediosFerias"
             ssql = ssql & " WHERE tipo =" & tipo
             If Me.TxtbusId.Text <> "" Then
                 ' This is an exact code match, unlike the numeric check in FILTRAR.
@@ -406,9 +415,11 @@ Public Class FrmPrediosFerias
             ssql += " ORDER BY codigo "
             da.SelectCommand.CommandText = ssql
             da.Fill(ds, "Tablas")
+            sqlConn1.Close()
             For Each dr In ds.Tables(0).Rows
                 fila = Me.dgvAyuda.Rows.Add()
                 y = Me.dgvAyuda.Rows(fila)
+                y.Tag = dr("linea")
                 y.Cells(0).Value = dr("codigo")
                 y.Cells(1).Value = dr("descripcion")
                 y.Cells(Me.ColumnComuna.Index).Value = dr("comuna")
@@ -418,6 +429,7 @@ Public Class FrmPrediosFerias
                 y.Cells(Me.ColumnCiudad.Index).Value = dr("ciudad")
             Next
             cambios = False
+            borradas = "0"
             ' The count excludes the blank new-entry row.
             Me.LblInfo.Text = "Resultado " & (Me.dgvAyuda.Rows.Count - 1)
             gridok = True
@@ -493,6 +505,7 @@ Public Class FrmPrediosFerias
     ''' </summary>
     Private Sub EliminarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EliminarToolStripMenuItem.Click
         If IsNothing(Me.dgvAyuda.CurrentRow) OrElse Me.dgvAyuda.CurrentRow.IsNewRow Then Exit Sub
+        borradas &= "," & CInt(Me.dgvAyuda.CurrentRow.Tag)
         Me.dgvAyuda.Rows.Remove(Me.dgvAyuda.CurrentRow)
         cambios = True
     End Sub

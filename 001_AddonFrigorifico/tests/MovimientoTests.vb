@@ -179,7 +179,7 @@ Public Class MovimientoTests
     ''' <summary>
     ''' A farm added in "Predios" is stored after the existing one, and one with no commune under
     ''' commune 0 (NO DEFINIDA); a fair removed with "Eliminar" in
-    ''' "Ferias" leaves the other fair alone in line 1.
+    ''' "Ferias" leaves the other fair alone, still in its line 2.
     ''' </summary>
     <Fact>
     Public Sub UnPredioSeAgregaYUnaFeriaSeElimina()
@@ -211,7 +211,57 @@ Public Class MovimientoTests
         Assert.Equal("FUNDO DOS", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 2 AND codigo = 721 AND comuna = 9101"))
         Assert.Equal("FUNDO TRES", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 3 AND codigo = 722 AND comuna = 0"))
         Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 2")))
-        Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 1")))
+        Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 2")))
+    End Sub
+
+    ''' <summary>
+    ''' In "Predios" each farm keeps its line: one edited after the grid sorts by code is no duplicate
+    ''' of itself, a save of a filtered grid (with a new farm with no city) leaves the other farms, and
+    ''' a duplicate code still blocks the save after another row is edited.
+    ''' </summary>
+    <Fact>
+    Public Sub LosPrediosGuardanSuLineaConFiltroYOrden()
+        BaseDatos.Ejecutar("DELETE FROM addFrigPrediosFerias WHERE tipo = 1")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 1, 742, 'FUNDO B', 0, '')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 2, 741, 'FUNDO A', 0, '')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 3, 743, 'FUNDO C', 0, '')")
+        Dim pantalla As New Pantalla
+        Dim editar = Sub(fila As Integer, columna As Integer, valor As Object)
+                         Dim grilla = C(Of DataGridView)(Pantalla.Ventana(Of FrmPrediosFerias)(), "dgvAyuda")
+                         grilla.CurrentCell = grilla.Rows(fila).Cells(columna)
+                         grilla.BeginEdit(True)
+                         grilla.EditingControl.Text = valor
+                         grilla.EndEdit()
+                     End Sub
+        pantalla.Paso(Sub() Pantalla.Menu("Predios")) _
+                .Paso(Sub()
+                          editar(0, 1, "FUNDO A2")
+                          C(Of Button)(Pantalla.Ventana(Of FrmPrediosFerias)(), "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of TextBox)(predios, "TxtbusDescripcion").Text = "FUNDO C"
+                          C(Of Button)(predios, "BtnNuevo").PerformClick()
+                          editar(0, 1, "FUNDO C2")
+                          C(Of DataGridView)(predios, "dgvAyuda").Rows.Add(744, "FUNDO D")
+                          C(Of Button)(predios, "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of TextBox)(predios, "TxtbusDescripcion").Text = ""
+                          C(Of Button)(predios, "BtnNuevo").PerformClick()
+                          editar(1, 0, "741")
+                          editar(3, 1, "FUNDO D2")
+                          C(Of Button)(predios, "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmPrediosFerias)().Close()) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({"Datos Grabados Correctamente", "Datos Grabados Correctamente", "Compruebe Errores", "¿Desea Guardar Cambios?"}, pantalla.Mensajes)
+        Dim guardados = Enumerable.Range(1, 4).Select(Function(l) CStr(BaseDatos.Valor("SELECT CONVERT(varchar, codigo) + ' ' + descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = @p0", l))).ToArray()
+        Assert.Equal({"742 FUNDO B", "741 FUNDO A2", "743 FUNDO C2", "744 FUNDO D"}, guardados)
+        Assert.Equal(4, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 1")))
     End Sub
 
     ''' <summary>
