@@ -135,6 +135,7 @@ Public Class ayuMovimientos
 
     Private Sub dgvAyuda_KeyPress(sender As Object, e As KeyPressEventArgs) Handles dgvAyuda.KeyPress
         Dim row As DataGridViewRow = dgvAyuda.CurrentRow
+        If IsNothing(dgvAyuda.CurrentCell) Then Exit Sub
         Dim colactual As String = dgvAyuda.CurrentCell.OwningColumn.Name
         colum = colactual
         ' Enter accepts the current row. A printable ASCII character (32–126) or backspace (8) is
@@ -144,14 +145,14 @@ Public Class ayuMovimientos
         If num = Chr(Keys.Enter) Then
             Me.Aceptar()
         ElseIf (32 <= AscW(num) AndAlso AscW(num) <= 126) OrElse (8 = AscW(num)) Then
-            Dim foco As New DevComponents.DotNetBar.Controls.TextBoxX
+            Dim foco As DevComponents.DotNetBar.Controls.TextBoxX = Nothing
             'Busca el foco
             Select Case colactual
-                Case "ficha"
+                Case "correlativo"
                     foco = Me.TxtFicha
                 Case "rut_completo"
                     foco = Me.TxtRut
-                Case "nombrecompleto"
+                Case "nomcte"
                     foco = Me.TxtNombress
             End Select
             'Manda el foco al campo encontrado
@@ -229,6 +230,7 @@ Public Class ayuMovimientos
             str &= " ORDER BY addFrigMovAnimalEnc.correlativo DESC "
             Da.SelectCommand.CommandText = str
             Da.Fill(Dt, "Tabla")
+            Con.Close()
             dgvAyuda.DataSource = Dt.Tables(0)
             Me.FormatGrid()
             ' Focus moves to the grid only when there is at least one result. Otherwise it stays
@@ -312,7 +314,7 @@ Public Class ayuMovimientos
 
     Private Sub Editar()
         Try
-            If IsNothing(dgvAyuda.CurrentRow) AndAlso IsNothing(dgvAyuda.CurrentRow.Cells("ficha").Value) Then Exit Sub
+            If IsNothing(dgvAyuda.CurrentRow) OrElse IsNothing(dgvAyuda.CurrentRow.Cells("correlativo").Value) Then Exit Sub
             Dim pos As DataGridViewRow = dgvAyuda.CurrentRow
             Dim fila As Integer = pos.Index
             Dim columnaActual As Integer = dgvAyuda.CurrentCell.ColumnIndex
@@ -353,7 +355,7 @@ Public Class ayuMovimientos
     End Sub
 
     Private Sub Eliminar()
-        If IsNothing(dgvAyuda.CurrentRow) AndAlso IsNothing(dgvAyuda.CurrentRow.Cells("IdCargo").Value) Then
+        If IsNothing(dgvAyuda.CurrentRow) OrElse IsNothing(dgvAyuda.CurrentRow.Cells("correlativo").Value) Then
             Exit Sub
         End If
         Dim respuesta = Pregunta_Msgbox("¿Esta Seguro?", "Confirmación")
@@ -386,6 +388,7 @@ Public Class ayuMovimientos
     End Sub
 
     Private Sub Nuevo()
+        datos = New Dictionary(Of String, String)
         datos("Nuevo") = True
         datos("Edicion") = False
         datos("Descripcion") = ""

@@ -139,6 +139,7 @@ Public Class ayuOrdenFaena
         Dim row As DataGridViewRow
         Dim ValorColumn As String
 
+        If IsNothing(dgvAyuda.CurrentCell) Then Exit Sub
         row = dgvAyuda.CurrentRow
         ValorColumn = dgvAyuda.CurrentCell.OwningColumn.Name
         colum = ValorColumn
@@ -151,7 +152,7 @@ Public Class ayuOrdenFaena
             ' Space through tilde is printable ASCII 32 to 126. Chr(8) is Backspace.
             Case " "c To "~"c, Chr(8)
 
-                Dim txcontrol As New DevComponents.DotNetBar.Controls.TextBoxX
+                Dim txcontrol As DevComponents.DotNetBar.Controls.TextBoxX = Nothing
 
                 Select Case ValorColumn
                     Case "numeroOrden"
@@ -215,7 +216,7 @@ Public Class ayuOrdenFaena
                 StrSQL &= " AND numeroOrden = @numeroOrden "
                 ' The number is passed as a parameter, so the typed text never becomes part of the
                 ' SQL string. An empty box adds no filter and lists every order.
-                DAdapter.SelectCommand.Parameters.AddWithValue("@numeroOrden", TxbNumeroOrden.Text)
+                DAdapter.SelectCommand.Parameters.AddWithValue("@numeroOrden", Ordencodigo)
             End If
 
             ' Highest order number first, so the newest orders head the list.
@@ -223,6 +224,7 @@ Public Class ayuOrdenFaena
 
             DAdapter.SelectCommand.CommandText = StrSQL
             DAdapter.Fill(ds, "Tabla")
+            Conexion.Close()
 
             dgvAyuda.DataSource = ds.Tables(0)
             FormatGrid()

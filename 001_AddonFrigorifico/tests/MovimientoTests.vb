@@ -28,6 +28,11 @@ Public Class MovimientoTests
             Invoke(grilla, {New DataGridViewCellEventArgs(grilla.CurrentCell.ColumnIndex, 0)})
     End Sub
 
+    Private Shared Sub Tecla(ventana As Form, tecla As Char)
+        GetType(DataGridView).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(C(Of DataGridView)(ventana, "dgvAyuda"), {New KeyPressEventArgs(tecla)})
+    End Sub
+
     Private Shared Sub Contextual(ventana As Form, texto As String)
         Dim grilla = C(Of DataGridView)(ventana, "dgvAyuda")
         grilla.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = texto).PerformClick()
@@ -110,7 +115,8 @@ Public Class MovimientoTests
     ''' <summary>
     ''' The list filters by name, destination, RUT and number; a second "Editar" of the movement
     ''' already open brings that window forward instead of opening another; "Eliminar" takes the
-    ''' movement with its lines and condemnations; a double click returns the number and closes.
+    ''' movement with its lines and condemnations (and does nothing in an empty list); Backspace on
+    ''' the number column trims the number filter; a double click returns the number and closes.
     ''' </summary>
     <Fact>
     Public Sub LaListaFiltraEditaUnaVezEliminaYDevuelveElNumero()
@@ -122,7 +128,7 @@ Public Class MovimientoTests
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal) VALUES (7151, 1, 1)")
         BaseDatos.Ejecutar("INSERT INTO addFrigDeco (idcorrelativo, bazo) VALUES (7151, 1)")
         Dim porNombre, porDestino, porRut As List(Of Long)
-        Dim abiertas = 0, cerrada = False
+        Dim abiertas = 0, cerrada = False, ficha = ""
         retornointeger = 0
         Dim pantalla As New Pantalla
         pantalla.Respuestas.Enqueue(DialogResult.Yes)
@@ -156,6 +162,14 @@ Public Class MovimientoTests
                           Dim lista = Pantalla.Ventana(Of ayuMovimientos)()
                           C(Of TextBox)(lista, "TxtFicha").Text = "7150"
                           lista.FILTRAR()
+                          C(Of DataGridView)(lista, "dgvAyuda").CurrentCell = C(Of DataGridView)(lista, "dgvAyuda").Rows(0).Cells("correlativo")
+                          Tecla(lista, Chr(8))
+                          ficha = C(Of TextBox)(lista, "TxtFicha").Text
+                          lista.FILTRAR()
+                          Tecla(lista, "1"c)
+                          Contextual(lista, "Eliminar")
+                          C(Of TextBox)(lista, "TxtFicha").Text = "7150"
+                          lista.FILTRAR()
                           DobleClic(lista, "nomcte")
                       End Sub) _
                 .Paso(Sub()
@@ -168,6 +182,7 @@ Public Class MovimientoTests
         Assert.Equal({7151L}, porDestino)
         Assert.Equal({7150L}, porRut)
         Assert.Equal(1, abiertas)
+        Assert.Equal("715", ficha)
         Assert.Equal({"¿Esta Seguro?", "Registros eliminados Correctamente"}, pantalla.Mensajes)
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalEnc WHERE correlativo = 7151")))
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7151")))
@@ -327,7 +342,7 @@ Public Class MovimientoTests
     ''' <summary>
     ''' From the order list, "Nuevo" makes an order of two of a movement's three free sheep, each with
     ''' its code; "Editar" reopens it and the animal unticked leaves it; "Eliminar" frees its animals
-    ''' and deletes the order. The list shows each change.
+    ''' and deletes the order. The list shows each change, and a key typed in the empty list is ignored.
     ''' </summary>
     <Fact>
     Public Sub UnaOrdenDeFaenaSeCreaSeEditaYSeEliminaDesdeLaLista()
@@ -377,6 +392,7 @@ Public Class MovimientoTests
                           editada = animales()
                           Contextual(Pantalla.Ventana(Of ayuOrdenFaena)(), "Eliminar")
                           enLista.Add(C(Of DataGridView)(Pantalla.Ventana(Of ayuOrdenFaena)(), "dgvAyuda").RowCount)
+                          Tecla(Pantalla.Ventana(Of ayuOrdenFaena)(), "1"c)
                           Pantalla.Ventana(Of FrmMenu)().Close()
                       End Sub)
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
