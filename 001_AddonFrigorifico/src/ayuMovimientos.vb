@@ -205,7 +205,7 @@ Public Class ayuMovimientos
 
             If TxtFicha.Text.Trim <> "" Then
                 str &= " AND addFrigMovAnimalEnc.correlativo=@correlativo"
-                Da.SelectCommand.Parameters.AddWithValue("@correlativo", TxtFicha.Text)
+                Da.SelectCommand.Parameters.AddWithValue("@correlativo", pficha)
             End If
             ' The check uses the untrimmed text but passes the trimmed value. Input of only spaces
             ' becomes LIKE '%%', which drops records without a client because their nomcte is
