@@ -28,6 +28,11 @@ Public Class MovimientoTests
             Invoke(grilla, {New DataGridViewCellEventArgs(grilla.CurrentCell.ColumnIndex, 0)})
     End Sub
 
+    Private Shared Sub Tecla(ventana As Form, tecla As Char)
+        GetType(DataGridView).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(C(Of DataGridView)(ventana, "dgvAyuda"), {New KeyPressEventArgs(tecla)})
+    End Sub
+
     Private Shared Sub Contextual(ventana As Form, texto As String)
         Dim grilla = C(Of DataGridView)(ventana, "dgvAyuda")
         grilla.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = texto).PerformClick()
@@ -110,7 +115,8 @@ Public Class MovimientoTests
     ''' <summary>
     ''' The list filters by name, destination, RUT and number; a second "Editar" of the movement
     ''' already open brings that window forward instead of opening another; "Eliminar" takes the
-    ''' movement with its lines and condemnations; a double click returns the number and closes.
+    ''' movement with its lines and condemnations (and does nothing in an empty list); Backspace on
+    ''' the number column trims the number filter; a double click returns the number and closes.
     ''' </summary>
     <Fact>
     Public Sub LaListaFiltraEditaUnaVezEliminaYDevuelveElNumero()
@@ -122,7 +128,7 @@ Public Class MovimientoTests
         BaseDatos.Ejecutar("INSERT INTO addFrigMovAnimalDetalle (idcorrelativo, linea, tipoanimal) VALUES (7151, 1, 1)")
         BaseDatos.Ejecutar("INSERT INTO addFrigDeco (idcorrelativo, bazo) VALUES (7151, 1)")
         Dim porNombre, porDestino, porRut As List(Of Long)
-        Dim abiertas = 0, cerrada = False
+        Dim abiertas = 0, cerrada = False, ficha = ""
         retornointeger = 0
         Dim pantalla As New Pantalla
         pantalla.Respuestas.Enqueue(DialogResult.Yes)
@@ -156,6 +162,14 @@ Public Class MovimientoTests
                           Dim lista = Pantalla.Ventana(Of ayuMovimientos)()
                           C(Of TextBox)(lista, "TxtFicha").Text = "7150"
                           lista.FILTRAR()
+                          C(Of DataGridView)(lista, "dgvAyuda").CurrentCell = C(Of DataGridView)(lista, "dgvAyuda").Rows(0).Cells("correlativo")
+                          Tecla(lista, Chr(8))
+                          ficha = C(Of TextBox)(lista, "TxtFicha").Text
+                          lista.FILTRAR()
+                          Tecla(lista, "1"c)
+                          Contextual(lista, "Eliminar")
+                          C(Of TextBox)(lista, "TxtFicha").Text = "7150"
+                          lista.FILTRAR()
                           DobleClic(lista, "nomcte")
                       End Sub) _
                 .Paso(Sub()
@@ -168,6 +182,7 @@ Public Class MovimientoTests
         Assert.Equal({7151L}, porDestino)
         Assert.Equal({7150L}, porRut)
         Assert.Equal(1, abiertas)
+        Assert.Equal("715", ficha)
         Assert.Equal({"¿Esta Seguro?", "Registros eliminados Correctamente"}, pantalla.Mensajes)
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalEnc WHERE correlativo = 7151")))
         Assert.Equal(0, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigMovAnimalDetalle WHERE idcorrelativo = 7151")))
@@ -179,7 +194,7 @@ Public Class MovimientoTests
     ''' <summary>
     ''' A farm added in "Predios" is stored after the existing one, and one with no commune under
     ''' commune 0 (NO DEFINIDA); a fair removed with "Eliminar" in
-    ''' "Ferias" leaves the other fair alone in line 1.
+    ''' "Ferias" leaves the other fair alone, still in its line 2.
     ''' </summary>
     <Fact>
     Public Sub UnPredioSeAgregaYUnaFeriaSeElimina()
@@ -211,7 +226,57 @@ Public Class MovimientoTests
         Assert.Equal("FUNDO DOS", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 2 AND codigo = 721 AND comuna = 9101"))
         Assert.Equal("FUNDO TRES", BaseDatos.Valor("SELECT descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = 3 AND codigo = 722 AND comuna = 0"))
         Assert.Equal(1, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 2")))
-        Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 1")))
+        Assert.Equal(802, CInt(BaseDatos.Valor("SELECT codigo FROM addFrigPrediosFerias WHERE tipo = 2 AND linea = 2")))
+    End Sub
+
+    ''' <summary>
+    ''' In "Predios" each farm keeps its line: one edited after the grid sorts by code is no duplicate
+    ''' of itself, a save of a filtered grid (with a new farm with no city) leaves the other farms, and
+    ''' a duplicate code still blocks the save after another row is edited.
+    ''' </summary>
+    <Fact>
+    Public Sub LosPrediosGuardanSuLineaConFiltroYOrden()
+        BaseDatos.Ejecutar("DELETE FROM addFrigPrediosFerias WHERE tipo = 1")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 1, 742, 'FUNDO B', 0, '')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 2, 741, 'FUNDO A', 0, '')")
+        BaseDatos.Ejecutar("INSERT INTO addFrigPrediosFerias (tipo, linea, codigo, descripcion, comuna, ciudad) VALUES (1, 3, 743, 'FUNDO C', 0, '')")
+        Dim pantalla As New Pantalla
+        Dim editar = Sub(fila As Integer, columna As Integer, valor As Object)
+                         Dim grilla = C(Of DataGridView)(Pantalla.Ventana(Of FrmPrediosFerias)(), "dgvAyuda")
+                         grilla.CurrentCell = grilla.Rows(fila).Cells(columna)
+                         grilla.BeginEdit(True)
+                         grilla.EditingControl.Text = valor
+                         grilla.EndEdit()
+                     End Sub
+        pantalla.Paso(Sub() Pantalla.Menu("Predios")) _
+                .Paso(Sub()
+                          editar(0, 1, "FUNDO A2")
+                          C(Of Button)(Pantalla.Ventana(Of FrmPrediosFerias)(), "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of TextBox)(predios, "TxtbusDescripcion").Text = "FUNDO C"
+                          C(Of Button)(predios, "BtnNuevo").PerformClick()
+                          editar(0, 1, "FUNDO C2")
+                          C(Of DataGridView)(predios, "dgvAyuda").Rows.Add(744, "FUNDO D")
+                          C(Of Button)(predios, "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub()
+                          Dim predios = Pantalla.Ventana(Of FrmPrediosFerias)()
+                          C(Of TextBox)(predios, "TxtbusDescripcion").Text = ""
+                          C(Of Button)(predios, "BtnNuevo").PerformClick()
+                          editar(1, 0, "741")
+                          editar(3, 1, "FUNDO D2")
+                          C(Of Button)(predios, "BtnEliminar").PerformClick()
+                      End Sub) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmPrediosFerias)().Close()) _
+                .Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({"Datos Grabados Correctamente", "Datos Grabados Correctamente", "Compruebe Errores", "¿Desea Guardar Cambios?"}, pantalla.Mensajes)
+        Dim guardados = Enumerable.Range(1, 4).Select(Function(l) CStr(BaseDatos.Valor("SELECT CONVERT(varchar, codigo) + ' ' + descripcion FROM addFrigPrediosFerias WHERE tipo = 1 AND linea = @p0", l))).ToArray()
+        Assert.Equal({"742 FUNDO B", "741 FUNDO A2", "743 FUNDO C2", "744 FUNDO D"}, guardados)
+        Assert.Equal(4, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM addFrigPrediosFerias WHERE tipo = 1")))
     End Sub
 
     ''' <summary>
@@ -277,7 +342,7 @@ Public Class MovimientoTests
     ''' <summary>
     ''' From the order list, "Nuevo" makes an order of two of a movement's three free sheep, each with
     ''' its code; "Editar" reopens it and the animal unticked leaves it; "Eliminar" frees its animals
-    ''' and deletes the order. The list shows each change.
+    ''' and deletes the order. The list shows each change, and a key typed in the empty list is ignored.
     ''' </summary>
     <Fact>
     Public Sub UnaOrdenDeFaenaSeCreaSeEditaYSeEliminaDesdeLaLista()
@@ -327,6 +392,7 @@ Public Class MovimientoTests
                           editada = animales()
                           Contextual(Pantalla.Ventana(Of ayuOrdenFaena)(), "Eliminar")
                           enLista.Add(C(Of DataGridView)(Pantalla.Ventana(Of ayuOrdenFaena)(), "dgvAyuda").RowCount)
+                          Tecla(Pantalla.Ventana(Of ayuOrdenFaena)(), "1"c)
                           Pantalla.Ventana(Of FrmMenu)().Close()
                       End Sub)
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
