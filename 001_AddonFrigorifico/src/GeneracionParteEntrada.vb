@@ -73,7 +73,7 @@ Public Class GeneracionParteEntrada
         MdlVariables.codigodoc = 1
         unEncabezado.numinv = MdlVariables.folio
         inserta1 = True
-        MdlVariables.bodori = unEncabezado.codbod
+        MdlVariables.bodori = CmbCodbod.SelectedValue
         MdlVariables.boddes = unEncabezado.boddes
         unEncabezado.tipref1 = 0
         unEncabezado.docref1 = 0
@@ -114,6 +114,7 @@ Public Class GeneracionParteEntrada
             End If
             ' Cell indexes follow the designer column order: 3 is codbus, 5 Cantidad, 6 Precio.
             ' Reordering columns breaks this loop.
+            Dim fallo As Boolean = False
             For Each dgRow As DataGridViewRow In DgvDetalle.Rows
                 undetalle.numinv = unEncabezado.numinv
                 undetalle.fecent = Now.ToShortDateString()
@@ -127,7 +128,8 @@ Public Class GeneracionParteEntrada
                 Try
                     If Not IsDBNull(dgRow.Cells(3).Value) Then
                         ' Only rows with quantity above zero are saved. A non-numeric value
-                        ' throws, the message is shown, and the loop goes on with the next row.
+                        ' throws, the message is shown, the loop goes on with the next row and
+                        ' the document is reported as not saved.
                         Dim canrea As Double = Convert.ToDouble(dgRow.Cells(5).Value)
                         If (canrea > 0) Then
                             undetalle.codbus = dgRow.Cells(3).Value.ToString
@@ -156,15 +158,15 @@ Public Class GeneracionParteEntrada
                             undetalle.salcan = dgRow.Cells(5).Value.ToString.Replace(",", ".")
                             undetalle.docref = 0
                             undetalle.preuni = dgRow.Cells(6).Value.ToString.Replace(",", ".")
-                            undetalle.pretot = dgRow.Cells(6).Value.ToString()
+                            undetalle.pretot = dgRow.Cells(6).Value.ToString.Replace(",", ".")
                             undetalle.numlinorden = 0
                             undetalle.canalt = 0
-                            ' Each saved line overwrites grabacion, so the final message reflects
-                            ' the last line written.
+                            ' A line that fails marks the whole document as not saved, whatever
+                            ' the lines after it do.
                             If undetalle.Grabar_Detalle = True Then
                                 grabacion = True
                             Else
-                                grabacion = False
+                                fallo = True
                             End If
                         End If
 
@@ -172,8 +174,10 @@ Public Class GeneracionParteEntrada
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    fallo = True
                 End Try
             Next
+            If fallo Then grabacion = False
         Else
             grabacion = False
         End If

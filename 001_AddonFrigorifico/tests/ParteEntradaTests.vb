@@ -5,7 +5,8 @@ Public Class ParteEntradaTests
     ''' <summary>
     ''' Movement 90901 of customer 90901001 holds two animals: one of type 91, whose article PE-NOV
     ''' exists, worth 540901,25, and one of type 92, whose article PE-ZZZ does not. The entry part
-    ''' opened from the movement and numbered with the proposed number stores the header, one line per
+    ''' opened from the movement and numbered with the proposed number stores the header (from
+    ''' warehouse 1), one line per
     ''' animal (the unknown article with the "X" placeholders and unit 1), raises the stock of
     ''' warehouse 1 and leaves its number on the movement.
     ''' </summary>
@@ -19,7 +20,7 @@ Public Class ParteEntradaTests
         Assert.Contains("Documento Grabado", pantalla.Mensajes)
         Assert.Equal(CStr(numero), parteMostrada)
         Assert.Equal(CLng(numero), CLng(BaseDatos.Valor("SELECT parteentrada FROM addFrigMovAnimalEnc WHERE correlativo = 90901")))
-        Assert.Equal("1|90901001|INGRESO MOVIMIENTO ANIMAL", BaseDatos.Valor("SELECT CONVERT(varchar, codbod) + '|' + CONVERT(varchar, rutcte) + '|' + glosa FROM invEncabezado WHERE coddoc = 1 AND numinv = @p0", numero))
+        Assert.Equal("1|1|90901001|INGRESO MOVIMIENTO ANIMAL", BaseDatos.Valor("SELECT CONVERT(varchar, codbod) + '|' + CONVERT(varchar, bodori) + '|' + CONVERT(varchar, rutcte) + '|' + glosa FROM invEncabezado WHERE coddoc = 1 AND numinv = @p0", numero))
         Assert.Equal("F1|S1|NOV|NOVILLO PE|2|1,0000|540901,250000", Linea(numero, 1))
         Assert.Equal("X|X|X|X|1|1,0000|300000,000000", Linea(numero, 2))
         Assert.Equal(1D, CDec(BaseDatos.Valor("SELECT stock FROM InvStock WHERE codbod = 1 AND codbus = 'PE-NOV'")))
