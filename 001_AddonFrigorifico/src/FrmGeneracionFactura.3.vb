@@ -122,9 +122,7 @@ Partial Public Class FrmGeneracionFactura
         If IsNumeric(codigocte) Then
             If codigocte > 0 Then
                 ' The customer code was already copied into txtRutcte above. codigocte is cleared
-                ' before Consulta_Cte runs, so the branch check below sees its value after this
-                ' reset.
-                codigocte = 0
+                ' once the branch check below has seen it.
                 Consulta_Cte()
             End If
         End If
@@ -135,6 +133,7 @@ Partial Public Class FrmGeneracionFactura
                 CmbCodSucCliente.SelectedValue = codigosuc
             End If
         End If
+        If IsNumeric(codigocte) AndAlso codigocte > 0 Then codigocte = 0
 
         Dim drv As DataRowView
 
@@ -394,9 +393,9 @@ Partial Public Class FrmGeneracionFactura
 
                     codigosii = Documentos.CodSII
 
-                    ' Unless the document's afecto flag is "T", the VAT rate becomes 0 for this
-                    ' screen.
-                    poriva = IIf(Documentos.afecto = "T", poriva, 0)
+                    ' The VAT rate of the sales parameters, or 0 unless the document's afecto flag
+                    ' is "T".
+                    poriva = IIf(Documentos.afecto = "T", ParametrosVentas.moniva, 0)
 
                     ' Shows lines used against the document's line limit. Example: lineas_det 30
                     ' gives "0 de 30".

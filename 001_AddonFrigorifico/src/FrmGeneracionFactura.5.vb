@@ -11,9 +11,9 @@ Partial Public Class FrmGeneracionFactura
    Inherits Office2007RibbonForm
 
    ''' <summary>
-   ''' Saves the header and then each grid row as a detail line. Returns False on a zero VAT rate or
-   ''' a failed header or line save. Otherwise it ends with no explicit value. Exceptions are logged
-   ''' and not rethrown.
+   ''' Saves the header and then each grid row as a detail line. Returns False on a zero VAT rate,
+   ''' a failed header or line save, or an exception, which is logged and not rethrown; True once
+   ''' saved.
    ''' </summary>
    Private Function GrabarDespachado(Optional ByVal documentoss As String = "")
       Try
@@ -328,10 +328,11 @@ Partial Public Class FrmGeneracionFactura
                unDetalle.fechacosto = DateSerial(1900, 1, 1)
 
                ' The rate is parsed with a comma decimal, and factor is the rate over 100. A rate
-               ' of 19 gives 0.19, so a price of 1000 gives 190.
+               ' of 19 gives 0.19, so a price of 1000 gives a gross price of 1190. The price is
+               ' taken as the grid gave it, with its comma decimal.
                Dim factor As Decimal = unEncabezado.poriva.Replace(".", ",")
                factor = factor / 100
-               unDetalle.preunibruto = unDetalle.preuni * factor
+               unDetalle.preunibruto = preuni * (1 + factor)
                unDetalle.preunibruto = unDetalle.preunibruto.Replace(",", ".")
 
                ' The first failed line stops the loop. The header and the lines already written
@@ -358,10 +359,10 @@ Partial Public Class FrmGeneracionFactura
       Catch ex As SqlClient.SqlException
 
          Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
-
+         Return False
       Catch ex As Exception
          Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
-
+         Return False
       End Try
       If generacionok Then
 
@@ -373,8 +374,9 @@ Partial Public Class FrmGeneracionFactura
          End If
 
       End If
-      ' The form closes after success, after a failed save and after a logged exception alike.
+      ' The form closes only after success; a failed save or a logged exception leaves it open.
       Me.Close()
+      Return True
    End Function
 
 End Class

@@ -61,7 +61,8 @@ Public Class FacturacionTests
     ''' A movement to a customer: a left half (its right one already invoiced), a right half and a
     ''' certified whole animal, at 2000 a kilo, each with the ODEPA levy of 5% of its kilos at 100,
     ''' plus the certification line at 5000. The invoice shows the movement's customer and branch at
-    ''' once; saved as invoice 880001 with the VAT rate of the parameters, and opened after saving.
+    ''' once; after a look at the exempt invoice and back, saved as invoice 880001 with the VAT rate
+    ''' of the parameters and each line's gross price, and opened after saving.
     ''' </summary>
     <Fact>
     Public Sub UnMovimientoSeFacturaConSusMitadesYLaCertificacion()
@@ -72,7 +73,9 @@ Public Class FacturacionTests
         Dim pantalla As New Pantalla
         pantalla.Paso(Sub() AbrirMovimiento(8801)) _
                 .Paso(Sub() Pantalla.Control(Of Button)(Pantalla.Ventana(Of FrmMovimiento)(), "BtnFacturar").PerformClick()) _
-                .Paso(Sub() cliente = {Pantalla.Control(Of TextBox)(Factura, "txtNomcte").Text, Pantalla.Control(Of ComboBox)(Factura, "CmbCodSucCliente").Text})
+                .Paso(Sub() cliente = {Pantalla.Control(Of TextBox)(Factura, "txtNomcte").Text, Pantalla.Control(Of ComboBox)(Factura, "CmbCodSucCliente").Text}) _
+                .Paso(Sub() Pantalla.Control(Of ComboBox)(Factura, "Cmb_TipoDocto").SelectedValue = 2) _
+                .Paso(Sub() Pantalla.Control(Of ComboBox)(Factura, "Cmb_TipoDocto").SelectedValue = 1)
         Grabar(pantalla, "880001", True)
         pantalla.Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
@@ -84,6 +87,7 @@ Public Class FacturacionTests
         Assert.Equal({88010001D, 835000D, 158650D, 19D, 2075D, 995725D, 33D}, {encabezado("rutcte"), encabezado("neto"), encabezado("iva"), encabezado("poriva"), encabezado("totimpadi"), encabezado("total"), encabezado("codsii")})
         Assert.Equal(4, CInt(BaseDatos.Valor("SELECT COUNT(*) FROM venDetalle WHERE numinv = 880001")))
         Assert.Equal(370000D, CDec(BaseDatos.Valor("SELECT pretot FROM venDetalle WHERE numinv = 880001 AND numlin = 3")))
+        Assert.Equal(440300D, CDec(BaseDatos.Valor("SELECT preunibruto FROM venDetalle WHERE numinv = 880001 AND numlin = 3")))
         Assert.Equal("CERT", BaseDatos.Valor("SELECT codbus FROM venDetalle WHERE numinv = 880001 AND numlin = 4"))
         Assert.Equal({880001L, 880001L, 880001L, 33L}, {Linea(8801, 1, "docizquierdo"), Linea(8801, 2, "docderecho"), Linea(8801, 3, "doctotal"), Linea(8801, 3, "tipodoctotal")})
         Assert.Equal(2L, CLng(BaseDatos.Valor("SELECT estado FROM addFrigMovAnimalEnc WHERE correlativo = 8801")))
