@@ -75,7 +75,7 @@ Partial Public Class FrmGeneracionFactura
                 insdet = insdet & " ,@nomart"
                 insdet = insdet & " ,@codbus"
                 insdet = insdet & " ,0" & coduni
-                insdet = insdet & " ,0" & cantidad
+                insdet = insdet & " ,0" & cantidad.Replace(",", ".")
                 insdet = insdet & " ,0" & salcan
                 insdet = insdet & " ,0" & unialt
                 insdet = insdet & " ,0" & canalt
@@ -137,7 +137,7 @@ Partial Public Class FrmGeneracionFactura
                 qupdref = qupdref & "         ,@Cod_bus"
                 qupdref = qupdref & "         ," & Documentos.CodSII
                 qupdref = qupdref & "         ," & folio
-                qupdref = qupdref & "         ," & rw("Cantidad").ToString
+                qupdref = qupdref & "         ," & rw("Cantidad").ToString.Replace(",", ".")
                 qupdref = qupdref & " )"
 
                 Dim Sqlref As New SqlCommand(qupdref, SQLCn)
@@ -252,7 +252,7 @@ Partial Public Class FrmGeneracionFactura
         qupdate = qupdate & ", ''"
         qupdate = qupdate & ", ''"
         qupdate = qupdate & ", ''"
-        qupdate = qupdate & ", 0 " & CmbMotivo.SelectedIndex + 1
+        qupdate = qupdate & ", 0" & CmbMotivo.SelectedIndex + 1
         qupdate = qupdate & ", 0" & CmbCodAna.SelectedValue
         qupdate = qupdate & ", '" & login_id & "'"
         qupdate = qupdate & ", '" & FechaSrv & "'"
@@ -397,9 +397,9 @@ Partial Public Class FrmGeneracionFactura
         tot_ = Format((neto + iva + exento + adi_), "###,###,###,##0")
 
         TxtTotal_tot.Text = CStr(tot_)
-        TxtTotal_exe.Text = CStr(exe_)
+        TxtTotal_exe.Text = CStr(exento)
         TxtTotal_iva.Text = CStr(iva_)
-        TxtTotal_sub.Text = CStr(dsc_)
+        TxtTotal_sub.Text = CStr(subt)
         TxtTotal_net.Text = CStr(sub_)
         TxtTotal_adi.Text = Format(adi_, "###,###,###,##0")
 
