@@ -286,6 +286,7 @@ Partial Public Class FrmGeneracionFactura
             End With
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -333,6 +334,7 @@ Partial Public Class FrmGeneracionFactura
             entro = True
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -427,6 +429,7 @@ Partial Public Class FrmGeneracionFactura
             End With
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             Log(dirdellog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source),
                 Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
@@ -452,6 +455,7 @@ Partial Public Class FrmGeneracionFactura
             End With
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -498,6 +502,7 @@ Partial Public Class FrmGeneracionFactura
             End With
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -522,6 +527,7 @@ Partial Public Class FrmGeneracionFactura
             End With
             coneccion.Close()
         Catch ex As Exception
+            coneccion.Close()
             Log(dirdellog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), _
               Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try

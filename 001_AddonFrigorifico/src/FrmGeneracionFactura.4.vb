@@ -29,7 +29,7 @@ Partial Public Class FrmGeneracionFactura
         End If
     End Sub
 
-    Private Sub TabControl1_TabIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.TabIndexChanged
+    Private Sub TabControl1_TabIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
         Select Case TabControl1.SelectedIndex
             Case 1
@@ -251,7 +251,7 @@ Partial Public Class FrmGeneracionFactura
                         Dim unaporciada As Decimal = 0D
 
                         Dim pra As Decimal = 0
-                        Dim precioodepa As Decimal
+                        Dim precioodepa As Decimal = 0
                         ' The extra tax applies only when the customer's retenedor flag is 0 and
                         ' the line is not invoice type 4. With destino 0 it is tax code 18, a
                         ' percentage read from the tax table. Otherwise it is code 17, a levy of
@@ -427,8 +427,8 @@ Partial Public Class FrmGeneracionFactura
     ''' dtlineas_NP as it was.
     ''' </summary>
     Private Function Crear_Estructura_Detalle(ByVal sql As String) As Boolean
+        Dim Conexion As SqlClient.SqlConnection = Nothing
         Try
-            Dim Conexion As SqlClient.SqlConnection
             Dim Dataset As DataSet = Nothing
             Dim Adaptador As SqlClient.SqlDataAdapter
 
@@ -446,6 +446,7 @@ Partial Public Class FrmGeneracionFactura
 
             dtlineas_NP = Dataset.Tables(0)
         Catch ex As Exception
+            If Conexion IsNot Nothing Then Conexion.Close()
             Return False
         End Try
         Return True

@@ -56,6 +56,7 @@ Public Class GeneracionParteEntrada
             End With
             cn.Close()
         Catch ex As Exception
+            cn.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
