@@ -327,10 +327,10 @@ Partial Public Class FrmGeneracionFactura
                unDetalle.saldoGral = 0
                unDetalle.fechacosto = DateSerial(1900, 1, 1)
 
-               ' The rate is parsed with a comma decimal, and factor is the rate over 100. A rate
+               ' factor is the screen's VAT rate over 100 (0 on an exempt document). A rate
                ' of 19 gives 0.19, so a price of 1000 gives a gross price of 1190. The price is
                ' taken as the grid gave it, with its comma decimal.
-               Dim factor As Decimal = unEncabezado.poriva.Replace(".", ",")
+               Dim factor As Decimal = poriva
                factor = factor / 100
                unDetalle.preunibruto = preuni * (1 + factor)
                unDetalle.preunibruto = unDetalle.preunibruto.Replace(",", ".")

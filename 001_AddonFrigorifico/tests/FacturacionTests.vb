@@ -94,6 +94,25 @@ Public Class FacturacionTests
     End Sub
 
     ''' <summary>
+    ''' A whole animal invoiced on the exempt invoice: no VAT, and its gross unit price is its price.
+    ''' </summary>
+    <Fact>
+    Public Sub UnaFacturaExentaNoLlevaIva()
+        Movimiento(8805, 88010005, 2, {100, 100, 0, 0, ""})
+        BaseDatos.Ejecutar("DELETE FROM venDetalle WHERE numinv = 880005")
+        BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 880005")
+        Dim pantalla As New Pantalla
+        pantalla.Paso(Sub() AbrirMovimiento(8805)) _
+                .Paso(Sub() Pantalla.Control(Of Button)(Pantalla.Ventana(Of FrmMovimiento)(), "BtnFacturar").PerformClick()) _
+                .Paso(Sub() Pantalla.Control(Of ComboBox)(Factura, "Cmb_TipoDocto").SelectedValue = 2)
+        Grabar(pantalla, "880005")
+        pantalla.Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
+        pantalla.Ejecutar(AddressOf MdlVariables.Main)
+
+        Assert.Equal({0D, 400000D}, {CDec(BaseDatos.Valor("SELECT iva FROM venEncabezado WHERE coddoc = 2 AND numinv = 880005")), CDec(BaseDatos.Valor("SELECT preunibruto FROM venDetalle WHERE coddoc = 2 AND numinv = 880005"))})
+    End Sub
+
+    ''' <summary>
     ''' With the VAT parameter at 0 the invoice is refused before asking its number; with it back,
     ''' a cancelled number dialog saves nothing either, nor does a number already in use; the
     ''' invoice stays open.
