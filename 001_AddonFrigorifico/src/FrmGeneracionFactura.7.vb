@@ -33,10 +33,10 @@ Partial Public Class FrmGeneracionFactura
                 " LEFT JOIN addFrigTipoAnimal T ON T.tipoanimal = D.tipoanimal" &
                 " WHERE D.idcorrelativo = @p0 AND" & LineaPendiente & " ORDER BY D.linea", correlativo)
             For Each dr As DataRow In lineas.Rows
-                Dim izquierdo As Double = Val(dr("kgsizquierdo") & ""), derecho As Double = Val(dr("kgsderecho") & "")
+                Dim izquierdo As Double = Val(Convert.ToString(dr("kgsizquierdo"), Globalization.CultureInfo.InvariantCulture)), derecho As Double = Val(Convert.ToString(dr("kgsderecho"), Globalization.CultureInfo.InvariantCulture))
                 Dim tipofactura As Integer, kilos As Double
                 If Val(dr("docizquierdo") & "") = 0 AndAlso Val(dr("docderecho") & "") = 0 AndAlso Val(dr("kgstotal") & "") > 0 Then
-                    tipofactura = 3 : kilos = Val(dr("kgstotal") & "")
+                    tipofactura = 3 : kilos = Val(Convert.ToString(dr("kgstotal"), Globalization.CultureInfo.InvariantCulture))
                 ElseIf Val(dr("docizquierdo") & "") = 0 AndAlso izquierdo > 0 Then
                     tipofactura = 1 : kilos = izquierdo
                 Else

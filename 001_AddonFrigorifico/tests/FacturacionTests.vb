@@ -94,11 +94,13 @@ Public Class FacturacionTests
     End Sub
 
     ''' <summary>
-    ''' A whole animal invoiced on the exempt invoice: no VAT, and its gross unit price is its price.
+    ''' A whole animal of 200,25 kilos at 2001 invoiced on the exempt invoice: no VAT, and its gross
+    ''' unit price is its price, 400700,25.
     ''' </summary>
     <Fact>
     Public Sub UnaFacturaExentaNoLlevaIva()
-        Movimiento(8805, 88010005, 2, {100, 100, 0, 0, ""})
+        Movimiento(8805, 88010005, 2, {100.25, 100, 0, 0, ""})
+        BaseDatos.Ejecutar("UPDATE VenListaDetalleRango SET valor1 = 2001 WHERE codlis = 88 AND codbus = 'BOV'")
         BaseDatos.Ejecutar("DELETE FROM venDetalle WHERE numinv = 880005")
         BaseDatos.Ejecutar("DELETE FROM venEncabezado WHERE numinv = 880005")
         Dim pantalla As New Pantalla
@@ -109,7 +111,7 @@ Public Class FacturacionTests
         pantalla.Paso(Sub() Pantalla.Ventana(Of FrmMenu)().Close())
         pantalla.Ejecutar(AddressOf MdlVariables.Main)
 
-        Assert.Equal({0D, 400000D}, {CDec(BaseDatos.Valor("SELECT iva FROM venEncabezado WHERE coddoc = 2 AND numinv = 880005")), CDec(BaseDatos.Valor("SELECT preunibruto FROM venDetalle WHERE coddoc = 2 AND numinv = 880005"))})
+        Assert.Equal({0D, 400700.25D}, {CDec(BaseDatos.Valor("SELECT iva FROM venEncabezado WHERE coddoc = 2 AND numinv = 880005")), CDec(BaseDatos.Valor("SELECT preunibruto FROM venDetalle WHERE coddoc = 2 AND numinv = 880005"))})
     End Sub
 
     ''' <summary>
