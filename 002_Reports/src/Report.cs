@@ -411,7 +411,7 @@ namespace Reports
         {
             // The aggregate's raw value is converted to Int64 before formatting, so Text35's
             // TextFormat always receives a whole number.
-            return Text35.TextFormat.Format(this.CheckExcelValue((object)sender, (System.Int64)(System.Int64)Stimulsoft.Report.StiReport.ChangeType(this.Text35_Count.GetValue(), typeof(System.Int64), true)));
+            return Text35.TextFormat.Format(this.CheckExcelValue(sender, (System.Int64)Stimulsoft.Report.StiReport.ChangeType(this.Text35_Count.GetValue(), typeof(System.Int64), true)));
         }
 
         public void Text37__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e)
@@ -425,7 +425,7 @@ namespace Reports
         {
             // The kilogram sum is converted to Decimal, matching the StiSumDecimalFunctionService
             // that collects it, so fractional kilograms survive into the format.
-            return Text37.TextFormat.Format(this.CheckExcelValue((object)sender, (System.Decimal)(System.Decimal)Stimulsoft.Report.StiReport.ChangeType(this.Text37_Sum.GetValue(), typeof(System.Decimal), true)));
+            return Text37.TextFormat.Format(this.CheckExcelValue(sender, (System.Decimal)Stimulsoft.Report.StiReport.ChangeType(this.Text37_Sum.GetValue(), typeof(System.Decimal), true)));
         }
 
         public void Text38__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e)
@@ -442,7 +442,7 @@ namespace Reports
 
         public string Text39_GetValue_End(Stimulsoft.Report.Components.StiComponent sender)
         {
-            return Text39.TextFormat.Format(this.CheckExcelValue((object)sender, (System.Int64)(System.Int64)Stimulsoft.Report.StiReport.ChangeType(this.Text39_Count.GetValue(), typeof(System.Int64), true)));
+            return Text39.TextFormat.Format(this.CheckExcelValue(sender, (System.Int64)Stimulsoft.Report.StiReport.ChangeType(this.Text39_Count.GetValue(), typeof(System.Int64), true)));
         }
 
         public void Text40__GetValue(object sender, Stimulsoft.Report.Events.StiGetValueEventArgs e)
@@ -455,7 +455,7 @@ namespace Reports
 
         public string Text40_GetValue_End(Stimulsoft.Report.Components.StiComponent sender)
         {
-            return Text40.TextFormat.Format(this.CheckExcelValue((object)sender, (System.Decimal)(System.Decimal)Stimulsoft.Report.StiReport.ChangeType(this.Text40_Sum.GetValue(), typeof(System.Decimal), true)));
+            return Text40.TextFormat.Format(this.CheckExcelValue(sender, (System.Decimal)Stimulsoft.Report.StiReport.ChangeType(this.Text40_Sum.GetValue(), typeof(System.Decimal), true)));
         }
 
         /// <summary>
@@ -466,9 +466,9 @@ namespace Reports
         public void GroupHeaderBand1__BeginRender(object sender, System.EventArgs e)
         {
             this.Text35_Count.Init();
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text35).TextValue = "";
+            this.Text35.TextValue = "";
             this.Text37_Sum.Init();
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text37).TextValue = "";
+            this.Text37.TextValue = "";
         }
 
         /// <summary>
@@ -478,9 +478,9 @@ namespace Reports
         public void DataBand1__BeginRender(object sender, System.EventArgs e)
         {
             this.Text39_Count.Init();
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text39).TextValue = "";
+            this.Text39.TextValue = "";
             this.Text40_Sum.Init();
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text40).TextValue = "";
+            this.Text40.TextValue = "";
         }
 
         /// <summary>
@@ -490,8 +490,8 @@ namespace Reports
         /// </summary>
         public void GroupHeaderBand1__EndRender(object sender, System.EventArgs e)
         {
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text35).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text35_GetValue_End));
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text37).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text37_GetValue_End));
+            this.Text35.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text35_GetValue_End));
+            this.Text37.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text37_GetValue_End));
         }
 
         /// <summary>
@@ -500,8 +500,8 @@ namespace Reports
         /// </summary>
         public void DataBand1__EndRender(object sender, System.EventArgs e)
         {
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text39).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text39_GetValue_End));
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text40).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text40_GetValue_End));
+            this.Text39.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text39_GetValue_End));
+            this.Text40.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text40_GetValue_End));
         }
 
         /// <summary>
@@ -532,8 +532,8 @@ namespace Reports
         /// </summary>
         public void ReportWordsToEnd__EndRender(object sender, System.EventArgs e)
         {
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text26).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text26_GetValue_End));
-            ((Stimulsoft.Report.Components.StiSimpleText)this.Text34).SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text34_GetValue_End));
+            this.Text26.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text26_GetValue_End));
+            this.Text34.SetText(new Stimulsoft.Report.Components.StiGetValue(this.Text34_GetValue_End));
         }
         #endregion Methods
 
