@@ -9,8 +9,9 @@ namespace Reports
     {
         /// <summary>
         /// Creates the page, the bands, the header and detail texts, the lot-range aggregates and
-        /// the data sources that InitializeComponent2 lays out, binds their handlers, and then
-        /// calls InitializeComponent2 for the by-product section and the dictionary.
+        /// the data sources that InitializeByProductsAndDictionary lays out, binds their handlers,
+        /// and then calls InitializeByProductsAndDictionary for the by-product section and the
+        /// dictionary.
         /// </summary>
         private void InitializeComponent()
         {
@@ -88,7 +89,7 @@ namespace Reports
             this.addFrigMovAnimalDetalle = new addFrigMovAnimalDetalleDataSource();
             this.FechasFaena = new FechasFaenaDataSource();
             this.addFrigMovAnimalDetalleTotal = new addFrigMovAnimalDetalleTotalDataSource();
-            this.InitializeComponent2();
+            this.InitializeByProductsAndDictionary();
         }
 
         private static StiText NuevoTexto(string nombre, StiGetValueEventHandler valor, StiFormatService formato = null)

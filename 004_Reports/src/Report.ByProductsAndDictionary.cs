@@ -18,7 +18,7 @@ namespace Reports
 		/// data sources into the page and the report dictionary. The property assignments further
 		/// down expect every field created here to exist, so this runs before them.
 		/// </summary>
-		public void InitializeComponent2()
+		public void InitializeByProductsAndDictionary()
 		{
             // The header and data cells are created in matching pairs with the same suffix. A
             // column added to one band needs its twin in the other, or the heading and the counts
