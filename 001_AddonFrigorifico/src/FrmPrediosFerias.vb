@@ -253,11 +253,11 @@ Public Class FrmPrediosFerias
             sqlConn.Open()
             Dim ssql As String = ""
 
-            Dim qwe As SqlClient.SqlCommand = sqlConn.CreateCommand
-            qwe.Connection = sqlConn
-            qwe.CommandText = "SELECT ISNULL(MAX(linea), 0) FROM addFrigPrediosFerias WHERE tipo=@tipo"
-            qwe.Parameters.AddWithValue("@tipo", tipo)
-            Dim linea As Long = qwe.ExecuteScalar
+            Dim cmd As SqlClient.SqlCommand = sqlConn.CreateCommand
+            cmd.Connection = sqlConn
+            cmd.CommandText = "SELECT ISNULL(MAX(linea), 0) FROM addFrigPrediosFerias WHERE tipo=@tipo"
+            cmd.Parameters.AddWithValue("@tipo", tipo)
+            Dim linea As Long = cmd.ExecuteScalar
             For Each row As DataGridViewRow In Me.dgvAyuda.Rows
 
                 ' This skips the blank row the grid keeps for new entries.
@@ -286,22 +286,22 @@ Public Class FrmPrediosFerias
                 ssql += " WHERE tipo=@tipo AND linea=@linea"
                 ssql += "  END"
 
-                qwe.CommandText = ssql
-                qwe.Parameters.Clear()
+                cmd.CommandText = ssql
+                cmd.Parameters.Clear()
 
-                qwe.Parameters.AddWithValue("@tipo", tipo)
-                qwe.Parameters.AddWithValue("@linea", row.Tag)
-                qwe.Parameters.AddWithValue("@codigo", If(row.Cells(0).Value, DBNull.Value))
-                qwe.Parameters.AddWithValue("@descripcion", If(row.Cells(1).Value, DBNull.Value))
+                cmd.Parameters.AddWithValue("@tipo", tipo)
+                cmd.Parameters.AddWithValue("@linea", row.Tag)
+                cmd.Parameters.AddWithValue("@codigo", If(row.Cells(0).Value, DBNull.Value))
+                cmd.Parameters.AddWithValue("@descripcion", If(row.Cells(1).Value, DBNull.Value))
                 ' An empty cell gives 0, which is the "(NO DEFINIDA)" commune.
-                qwe.Parameters.AddWithValue("@comuna", CInt(Val(row.Cells(Me.ColumnComuna.Index).Value & "")))
-                qwe.Parameters.AddWithValue("@ciudad", If(row.Cells(Me.ColumnCiudad.Index).Value, DBNull.Value))
+                cmd.Parameters.AddWithValue("@comuna", CInt(Val(row.Cells(Me.ColumnComuna.Index).Value & "")))
+                cmd.Parameters.AddWithValue("@ciudad", If(row.Cells(Me.ColumnCiudad.Index).Value, DBNull.Value))
                 ' On insert the same login fills both loging and logmod.
-                qwe.Parameters.AddWithValue("@login", login_id)
-                qwe.CommandText = ssql
+                cmd.Parameters.AddWithValue("@login", login_id)
+                cmd.CommandText = ssql
                 ' Each row runs as its own statement with no transaction. An error part way leaves
                 ' the earlier lines written and skips the trailing delete.
-                qwe.ExecuteScalar()
+                cmd.ExecuteScalar()
             Next
             ' This runs after the upserts and removes the lines of the rows removed from the grid.
             If tipo = 1 Then
@@ -310,9 +310,9 @@ Public Class FrmPrediosFerias
             Else
                 ssql = "   DELETE addFrigPrediosFerias WHERE tipo=2 AND linea IN (" & borradas & ")"
             End If
-            qwe.Parameters.Clear()
-            qwe.CommandText = ssql
-            qwe.ExecuteNonQuery()
+            cmd.Parameters.Clear()
+            cmd.CommandText = ssql
+            cmd.ExecuteNonQuery()
             sqlConn.Close()
             borradas = "0"
             Info_Msgbox("Datos Grabados Correctamente", "Información")

@@ -59,7 +59,7 @@ Public Class FrmRevalorizaEntradas
                 ' A cost of exactly 1 is kept as is; otherwise the cost is spread over the
                 ' released quantity, e.g. 2.5 × 100 / 50 = 5. A released quantity of zero cannot
                 ' be spread, so that entry line keeps its price.
-                Dim metro_cuadrado As Double = IIf(costo = 1, 1, (costo * can_salida) / can_liberada)
+                Dim precio_unitario As Double = IIf(costo = 1, 1, (costo * can_salida) / can_liberada)
 
 
                 If ds.Tables(0).Rows(i).Item("nota_venta") = 8034 Then
@@ -70,7 +70,7 @@ Public Class FrmRevalorizaEntradas
                 Calculo.numlin = ds.Tables(0).Rows(i).Item("numlin")  'Numerador del Detalle de Entrada
                 ' ToString follows the current culture, so the comma is swapped to keep a period
                 ' as decimal separator.
-                Calculo.preuni = metro_cuadrado.ToString.Replace(",", ".")  'Nuevo Precio Unitario
+                Calculo.preuni = precio_unitario.ToString.Replace(",", ".")  'Nuevo Precio Unitario
                 If (costo = 1 OrElse can_liberada <> 0) AndAlso Not Calculo.ActualizaEntrada Then
                     fallas += 1
                 End If

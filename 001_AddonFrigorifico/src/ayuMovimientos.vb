@@ -141,10 +141,10 @@ Public Class ayuMovimientos
         ' Enter accepts the current row. A printable ASCII character (32–126) or backspace (8) is
         ' instead forwarded to the filter box that matches the current column, so the user can
         ' type a filter directly from the grid.
-        Dim num As Char = e.KeyChar
-        If num = Chr(Keys.Enter) Then
+        Dim tecla As Char = e.KeyChar
+        If tecla = Chr(Keys.Enter) Then
             Me.Aceptar()
-        ElseIf (32 <= AscW(num) AndAlso AscW(num) <= 126) OrElse (8 = AscW(num)) Then
+        ElseIf (32 <= AscW(tecla) AndAlso AscW(tecla) <= 126) OrElse (Keys.Back = AscW(tecla)) Then
             Dim foco As DevComponents.DotNetBar.Controls.TextBoxX = Nothing
             'Busca el foco
             Select Case colactual
@@ -162,10 +162,9 @@ Public Class ayuMovimientos
                 ' Backspace trims the last character itself, while other keys are replayed with
                 ' SendKeys after Focus so they land in the filter box. Handled stops the grid from
                 ' also acting on the key.
-                If 8 = AscW(e.KeyChar) Then
+                If Keys.Back = AscW(e.KeyChar) Then
                     If Len(foco.Text) > 0 Then
-                        Dim longitud As String = Mid(foco.Text, 1, Len(foco.Text) - 1)
-                        foco.Text = longitud
+                        foco.Text = Mid(foco.Text, 1, Len(foco.Text) - 1)
                     End If
                 Else
                     SendKeys.Send(CStr(e.KeyChar))
@@ -261,7 +260,7 @@ Public Class ayuMovimientos
         dgvAyuda.Focus()
     End Sub
 
-    Private Sub busCodbus_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtFicha.KeyPress
+    Private Sub TxtFicha_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtFicha.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Then
             Me.FILTRAR()
             e.Handled = True
@@ -273,7 +272,7 @@ Public Class ayuMovimientos
         End If
     End Sub
 
-    Private Sub busNomart_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtNombress.KeyPress
+    Private Sub TxtNombress_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtNombress.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Then
             Me.FILTRAR()
             If dgvAyuda.RowCount > 0 Then
@@ -288,13 +287,13 @@ Public Class ayuMovimientos
     ''' Entering a filter box highlights the first row in the matching column, so the user sees
     ''' which column that box filters.
     ''' </summary>
-    Private Sub busCodbus_Enter(sender As Object, e As EventArgs) Handles TxtFicha.Enter
+    Private Sub TxtFicha_Enter(sender As Object, e As EventArgs) Handles TxtFicha.Enter
         If dgvAyuda.RowCount < 1 Then Exit Sub
         dgvAyuda.CurrentCell = dgvAyuda.Rows(0).Cells("correlativo")
         dgvAyuda.Rows(0).Selected = True
     End Sub
 
-    Private Sub busNomart_Enter(sender As Object, e As EventArgs) Handles TxtNombress.Enter
+    Private Sub TxtNombress_Enter(sender As Object, e As EventArgs) Handles TxtNombress.Enter
         If dgvAyuda.RowCount < 1 Then Exit Sub
         dgvAyuda.CurrentCell = dgvAyuda.Rows(0).Cells("nomcte")
         dgvAyuda.Rows(0).Selected = True
@@ -403,7 +402,7 @@ Public Class ayuMovimientos
         Me.Nuevo()
     End Sub
 
-    Private Sub TxtCodPrevired_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtRut.KeyPress
+    Private Sub TxtRut_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtRut.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Then
             Me.FILTRAR()
             If dgvAyuda.RowCount > 0 Then
@@ -426,7 +425,7 @@ Public Class ayuMovimientos
         End If
     End Sub
 
-    Private Sub TxtCodPrevired_Enter(sender As Object, e As EventArgs) Handles TxtRut.Enter
+    Private Sub TxtRut_Enter(sender As Object, e As EventArgs) Handles TxtRut.Enter
         If dgvAyuda.RowCount < 1 Then Exit Sub
         dgvAyuda.CurrentCell = dgvAyuda.Rows(0).Cells("rut_completo")
         dgvAyuda.Rows(0).Selected = True
@@ -435,17 +434,17 @@ Public Class ayuMovimientos
     ''' <summary>
     ''' The F3 button of each filter box clears only that filter and reloads the grid.
     ''' </summary>
-    Private Sub TxtbusId_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtFicha.ButtonCustomClick
+    Private Sub TxtFicha_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtFicha.ButtonCustomClick
         TxtFicha.Clear()
         Me.FILTRAR()
     End Sub
 
-    Private Sub TxtCodPrevired_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtRut.ButtonCustomClick
+    Private Sub TxtRut_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtRut.ButtonCustomClick
         TxtRut.Clear()
         Me.FILTRAR()
     End Sub
 
-    Private Sub TxtbusDescripcion_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtNombress.ButtonCustomClick
+    Private Sub TxtNombress_ButtonCustomClick(sender As Object, e As EventArgs) Handles TxtNombress.ButtonCustomClick
         TxtNombress.Clear()
         Me.FILTRAR()
     End Sub

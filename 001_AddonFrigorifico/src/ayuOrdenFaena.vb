@@ -137,24 +137,24 @@ Public Class ayuOrdenFaena
     Private Sub dgvAyuda_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dgvAyuda.KeyPress
 
         Dim row As DataGridViewRow
-        Dim ValorColumn As String
+        Dim colactual As String
 
         If IsNothing(dgvAyuda.CurrentCell) Then Exit Sub
         row = dgvAyuda.CurrentRow
-        ValorColumn = dgvAyuda.CurrentCell.OwningColumn.Name
-        colum = ValorColumn
+        colactual = dgvAyuda.CurrentCell.OwningColumn.Name
+        colum = colactual
 
         Select Case e.KeyChar
-            Case Chr(13)
+            Case Chr(Keys.Enter)
                 retornointeger = dgvAyuda.CurrentRow.Cells("numeroOrden").Value
 
                 Me.Close()
-            ' Space through tilde is printable ASCII 32 to 126. Chr(8) is Backspace.
-            Case " "c To "~"c, Chr(8)
+            ' Space through tilde is printable ASCII 32 to 126.
+            Case " "c To "~"c, Chr(Keys.Back)
 
                 Dim txcontrol As DevComponents.DotNetBar.Controls.TextBoxX = Nothing
 
-                Select Case ValorColumn
+                Select Case colactual
                     Case "numeroOrden"
                         txcontrol = TxbNumeroOrden
                 End Select
@@ -163,10 +163,9 @@ Public Class ayuOrdenFaena
                     txcontrol.Tag = 1
                     txcontrol.Focus()
                     ' Backspace drops the last character itself, so "123" becomes "12".
-                    If 8 = AscW(e.KeyChar) Then
+                    If Keys.Back = AscW(e.KeyChar) Then
                         If Len(txcontrol.Text) > 0 Then
-                            Dim txt As String = Mid(txcontrol.Text, 1, Len(txcontrol.Text) - 1)
-                            txcontrol.Text = txt
+                            txcontrol.Text = Mid(txcontrol.Text, 1, Len(txcontrol.Text) - 1)
                         End If
                     Else
                         ' SendKeys types into whichever control has focus, so the Focus call above
@@ -230,8 +229,7 @@ Public Class ayuOrdenFaena
             FormatGrid()
             '------si hay un resultado, lo selecciona-------------------
             If Not dgvAyuda.RowCount < 1 Then
-                Dim Estado As Boolean = True
-                If Estado = TxbNumeroOrden.Focused Then
+                If TxbNumeroOrden.Focused Then
                     dgvAyuda.CurrentCell = dgvAyuda.Rows(0).Cells(0)
                     dgvAyuda.Rows(0).Selected = True
                 End If
@@ -374,7 +372,7 @@ Public Class ayuOrdenFaena
         Eliminar()
     End Sub
 
-    Private Sub TxtbusId_ButtonCustomClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxbNumeroOrden.ButtonCustomClick
+    Private Sub TxbNumeroOrden_ButtonCustomClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxbNumeroOrden.ButtonCustomClick
 
         ' The custom button (Ctrl+D) clears the filter and reloads the full list.
         TxbNumeroOrden.Clear()
@@ -383,7 +381,7 @@ Public Class ayuOrdenFaena
 
     Private Sub TxbNumeroOrden_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxbNumeroOrden.KeyPress
         ' Enter applies the number typed as the filter.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             FILTRAR()
             e.Handled = True
         End If
