@@ -6,7 +6,7 @@ Imports System.Data
 Partial Public Class FrmGeneracionFactura
     Inherits Office2007RibbonForm
 
-    Private Sub FrmConsolidacionGuias_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmGeneracionFactura_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Referencia externa para formareferencia
         datos = Tag
         ' VB reads the second "=" as a comparison, so masivo is True only when the first element
@@ -204,26 +204,26 @@ Partial Public Class FrmGeneracionFactura
                 TxtComent3.Text = negocio
 
                 'Decomisos
-                Dim TxtDecomiso As String
-                Dim TxtBandera As Boolean = False
-                TxtDecomiso = "DECOMISOS "
+                Dim tmpDecomiso As String
+                Dim bandera As Boolean = False
+                tmpDecomiso = "DECOMISOS "
                 For Each filadec As DataGridViewRow In CType(Owner, FrmMovimiento).DgvDeco.Rows
                     For Each [cdec] As DataGridViewCell In filadec.Cells
                         ' Every cell of every DgvDeco row is checked, so one row with several
                         ' positive columns adds several entries, each labelled by its column
                         ' header.
                         If [cdec].Value > 0 Then
-                            TxtDecomiso += [cdec].OwningColumn.HeaderText & ": " & [cdec].Value
-                            TxtDecomiso += ","
-                            TxtBandera = True
+                            tmpDecomiso += [cdec].OwningColumn.HeaderText & ": " & [cdec].Value
+                            tmpDecomiso += ","
+                            bandera = True
                         End If
                     Next
                 Next
 
                 ' The flag keeps the bare "DECOMISOS " prefix out of the note when no cell was
                 ' positive.
-                If TxtBandera = True Then
-                    TxtComent4.Text = TxtDecomiso.TrimEnd(",")
+                If bandera = True Then
+                    TxtComent4.Text = tmpDecomiso.TrimEnd(",")
                 Else
                     TxtComent4.Text = ""
                 End If
@@ -431,7 +431,7 @@ Partial Public Class FrmGeneracionFactura
         Catch ex As Exception
             coneccion.Close()
             Log(dirdellog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source),
-                Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+                Name & " " & ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
 
     End Sub
@@ -480,7 +480,7 @@ Partial Public Class FrmGeneracionFactura
             End Using
         Catch ex As Exception
             Log(dirdellog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source),
-                Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+                Name & " " & ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
     End Sub
 
@@ -529,7 +529,7 @@ Partial Public Class FrmGeneracionFactura
         Catch ex As Exception
             coneccion.Close()
             Log(dirdellog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), _
-              Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+              Name & " " & ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
     End Sub
 

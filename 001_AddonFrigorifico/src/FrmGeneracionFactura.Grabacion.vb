@@ -80,7 +80,7 @@ Partial Public Class FrmGeneracionFactura
          unEncabezado.codmon = CmbCodmon.SelectedValue
          ' Dots are removed as thousands separators and a comma becomes the decimal point, so
          ' "1.234,56" is stored as "1234.56".
-         unEncabezado.monpar = txtMonpar.Text.ToString.Replace(".", "").Replace(",", ".")
+         unEncabezado.monpar = txtMonpar.Text.Replace(".", "").Replace(",", ".")
          unEncabezado.codpag = CInt(CmbCodPag.SelectedValue)
          unEncabezado.plapag = TxtPlapago.Text
          unEncabezado.pattra = TxtPattra.Text
@@ -202,9 +202,9 @@ Partial Public Class FrmGeneracionFactura
             unDetalle.salcan = "0"
             unDetalle.costo = "0"
             unDetalle.Operatoria = Operatoria
-            Dim z As Integer = 0
+            Dim numlinea As Integer = 0
             For Each registro As DataGridViewRow In DgvDetalle.Rows
-               z = z + 1
+               numlinea = numlinea + 1
                codbus = registro.Cells(Me.Columncodbus.Index).Value
                cantidad = registro.Cells(Me.OrigenColumnCantidad.Index).Value
                preuni = registro.Cells(Me.IngresoColumnPrecio.Index).Value
@@ -234,7 +234,7 @@ Partial Public Class FrmGeneracionFactura
 
                End If
 
-               unDetalle.numlin = z
+               unDetalle.numlin = numlinea
                ' A comma decimal is stored with a dot, so "12,5" becomes "12.5".
                unDetalle.cantidad = cantidad.Replace(",", ".")
                unDetalle.canalt = (registro.Cells(Me.kgs.Index).Value).ToString.Replace(",", ".")
@@ -358,15 +358,15 @@ Partial Public Class FrmGeneracionFactura
          generacionok = True
       Catch ex As SqlClient.SqlException
 
-         Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+         Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
          Return False
       Catch ex As Exception
-         Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+         Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
          Return False
       End Try
       If generacionok Then
 
-         Mensaje_Balloom(FrmMenu, Cmb_TipoDocto.Text.ToString & " - N°" & folio, "Generado Correctamente", 3, 1)
+         Mensaje_Balloom(FrmMenu, Cmb_TipoDocto.Text & " - N°" & folio, "Generado Correctamente", 3, ToolTipIcon.Info)
 
          ' The new document opens only when the user ticked the box in the number dialog.
          If FrmNumeroDoctoDespacho2.CheckBoxX1.Checked Then

@@ -118,7 +118,7 @@ Partial Public Class FrmGeneracionFactura
                 .ValueMember = "codbod"
             End With
         Catch ex As Exception
-            Log(DirDelLog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+            Log(DirDelLog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), Name & " " & ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
     End Sub
 
@@ -142,7 +142,7 @@ Partial Public Class FrmGeneracionFactura
             CmbCiudes.DisplayMember = "ciudes"
             CmbCiudes.ValueMember = "ciudes"
         Catch ex As Exception
-            Log(DirDelLog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), Name & " " & ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+            Log(DirDelLog, String.Format("ERROR – ‘{0}’", "al cargar combo" & ex.Source), Name & " " & ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         End Try
     End Sub
 
@@ -209,7 +209,7 @@ Partial Public Class FrmGeneracionFactura
     End Sub
 
     Private Sub Cmb_TipoDocto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cmb_TipoDocto.KeyPress, dtpFecdoc.KeyPress, txtRutcte.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

@@ -36,26 +36,26 @@ Partial Public Class FrmGeneracionFactura
             Dim numlinea As Integer = 0
 
             'insercion de las lineas en detalles
-            For Each miden As DataRow In dtlineas_NP.Rows
+            For Each fila As DataRow In dtlineas_NP.Rows
                 numlinea += 1
 
-                codfam = miden("codfam").ToString
-                codsub = miden("codsub").ToString
-                codart = miden("codart").ToString
-                nomart = miden("nomart").ToString
-                codbus = miden("cod_articulo").ToString
-                coduni = miden("coduni").ToString
-                cantidad = miden("Cant_a_Des").ToString
-                porcedescuento = miden("porcdescuento").ToString
-                descuento = miden("descuento").ToString
+                codfam = fila("codfam").ToString
+                codsub = fila("codsub").ToString
+                codart = fila("codart").ToString
+                nomart = fila("nomart").ToString
+                codbus = fila("cod_articulo").ToString
+                coduni = fila("coduni").ToString
+                cantidad = fila("Cant_a_Des").ToString
+                porcedescuento = fila("porcdescuento").ToString
+                descuento = fila("descuento").ToString
 
                 salcan = ""
                 unialt = ""
                 canalt = ""
-                preuni = miden("precio")
+                preuni = fila("precio")
 
                 pretot = preuni * cantidad
-                glolin = miden("glosa")
+                glolin = fila("glosa")
 
 
                 insdet = ""
@@ -79,8 +79,8 @@ Partial Public Class FrmGeneracionFactura
                 insdet = insdet & " ,0" & salcan
                 insdet = insdet & " ,0" & unialt
                 insdet = insdet & " ,0" & canalt
-                insdet = insdet & " ,0" & preuni.ToString.Replace(",", ".")
-                insdet = insdet & " ,0" & pretot.ToString.Replace(",", ".")
+                insdet = insdet & " ,0" & preuni.Replace(",", ".")
+                insdet = insdet & " ,0" & pretot.Replace(",", ".")
                 insdet = insdet & " ,0" & codbod
                 insdet = insdet & " ,0" & boddes
                 insdet = insdet & " ,@glolin"
@@ -91,8 +91,8 @@ Partial Public Class FrmGeneracionFactura
                 insdet = insdet & ", GETDATE()"
                 insdet = insdet & " ,'" & login_id & "'"
                 insdet = insdet & ", GETDATE()"
-                insdet = insdet & " ,0" & porcedescuento.ToString.Replace(",", ".")
-                insdet = insdet & " ,0" & descuento.ToString.Replace(",", ".")
+                insdet = insdet & " ,0" & porcedescuento.Replace(",", ".")
+                insdet = insdet & " ,0" & descuento.Replace(",", ".")
                 insdet = insdet & " )"
 
                 Dim Sqlcom As New SqlCommand(insdet, SQLCn)
@@ -105,7 +105,7 @@ Partial Public Class FrmGeneracionFactura
                 Sqlcom.Transaction = trans
                 Sqlcom.ExecuteNonQuery()
 
-            Next miden
+            Next fila
 
             Dim incomdet As New SqlCommand(sql_encabezado, SQLCn)
             incomdet.Parameters.AddWithValue("@glosa", txtGlosa.Text)
@@ -166,10 +166,10 @@ Partial Public Class FrmGeneracionFactura
 
         Catch ex As SqlException
             trans.Rollback()
-            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
         Catch exx As Exception
             trans.Rollback()
-            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), exx.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Alerta")
+            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Problemas al Grabar Documento "), exx.StackTrace, True, MessageBoxIcon.Exclamation, "Alerta")
 
         End Try
 
@@ -177,7 +177,7 @@ Partial Public Class FrmGeneracionFactura
             Exit Sub
         End If
 
-        Mensaje_Balloom(FrmMenu, Cmb_TipoDocto.Text.ToString & " - N°" & folio, "Generado Correctamente", 3, 1)
+        Mensaje_Balloom(FrmMenu, Cmb_TipoDocto.Text & " - N°" & folio, "Generado Correctamente", 3, ToolTipIcon.Info)
 
         If abrirdoc Then
             Application.DoEvents()
@@ -385,14 +385,14 @@ Partial Public Class FrmGeneracionFactura
         Dim piva As Double
         Dim vpiva As Double
         piva = poriva / 100
-        neto = CDbl(sub_)
+        neto = sub_
         vpiva = neto * piva + 0.5
         vpiva = Math.Truncate(vpiva)
 
         iva_ = Format(vpiva, "###,###,###,##0")
-        iva = CDbl(iva_)
+        iva = iva_
 
-        neto = CDbl(sub_)
+        neto = sub_
 
         tot_ = Format((neto + iva + exento + adi_), "###,###,###,##0")
 

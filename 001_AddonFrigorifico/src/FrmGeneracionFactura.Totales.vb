@@ -8,28 +8,28 @@ Partial Public Class FrmGeneracionFactura
     ''' Enter is turned into Tab to move to the next field. Setting Handled stops the key reaching
     ''' the control.
     ''' </summary>
-    Private Sub CmbCodSuc_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbCodPag.KeyPress, CmbCodlis.KeyPress, CmbCodcon.KeyPress, TxtPlapago.KeyPress, CmbCodSucCliente.KeyPress, dtpFecVen.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+    Private Sub CmbCodPag_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbCodPag.KeyPress, CmbCodlis.KeyPress, CmbCodcon.KeyPress, TxtPlapago.KeyPress, CmbCodSucCliente.KeyPress, dtpFecVen.KeyPress
+        If e.KeyChar = ChrW(Keys.Enter) Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If
     End Sub
 
     Private Sub CmbCodven_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbCodven.KeyPress, CmbCodbod.KeyPress, CmbCodSucursalEmpresa.KeyPress, CmbCodmon.KeyPress, TxtCodcen.KeyPress, txtMonpar.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If
     End Sub
 
     Private Sub CmbDirdes_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbDirdes.KeyPress, TxtPattra.KeyPress, TxtRuttra.KeyPress, TxtComuna.KeyPress, TxtCiudad.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If
     End Sub
 
-    Private Sub TabControl1_TabIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
         Select Case TabControl1.SelectedIndex
             Case 1
@@ -43,7 +43,7 @@ Partial Public Class FrmGeneracionFactura
     ''' Enter in the glosa moves to the second tab instead of inserting a line.
     ''' </summary>
     Private Sub txtGlosa_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtGlosa.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             TabControl1.SelectedIndex = 1
             e.Handled = True
         End If
@@ -53,7 +53,7 @@ Partial Public Class FrmGeneracionFactura
     ''' Enter goes on to CmbMotivo only when it is visible. Otherwise it jumps to the third tab.
     ''' </summary>
     Private Sub CmbCodAna_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbCodAna.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             If CmbMotivo.Visible Then
                 SendKeys.Send("{TAB}")
                 e.Handled = True
@@ -65,7 +65,7 @@ Partial Public Class FrmGeneracionFactura
     End Sub
 
     Private Sub CmbMotivo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbMotivo.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             TabControl1.SelectedIndex = 2
             e.Handled = True
         End If
@@ -106,7 +106,7 @@ Partial Public Class FrmGeneracionFactura
 
             Dim unTC As Double = IIf(txtMonpar.Text = "", 1, txtMonpar.Text)
             If unTC = 0 Then unTC = 1
-            Dim aka As Double
+            Dim montodescuento As Double
 
             Dim dtDespa As New DataTable
 
@@ -248,9 +248,9 @@ Partial Public Class FrmGeneracionFactura
                         fila.Cells.Item(7).Value = totcant * totkgs
                         fila.Cells.Item(8).Value = kgs
                         unArticulo.imp_adi = 0
-                        Dim unaporciada As Decimal = 0D
+                        Dim montoimpadi As Decimal = 0D
 
-                        Dim pra As Decimal = 0
+                        Dim porcimpadi As Decimal = 0
                         Dim precioodepa As Decimal = 0
                         ' The extra tax applies only when the customer's retenedor flag is 0 and
                         ' the line is not invoice type 4. With destino 0 it is tax code 18, a
@@ -275,29 +275,29 @@ Partial Public Class FrmGeneracionFactura
                                             ' is 1000.
                                             precioodepa = rowod.Item("precio")
                                             tot = kgs * precioodepa
-                                            unaporciada = tot * 0.05
+                                            montoimpadi = tot * 0.05
                                         End If
-                                        tot = fila.Cells(7).Value - unaporciada
+                                        tot = fila.Cells(7).Value - montoimpadi
                                         ' Porcadicional is the levy as a percent of the line
                                         ' total, so a 1000 levy on a 400000 line gives 0.25. The
                                         ' check stops a zero total from dividing by zero.
                                         If fila.Cells(7).Value > 0 Then
-                                            pra = (unaporciada / fila.Cells(7).Value) * 100
+                                            porcimpadi = (montoimpadi / fila.Cells(7).Value) * 100
                                         End If
                                     Case 18
                                         unimpuesto.codigo = unArticulo.imp_adi
                                         unimpuesto.Leer()
-                                        pra = unimpuesto.valor
-                                        unaporciada = fila.Cells(7).Value * (pra / 100)
+                                        porcimpadi = unimpuesto.valor
+                                        montoimpadi = fila.Cells(7).Value * (porcimpadi / 100)
                                 End Select
                             End If
                         End If
 
                         fila.Cells(Columnprecioodepa.Index).Value = precioodepa
                         fila.Cells(ColummImpuesto.Index).Value = unArticulo.imp_adi
-                        fila.Cells("Porcadicional").Value = pra
+                        fila.Cells("Porcadicional").Value = porcimpadi
 
-                        fila.Cells("montoadicional").Value = unaporciada
+                        fila.Cells("montoadicional").Value = montoimpadi
 
                         ' Levies are summed unrounded and rounded once after the loop.
                         impadi = impadi + fila.Cells("montoadicional").Value
@@ -368,7 +368,7 @@ Partial Public Class FrmGeneracionFactura
             LabelItem_Info.Visible = False
             Bar1.Refresh()
 
-            Dim aklo As Double = total_exento
+            Dim montoexento As Double = total_exento
 
             sumap = total_bruto
 
@@ -382,10 +382,10 @@ Partial Public Class FrmGeneracionFactura
             TxtDescuento.Value = sumap * (porciento / 100)
             ' The discount is read back from the control, so the value as the control holds it is
             ' what gets subtracted.
-            aka = TxtDescuento.Text
-            total_afecto = Format(sumap - aka - aklo, "###,###,###,##0")
+            montodescuento = TxtDescuento.Text
+            total_afecto = Format(sumap - montodescuento - montoexento, "###,###,###,##0")
 
-            Dim nuevo, tasaiva As Double
+            Dim montoiva, tasaiva As Double
             Dim soloafe As Double
 
             tasaiva = poriva / 100
@@ -395,17 +395,17 @@ Partial Public Class FrmGeneracionFactura
 
             ' Adding 0.5 and truncating rounds VAT half up to whole units. Example: 123457 at 19%
             ' is 23456.83, which becomes 23457.
-            nuevo = soloafe * tasaiva + 0.5
-            nuevo = Math.Truncate(nuevo)
+            montoiva = soloafe * tasaiva + 0.5
+            montoiva = Math.Truncate(montoiva)
 
-            unIva = Format(nuevo, "###,###,###,##0")
+            unIva = Format(montoiva, "###,###,###,##0")
 
-            nuevo = unIva
+            montoiva = unIva
 
             soloafe = total_afecto
 
             ' The invoice total is taxable plus VAT plus exempt plus levies.
-            total_net = Format(soloafe + nuevo + aklo + impadi, "###,###,###,##0")
+            total_net = Format(soloafe + montoiva + montoexento + impadi, "###,###,###,##0")
 
             TxtTotal_tot.Text = total_net
             TxtTotal_exe.Text = total_exento
@@ -418,7 +418,7 @@ Partial Public Class FrmGeneracionFactura
             ' stays False and the error is only logged.
             gridok = True
         Catch ex As Exception
-            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Error al Calcular Totales " & ex.Message), ex.StackTrace.ToString, True, MessageBoxIcon.Exclamation, "Error de Calculo")
+            Log(dirdellog, String.Format("ERROR – ‘{0}’", "Error al Calcular Totales " & ex.Message), ex.StackTrace, True, MessageBoxIcon.Exclamation, "Error de Calculo")
         End Try
 
     End Sub
