@@ -215,12 +215,12 @@ Public Class FrmDiseñadorPesaje
     Private Function Obtener_Reporte() As StiReport
         Dim Reporte_Vacio As Integer = 1
         Dim reporte As New StiReport
-        Dim adaptador As String = ""
+        Dim consulta As String = ""
 
         Try
             Dim conexion As New SqlConnection(StrCon)
-            adaptador = "Select nombre_archivo,archivo FROM AddFrigFormatos WHERE nombre_archivo= @nombre_archivo"
-            Dim adaptar As New SqlDataAdapter(adaptador, conexion)
+            consulta = "Select nombre_archivo,archivo FROM AddFrigFormatos WHERE nombre_archivo= @nombre_archivo"
+            Dim adaptar As New SqlDataAdapter(consulta, conexion)
             adaptar.SelectCommand.Parameters.Clear()
             Select Case tipo
                 Case 1

@@ -12,7 +12,7 @@ Public Class FrmPrediosFerias
     ''' Tag selects the list: 1 loads Predios and any other non-zero value loads Ferias. With 0 the
     ''' grid is neither configured nor loaded.
     ''' </summary>
-    Private Sub ayu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FrmPrediosFerias_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The combo columns must have their data sources before Genera_Grid writes commune ids
         ' into them, or the cells would hold values missing from their item lists.
         CargaCombos()
@@ -185,7 +185,7 @@ Public Class FrmPrediosFerias
 
 
     Private Sub busCodbus_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
 
             FILTRAR()
 
@@ -200,7 +200,7 @@ Public Class FrmPrediosFerias
 
 
     Private Sub busNomart_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             FILTRAR()
             If Me.dgvAyuda.RowCount < 1 Then Exit Sub
             Me.dgvAyuda.CurrentCell = Me.dgvAyuda.Rows(0).Cells(1)
@@ -209,7 +209,7 @@ Public Class FrmPrediosFerias
         End If
     End Sub
     Private Sub busNomfam_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
 
             FILTRAR()
 
@@ -220,7 +220,7 @@ Public Class FrmPrediosFerias
         End If
     End Sub
     Private Sub busNomsub_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             FILTRAR()
             If Me.dgvAyuda.RowCount < 1 Then Exit Sub
             Me.dgvAyuda.CurrentCell = Me.dgvAyuda.Rows(0).Cells(3)
@@ -397,7 +397,7 @@ Public Class FrmPrediosFerias
             Dim sqlConn1 As New SqlConnection(StrCon)
             Dim da As New SqlDataAdapter(ssql, sqlConn1)
             Dim fila As Integer
-            Dim y As New DataGridViewRow
+            Dim row As New DataGridViewRow
             sqlConn1.Open()
             ssql = ""
             ssql += " SELECT linea,codigo ,descripcion,comuna,ciudad FROM addFrigPrediosFerias"
@@ -418,15 +418,15 @@ Public Class FrmPrediosFerias
             sqlConn1.Close()
             For Each dr In ds.Tables(0).Rows
                 fila = Me.dgvAyuda.Rows.Add()
-                y = Me.dgvAyuda.Rows(fila)
-                y.Tag = dr("linea")
-                y.Cells(0).Value = dr("codigo")
-                y.Cells(1).Value = dr("descripcion")
-                y.Cells(Me.ColumnComuna.Index).Value = dr("comuna")
+                row = Me.dgvAyuda.Rows(fila)
+                row.Tag = dr("linea")
+                row.Cells(0).Value = dr("codigo")
+                row.Cells(1).Value = dr("descripcion")
+                row.Cells(Me.ColumnComuna.Index).Value = dr("comuna")
                 ' The region cell receives the commune id, and its lookup table shows the matching
                 ' region.
-                y.Cells(Me.ColumnRegion.Index).Value = dr("comuna")
-                y.Cells(Me.ColumnCiudad.Index).Value = dr("ciudad")
+                row.Cells(Me.ColumnRegion.Index).Value = dr("comuna")
+                row.Cells(Me.ColumnCiudad.Index).Value = dr("ciudad")
             Next
             cambios = False
             borradas = "0"

@@ -31,15 +31,15 @@ Public Class FrmVisorStimulsoft
             If Not IsNothing(Texto.TagValue) Then
                 Dim Codigos(10) As String
                 Dim SubCodigos() As String
-                Dim TxtTipo As String = ""
-                TxtTipo = Texto.TagValue.ToString
+                Dim etiqueta As String = ""
+                etiqueta = Texto.TagValue.ToString
                 Select Case Texto.Report.ReportName
                     Case "Informe Faena"
-                        If TxtTipo <> "" Then
+                        If etiqueta <> "" Then
                             ' The tag is read as "A@B". A is the SII code looked up in
                             ' ClsMDocumentos, and B is passed unchanged as the last argument of
                             ' AbriDocumento.
-                            SubCodigos = TxtTipo.Split("@"c)
+                            SubCodigos = etiqueta.Split("@"c)
                             Dim mDoc As New ClsMDocumentos(StrCon)
                             mDoc.CodSII = SubCodigos(0)
                             ' The document opens only when the SII code lookup succeeds.

@@ -135,8 +135,7 @@ Public Class GeneracionParteEntrada
                         If (canrea > 0) Then
                             undetalle.codbus = dgRow.Cells(3).Value.ToString
                             MdlVariables.codigobus = undetalle.codbus
-                            Dim ubus As Boolean = unArticulo.LeerBus()
-                            If ubus Then
+                            If unArticulo.LeerBus() Then
                                 undetalle.codfam = unArticulo.codfam
                                 undetalle.codsub = unArticulo.codsub
                                 undetalle.codart = unArticulo.codart
