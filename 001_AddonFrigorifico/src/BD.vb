@@ -21,7 +21,7 @@ Public Class BD
             conBD = New SqlConnection(strCon)
 
         Catch ex As Exception
-            Log(DirDelLog, String.Format("ERROR ADDON – ‘{0}’ , Error al crear nueva Conexión ", ex.Message.ToString), Nothing, True, Warning, "Error de Conexión")
+            Log(DirDelLog, String.Format("ERROR ADDON – ‘{0}’ , Error al crear nueva Conexión ", ex.Message), Nothing, True, Warning, "Error de Conexión")
         End Try
     End Sub
 
@@ -112,7 +112,7 @@ Public Class BD
             conBD = New SqlConnection(StrCon)
             conBD.Open()
         Catch ex As SqlException
-            Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", ex.Number.ToString & " " & ex.Message.ToString), Nothing, True, Warning, "Error al Abrir Conexión")
+            Log(DirDelLog, String.Format("ERROR ADDON - ‘{0}’", ex.Number.ToString & " " & ex.Message), Nothing, True, Warning, "Error al Abrir Conexión")
         End Try
     End Sub
     Sub CerrarBD()

@@ -375,9 +375,9 @@ Public Class ClsDetDoc
         strSql = strSql & " ,'" & Replace(login_id, "'", "''") & "'"
         ' Today's date is sent as text in the current culture's short date format, so the server
         ' must be able to read that format.
-        strSql = strSql & " ,'" & Date.Today().ToShortDateString().ToString().Trim() & "'"
+        strSql = strSql & " ,'" & Date.Today().ToShortDateString().Trim() & "'"
         strSql = strSql & " ,'" & Replace(login_id, "'", "''") & "'"
-        strSql = strSql & " ,'" & Date.Today().ToShortDateString().ToString().Trim() & "'"
+        strSql = strSql & " ,'" & Date.Today().ToShortDateString().Trim() & "'"
         strSql = strSql & " ," & Numero(_codbod)
         ' NumeroCero turns an empty value into 0. For example, "" gives ",0" and "-2.5" gives
         ' ",-2.5".

@@ -357,7 +357,7 @@ Public Class ClsDetalleInv
         ' Nothing _numinv also exits here.
         If _numinv = "" Then Exit Function
         strSql = " SELECT * FROM InvDetalle "
-        strSql = strSql & " WHERE coddoc = " & Numero(CStr(codigodoc))
+        strSql = strSql & " WHERE coddoc = " & Numero(codigodoc)
         strSql = strSql & " AND   numinv = " & Numero(_numinv)
         reg = _bd.obtenerDatos(strSql)
         ' Only the first row is read. Columns that are NULL leave the previous property values in
@@ -407,7 +407,7 @@ Public Class ClsDetalleInv
         End Select
         ' Arguments are passed by position with no parameter names, so their order must match the
         ' procedure's signature exactly.
-        strSql = strSql & Numero(CStr(codigodoc))
+        strSql = strSql & Numero(codigodoc)
         strSql = strSql & "," & Numero(_numinv)
         strSql = strSql & ",'" & Replace(login_id, "'", "''") & "'"
         ' ToShortDateString follows the current culture, so the date text sent depends on the
@@ -433,7 +433,7 @@ Public Class ClsDetalleInv
         strSql = strSql & "," & Numero(_preuni)
         ' Only pretot has its commas turned into dots, so "1234,5" is sent as 1234.5; any other
         ' field holding a comma decimal makes Numero throw.
-        strSql = strSql & "," & Numero(_pretot.ToString.Replace(",", "."))
+        strSql = strSql & "," & Numero(_pretot.Replace(",", "."))
         ' Only the N procedure gets these two extra arguments, so every argument after this point
         ' shifts two places for codigodoc 6 to 8.
         If codigodoc >= 6 And codigodoc <= 8 Then
@@ -456,7 +456,6 @@ Public Class ClsDetalleInv
 
     End Function
     Function Borrar_Detalle() As Boolean
-        Dim blnret As Boolean = False
         Dim strSql As String
 
         ' This grouping is not the one used by Grabar_Detalle; for example codigodoc 3 saves
@@ -471,16 +470,15 @@ Public Class ClsDetalleInv
             Case Else
                 strSql = "sp_InvBorrar_Documento_T "
         End Select
-        strSql = strSql & Numero(CStr(codigodoc))
+        strSql = strSql & Numero(codigodoc)
         strSql = strSql & "," & Numero(_numinv)
         strSql = strSql & "," & Numero("0" & _codbod)
         strSql = strSql & "," & Numero("0" & _boddes)
         ' An empty _tipo_anu is sent as 0.
         strSql = strSql & "," & Numero("0" & _tipo_anu)
         If Not _bd.EjecutarSQL(strSql, False, True) Then Return False
-        blnret = True
         _isondatabase = False
-        Return blnret
+        Return True
     End Function
 
     Function Stock_articulo(codigod As Integer, numdoc As Integer, codarti As String) As Double

@@ -635,7 +635,7 @@ Public Class ClsDetalleMovAnimal
             ' Generales de Empresa
             Strsql = "sp_AddFrigPlantilla_Empresa @rutempresa"
             Da.SelectCommand.CommandText = Strsql
-            Da.SelectCommand.Parameters.AddWithValue("@rutempresa", rutempresa.ToString)
+            Da.SelectCommand.Parameters.AddWithValue("@rutempresa", rutempresa)
             ' Company data is always Tables(0). The report table indexes below depend on this
             ' being filled first.
             Da.Fill(Ds, "Empresa")

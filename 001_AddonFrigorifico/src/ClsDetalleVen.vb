@@ -540,7 +540,7 @@ Public Class ClsDetalleVen
     Public Function Leer_Detalle() As Boolean
         Dim SQL As String, _drDatos As SqlClient.SqlDataReader
         SQL = " SELECT * FROM VenDetalle "
-        SQL = SQL & " WHERE coddoc = " & ValorNumerico(CStr(codigodoc))
+        SQL = SQL & " WHERE coddoc = " & ValorNumerico(codigodoc)
         SQL = SQL & " AND   numinv = " & ValorNumerico(_numinv)
         SQL = SQL & " And grudoc = " & ValorNumerico(_Grudoc)
         ' With an empty _numinv no query runs. The function then returns its default False and
@@ -596,14 +596,14 @@ Public Class ClsDetalleVen
         ' Arguments are positional, so this order must match the procedure parameters exactly.
         ' Fields that are trimmed below must not be Nothing, or NullReferenceException is thrown.
         SQL = SQL & ValorNumerico(_Grudoc)
-        SQL = SQL & " ," & ValorNumerico(CStr(codigodoc))
+        SQL = SQL & " ," & ValorNumerico(codigodoc)
         SQL = SQL & " ," & ValorNumerico(_numinv)
         SQL = SQL & " ,'" & ValorTexto(login_id) & "'"
         ' ToShortDateString follows the current culture, so the date text the procedure receives
         ' depends on the client's regional settings.
-        SQL = SQL & " ,'" & ValorTexto(Date.Today.ToShortDateString.ToString.Trim) & "'"
+        SQL = SQL & " ,'" & ValorTexto(Date.Today.ToShortDateString.Trim) & "'"
         SQL = SQL & " ,'" & ValorTexto(login_id) & "'"
-        SQL = SQL & " ,'" & ValorTexto(Date.Today.ToShortDateString.ToString.Trim) & "'"
+        SQL = SQL & " ,'" & ValorTexto(Date.Today.ToShortDateString.Trim) & "'"
         ' CInt throws on an empty or non-numeric codbod, so a warehouse code must be set before
         ' saving.
         SQL = SQL & " ," & CInt(_codbod).ToString
@@ -681,7 +681,7 @@ Public Class ClsDetalleVen
                 SQL = "exec sp_VenBorrar_Documento_A "
         End Select
         SQL = SQL & ValorNumerico(_Grudoc)
-        SQL = SQL & "," & ValorNumerico(CStr(codigodoc))
+        SQL = SQL & "," & ValorNumerico(codigodoc)
         SQL = SQL & "," & ValorNumerico(_numinv)
         SQL = SQL & ",0" & ValorNumerico(_codbod)
         SQL = SQL & ",0" & ValorNumerico(_boddes)
@@ -702,7 +702,7 @@ Public Class ClsDetalleVen
         SQL = "exec sp_VenAnular_Documento "
 
         SQL = SQL & ValorNumerico(_Grudoc)
-        SQL = SQL & "," & ValorNumerico(CStr(codigodoc))
+        SQL = SQL & "," & ValorNumerico(codigodoc)
         SQL = SQL & "," & ValorNumerico(_numinv)
         SQL = SQL & ",0" & ValorNumerico(_codbod)
         SQL = SQL & ",0" & ValorNumerico(_boddes)

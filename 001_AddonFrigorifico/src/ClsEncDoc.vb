@@ -602,12 +602,12 @@ Public Class ClsEncDoc
     End Property
     Public Function UltimoDocto() As Boolean
         UltimoDocto = False
-        Dim Cml As String = "sp_venUltimo_Docto "
-        Cml += codigodoc
-        Cml += ", " + _grudoc
+        Dim comando As String = "sp_venUltimo_Docto "
+        comando += codigodoc
+        comando += ", " + _grudoc
         If codigodoc <> "" And _grudoc <> "" Then
             Dim registerreader As SqlDataReader
-            registerreader = _bd.obtenerDatos(Cml)
+            registerreader = _bd.obtenerDatos(comando)
             If registerreader.Read Then
                 If Not IsDBNull(registerreader("numinv")) Then _numinv = registerreader("numinv")
                 UltimoDocto = True
@@ -645,13 +645,13 @@ Public Class ClsEncDoc
     Public Function Leer() As Boolean
         _isondatabase = False
         Leer = False
-        Dim Cml As String = "exec ventas..sp_Encabezado_Sel "
-        Cml += codigodoc
-        Cml += ", " + _grudoc
-        Cml += ", " + _numinv
+        Dim comando As String = "exec ventas..sp_Encabezado_Sel "
+        comando += codigodoc
+        comando += ", " + _grudoc
+        comando += ", " + _numinv
         If _numinv <> "" Then
             Dim registerreader As SqlDataReader
-            registerreader = _bd.obtenerDatos(Cml)
+            registerreader = _bd.obtenerDatos(comando)
             If registerreader.Read Then
                 If Not IsDBNull(registerreader("fecdoc")) Then _fecdoc = registerreader("fecdoc")
                 If Not IsDBNull(registerreader("rutcte")) Then _rutcte = registerreader("rutcte")
@@ -765,9 +765,9 @@ Public Class ClsEncDoc
         comando += ", 0" + _motivo
         comando += ", 0" + _codana
         comando += ", 'ADMIN'"
-        comando += ", '" + Date.Today.ToShortDateString.ToString.Trim + "'"
+        comando += ", '" + Date.Today.ToShortDateString.Trim + "'"
         comando += ", 'ADMIN'"
-        comando += ", '" + Date.Today.ToShortDateString.ToString.Trim + "'"
+        comando += ", '" + Date.Today.ToShortDateString.Trim + "'"
         comando += ", '" + _fecref1 + "'"
         comando += ", '" + _fecref2 + "'"
         comando += ", '" + _fecref3 + "'"

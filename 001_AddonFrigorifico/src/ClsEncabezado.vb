@@ -746,15 +746,13 @@ Public Class ClsEncabezado
     ''' success.
     ''' </summary>
     Public Function Borrar() As Boolean
-        Dim result As Boolean = False
         Dim strSqlSt As String = "DELETE FROM [dbo].[addFrigMovAnimalEnc] WHERE correlativo= " & SqlNumero(_correlativo)
         Dim Result1 As Boolean = _bd.EjecutarSQL(strSqlSt, False, True)
         strSqlSt = "DELETE FROM [dbo].[addFrigMovAnimalDetalle] WHERE idcorrelativo= " & SqlNumero(_correlativo)
         Dim Result2 As Boolean = _bd.EjecutarSQL(strSqlSt, False, True)
         strSqlSt = "DELETE FROM [dbo].[addFrigDeco] WHERE idcorrelativo= " & SqlNumero(_correlativo)
         Dim Result3 As Boolean = _bd.EjecutarSQL(strSqlSt, False, True)
-        result = Result1 And Result2 And Result3
-        Return result
+        Return Result1 And Result2 And Result3
     End Function
     ''' <summary>
     ''' Returns the highest correlativo in the header table, or 0 when the table is empty and MAX

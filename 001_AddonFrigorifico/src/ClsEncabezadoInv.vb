@@ -938,7 +938,7 @@ Public Class ClsEncabezadoInv
         End Set
     End Property
 
-    Public Function LeerOden() As Boolean
+    Public Function LeerOrden() As Boolean
         Dim dr As SqlClient.SqlDataReader
 
         Dim myquery As String = "exec sp_InvEncabezado_SelOrden "
@@ -950,10 +950,10 @@ Public Class ClsEncabezadoInv
             dr = _bd.obtenerDatos(myquery)
             If dr.Read Then
                 _isondatabase = True
-                LeerOden = True
+                LeerOrden = True
             Else
                 _isondatabase = False
-                LeerOden = False
+                LeerOrden = False
             End If
             dr.Close()
             _bd.CerrarBD()
@@ -1148,9 +1148,9 @@ Public Class ClsEncabezadoInv
         myquery &= ",0" & _conpro
         myquery &= ",0" & _exento
         myquery &= ",'" & login_id & "'"
-        myquery &= ",'" & Date.Today.ToShortDateString().ToString.Trim & "'"
+        myquery &= ",'" & Date.Today.ToShortDateString().Trim & "'"
         myquery &= ",'" & login_id & "'"
-        myquery &= ",'" & Date.Today.ToShortDateString().ToString.Trim & "'"
+        myquery &= ",'" & Date.Today.ToShortDateString().Trim & "'"
         myquery &= ",0" & bodori
         myquery &= ",0" & desori
         Select Case MdlVariables.codigodoc
@@ -1217,9 +1217,9 @@ Public Class ClsEncabezadoInv
         myquery &= ",0" & _conpro
         myquery &= ",0" & _exento
         myquery &= ",'" & login_id & "'"
-        myquery &= ",'" & Date.Today.ToShortDateString().ToString.Trim & "'"
+        myquery &= ",'" & Date.Today.ToShortDateString().Trim & "'"
         myquery &= ",'" & login_id & "'"
-        myquery &= ",'" & Date.Today.ToShortDateString().ToString.Trim & "'"
+        myquery &= ",'" & Date.Today.ToShortDateString().Trim & "'"
         myquery &= ",0" & bodori
         myquery &= ",0" & desori
 
@@ -1229,7 +1229,6 @@ Public Class ClsEncabezadoInv
     End Function
 
     Public Function Borrar() As Boolean
-        Dim retorno As Boolean = False
         Dim myquery As String
 
         Select Case MdlVariables.codigodoc
@@ -1248,9 +1247,8 @@ Public Class ClsEncabezadoInv
         myquery &= ",0" & _boddes
 
         _bd.EjecutarSQL(myquery, False, True)
-        retorno = True
 
-        Return retorno
+        Return True
     End Function
 
     Public Function UltimoDocto() As Boolean
@@ -1320,12 +1318,10 @@ Public Class ClsEncabezadoInv
     End Function
 
     Public Function ActualizaEstadoSolicitud(estado As Integer) As Boolean
-        Dim retorno As Boolean = False
         Dim myQuery As String = "UPDATE invencabezado SET estado=" & estado
         myQuery &= " WHERE CODDOC=8 AND NUMINV=" & _numinv
         _bd.EjecutarSQL(myQuery, False, True)
-        retorno = True
-        Return retorno
+        Return True
     End Function
 
 

@@ -1508,15 +1508,13 @@ Public Class ClsPedido
 
     Public Function Graba_Estado() As Boolean
 
-        Dim Resultado As Boolean = False
         Dim Strsql As String
 
         Strsql = "exec sp_CotGraba_Estado "
         Strsql = Strsql & "0" & _coddoc
         Strsql = Strsql & ", 0" & _numdoc
         Strsql = Strsql & ", 0" & _estado
-        Resultado = _bd.EjecutarSQL(Strsql, False, True)
-        Return Resultado
+        Return _bd.EjecutarSQL(Strsql, False, True)
     End Function
 
     Public Function Graba_Referencia() As Boolean
@@ -1674,7 +1672,7 @@ Public Class ClsPedido
             Sqladp.SelectCommand.CommandText = Strsql
             Sqladp.Fill(DsDatos, "Parametros")
 
-            Strsql = "sp_cotPlantilla_Empresa " & rutempresa.ToString
+            Strsql = "sp_cotPlantilla_Empresa " & rutempresa
             Sqladp.SelectCommand.CommandText = Strsql
             Sqladp.Fill(DsDatos, "Empresa")
 

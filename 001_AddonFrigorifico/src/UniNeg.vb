@@ -130,29 +130,29 @@ Public Class UniNeg
 
     Public Function Uso() As String
         Dim sql As String = "exec sp_conUnidadNegocio_uso '0" & Replace(Me._codcen, "'", "''") & "'"
-        Dim Leer As SqlDataReader
-        Leer = Me._bd.obtenerDatos(sql)
+        Dim lector As SqlDataReader
+        lector = Me._bd.obtenerDatos(sql)
         Dim retorno As String = ""
 
-        If IsNothing(Leer) Then
+        If IsNothing(lector) Then
         Else
-            If Leer.HasRows = True Then
+            If lector.HasRows = True Then
 
-                If Leer.Read = True Then
-                    If CInt(Leer("TOTVEN")) > 0 Then
+                If lector.Read = True Then
+                    If CInt(lector("TOTVEN")) > 0 Then
                         retorno = retorno & "* Sistema de Ventas" & vbCrLf
                     End If
 
-                    If CInt(Leer("TOTCOT")) > 0 Then
+                    If CInt(lector("TOTCOT")) > 0 Then
                         retorno = retorno & "* Cotizaciones" & vbCrLf
                     End If
 
-                    If CInt(Leer("TOTINV")) > 0 Then
+                    If CInt(lector("TOTINV")) > 0 Then
                         retorno = retorno & "* Sistema de Inventario" & vbCrLf
                     End If
                 End If
             End If
-            Leer.Close()
+            lector.Close()
         End If
 
         Return retorno

@@ -133,15 +133,15 @@ Public Class Usuario
         Dim sql As String = "SELECT COUNT(login) AS cuantos"
         sql = sql & " FROM Usuarios"
 
-        Dim Leer As SqlDataReader
-        Leer = Me._bd.obtenerDatos(sql)
-        If IsNothing(Leer) Then Return retorno
+        Dim lector As SqlDataReader
+        lector = Me._bd.obtenerDatos(sql)
+        If IsNothing(lector) Then Return retorno
 
-        If Leer.Read = True Then
-            If IsDBNull(Leer("cuantos")) = False Then retorno = Leer("cuantos")
+        If lector.Read = True Then
+            If IsDBNull(lector("cuantos")) = False Then retorno = lector("cuantos")
         End If
 
-        Leer.Close()
+        lector.Close()
 
         Return retorno
 
